@@ -936,6 +936,21 @@ namespace CommonLib
 		/// progIndex value. Each slot is written only through set_pro_table in the code shown here.
 		/// </summary>
 		public static bool[] program_state = new bool[20]; //1: preset page active
+
+		/// <summary>
+		/// Section numbers of the tool forms in a saved suite file; the same numbers as progIndex.
+		/// </summary>
+		public enum Control_Menu : int
+		{
+			preset_control = 1,
+			macro_control = 2,
+			source_control = 3,
+			resolution_management = 4,
+			basic_controls = 5,
+			Calibration = 6,
+			Multiviewer = 7,
+			EdgeBlender = 8,
+		}
 		 
 
 		/// <summary>
