@@ -11,13 +11,6 @@ using System.Timers;
 
 namespace MultiView
 {
-    public struct Output_Pixel
-    {
-        public int H_Res;
-        public int V_Res;
-        public int hor_pixel;
-        public int ver_pixel;
-    }
     public partial class MultiView : Form
     {
         const int MAX_LINK_UNITS = 8;
@@ -864,8 +857,6 @@ namespace MultiView
         #endregion
 
         #region src_Win
-        SourceBox src_box = new SourceBox();
-
         int cur_src_chip = 0;
         CommonLib.Scaler cur_src_scaler = new CommonLib.Scaler();
         #endregion
