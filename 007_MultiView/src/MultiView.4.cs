@@ -1040,7 +1040,7 @@ namespace MultiView
                     if (s.valid_Dt.Count != 0)
                     {
                         s.create_res_list();
-                        frmProgress prg = new frmProgress(s, false, false, false, true, false, false);
+                        frmProgress prg = new frmProgress(s, false, false, true, false, false, false);
                         prg.event_index = 0;
                         prg.scaler = s;
                         prg.ShowDialog();
@@ -1050,7 +1050,7 @@ namespace MultiView
         }
         private void Update_BGInput()
         {
-            cur_lock_mode = First_unit.s_output[0].s_win[0].dt_win[266];
+            cur_lock_mode = First_unit.s_output[0].s_win[0].dt_win[138];
             // Lock mode 2 on the first unit's first window means the background input is on.
             if (cur_lock_mode == 2)
             {

@@ -277,7 +277,7 @@ namespace MultiView
                 {
                     for (int j = 0; j < chk_scaler.Length; j++)
                     {
-                        if (clsGlobal.prog_MultiViewer.AssignedScalers[i].scaler_name == chk_scaler[j].Text)
+                        if (clsGlobal.prog_MultiViewer.AssignedScalers[i].scaler_name == clsGlobal.Tested_S_List[j].scalerName)
                         {
                             chk_scaler[j].Checked = true;
                             break;
@@ -435,6 +435,7 @@ namespace MultiView
                     }
                     text += s.scaler_display;
                     s.cur_statue = 11;
+                    s.DTChangedEvent -= new DTChangedDelegate(DTChangedEvent);
                     s.DTChangedEvent += new DTChangedDelegate(DTChangedEvent);
                 }
                 this.Text = strFormName + ": " + text;
@@ -502,6 +503,7 @@ namespace MultiView
                 else
                 {
                     ctlMultiViewer.SelectedTab = tabAssign;
+                    return;
                 }
             }
             else

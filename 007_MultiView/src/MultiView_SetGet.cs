@@ -72,14 +72,10 @@ namespace MultiView
 
                     if (bInputBG)
                     {
-                        // From here subaddress stays at the source-select address, so the second
-                        // write of id_hid below goes there when the background is on. When it is
-                        // off, both writes go to 266.
                         subaddress = SubAddress.ADDR_SRC_INPUT_SELECT;
                         unit.addtoWrite(subaddress, Get_BG_Source());//source
                     }
 
-                    unit.addtoWrite(subaddress, id_hid);
                     unit.sendNextMessage();
                 }
             }
@@ -405,13 +401,13 @@ namespace MultiView
                     {
                         string res = scaler.res_datas[cur_output_res_idx - 1].Name;
                         string[] dimension = res.Split('x');
-                        // The name is split at 'x'. The text before it parses into output_res_H,
+                        // The name is split at 'x'. The text before it parses into output_res_W,
                         // and the first four characters after it (cut at any 'i') parse into
-                        // output_res_W. A name shorter than that makes Substring throw.
-                        int.TryParse(dimension[0], out scaler.output_res_H);
+                        // output_res_H. A name shorter than that makes Substring throw.
+                        int.TryParse(dimension[0], out scaler.output_res_W);
                         dimension = dimension[1].Split('i');
                         string fliker = dimension[0].Trim().Substring(0, 4).Trim();
-                        int.TryParse(fliker, out scaler.output_res_W);
+                        int.TryParse(fliker, out scaler.output_res_H);
 
                     }
                 }
@@ -538,9 +534,8 @@ namespace MultiView
                 return;
             
             // Shrink is a percentage of the output: with shrink off, local_hs is 100 and the
-            // window spans the full output_res_H. Note that output_res_H carries the first number
-            // of the resolution name here, and it is used as the horizontal extent.
-            int new_x = s.output_res_H * local_hs / 100;
+            // window spans the full output_res_W.
+            int new_x = s.output_res_W * local_hs / 100;
             int new_y = s.s_output[0].s_win[win_idx].outVSize;
             if (s.s_output[0].s_win[win_idx].SourceMode == 0)//INPUT
             {
@@ -558,13 +553,13 @@ namespace MultiView
                 {
                     // For other units, height keeps the output's aspect ratio: new_x 1920 on
                     // 1920x1080 gives 1920 * 1080 / 1920 = 1080.
-                    new_y = new_x * s.output_res_W / s.output_res_H;
+                    new_y = new_x * s.output_res_H / s.output_res_W;
                 }
             }
 
             else if (s.s_output[0].s_win[win_idx].SourceMode == 1)//OUTPUT
             {
-                new_y = s.output_res_W * local_ys / 100;
+                new_y = s.output_res_H * local_ys / 100;
             }
 
                 //width
@@ -591,20 +586,20 @@ namespace MultiView
             int center_y = s.s_output[0].s_win[win_idx].CENTER_V;
             // Start equals centre minus half the shrink, as a percentage of the output: centre 50,
             // shrink 100 gives 0. Negative results are clamped to 0.
-            int newSx = (int)(s.output_res_H * (center_x - (double)local_hs / 2)) / 100;
+            int newSx = (int)(s.output_res_W * (center_x - (double)local_hs / 2)) / 100;
             if (newSx < 0)
                 newSx = 0;
             // This default is kept only when there is no input resolution, or when SourceMode is
             // neither 0 nor 1. It subtracts the horizontal shrink, using integer halving.
-            int newSy = (s.output_res_W * (center_y - s.s_output[0].s_win[win_idx].H_Shrink / 2) / 100);
+            int newSy = (s.output_res_H * (center_y - s.s_output[0].s_win[win_idx].H_Shrink / 2) / 100);
             if (s.s_output[0].s_win[win_idx].input_res_H > 0)
             {
                 if (s.s_output[0].s_win[win_idx].SourceMode == 0)//INPUT
                 {
                     if (s.bLast_Multiviewer && MultiView_assigned.Count > 1)
                     {
-                        int y_src = (int)(s.output_res_W * (center_y - (s.s_output[0].s_win[win_idx].H_Shrink / 2.0)) / 100);
-                        int y_src2 = s.output_res_W * s.s_output[0].s_win[win_idx].H_Shrink / 100;
+                        int y_src = (int)(s.output_res_H * (center_y - (s.s_output[0].s_win[win_idx].H_Shrink / 2.0)) / 100);
+                        int y_src2 = s.output_res_H * s.s_output[0].s_win[win_idx].H_Shrink / 100;
                         int y_src3 = out_x * s.s_output[0].s_win[win_idx].input_res_V / s.s_output[0].s_win[win_idx].input_res_H;
                         // The window is centred vertically inside its shrink band. The band height
                         // y_src2 minus the aspect-correct height y_src3, halved, is added to the
@@ -613,16 +608,16 @@ namespace MultiView
                     }
                     else
                     {
-                        int y_src = (int)(s.output_res_W * (center_y - (local_hs / 2.0)) / 100);
-                        int y_src2 = s.output_res_W * local_hs / 100;
-                        int y_src3 = out_x * s.output_res_W / s.output_res_H;
+                        int y_src = (int)(s.output_res_H * (center_y - (local_hs / 2.0)) / 100);
+                        int y_src2 = s.output_res_H * local_hs / 100;
+                        int y_src3 = out_x * s.output_res_H / s.output_res_W;
                         newSy = (y_src2 - y_src3) / 2 + y_src;
                     }
                 }
 
                 else if (s.s_output[0].s_win[win_idx].SourceMode == 1)//OUTPUT
                 {
-                    newSy = (int)(s.output_res_W * (center_y - (local_ys / 2.0)) / 100);
+                    newSy = (int)(s.output_res_H * (center_y - (local_ys / 2.0)) / 100);
 
                 }
             }
