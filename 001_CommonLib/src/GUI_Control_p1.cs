@@ -73,16 +73,9 @@ namespace CommonLib
                         I_O.iSource = clsGlobal.Tested_S_List[i].lst_Src[h].iAddr;
                         I_O.iChip = clsGlobal.Tested_S_List[i].lst_Src[h].iChip;
                         I_O.iConn = clsGlobal.Tested_S_List[i].lst_Src[h].iConn;
-                        // SIS scalers use their own connector name table, so the same iConn can
-                        // map to a different name.
-                        if (clsGlobal.Tested_S_List[i].bSIS)
-                        {
-                            I_O.IOName = clsGlobal.CONN_text_6000[I_O.iConn];
-                        }
-                        else
-                        {
-                            I_O.IOName = clsGlobal.CONN_text[I_O.iConn];
-                        }
+                        // SIS and 8000 scalers use their own connector name tables, so the same
+                        // iConn can map to a different name.
+                        I_O.IOName = clsGlobal.Get_CONN_text(clsGlobal.Tested_S_List[i].bSIS, clsGlobal.Tested_S_List[i].b8000, I_O.iConn);
                         I_O.Label = clsGlobal.Tested_S_List[i].lst_Src[h].strDisplay_Label;
                         all_in_file.s_detail[i].SourceList.Add(I_O);
                     }
@@ -279,6 +272,7 @@ namespace CommonLib
             // The reader is created outside the try, so a missing file throws to the caller
             // instead of returning false.
             XmlReader reader = XmlReader.Create(fileName, settings);
+            clsGlobal.DMC_file = new EdgeBlender_DMC_file();
             //Load settings
             reader.Read();
             try

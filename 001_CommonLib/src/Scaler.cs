@@ -694,7 +694,7 @@ namespace CommonLib
                 {
                     case CommsType.SERIAL:
                         comms = new Serial();
-                        strAddress = port;
+                        strAddress = port = port ?? strAddress;
                         if (!comms.open(strAddress))
                         {
                             testOK = false;
@@ -1507,11 +1507,6 @@ namespace CommonLib
 
 
 
-                        if (ch > 0)
-                        {
-                            int src_dt_count = lst_Src[0].lst_src_dt.Count;
-
-                        }
                         switch (cmd)
                         {
 
@@ -1525,9 +1520,7 @@ namespace CommonLib
                             case 0x262:
                                 if (cur_Tally_pos >= 1 && cur_Tally_pos <= Tally_Input_array.Length)
                                     Tally_Input_array[cur_Tally_pos - 1] = rxBytes[7];
-                                // DTChangedEvent is raised without a null check, so a handler must
-                                // be attached before states 8, 11 or 15 are entered.
-                                DTChangedEvent();
+                                if (DTChangedEvent != null) DTChangedEvent();
 
                                 break;
 
@@ -1537,7 +1530,7 @@ namespace CommonLib
                                 // window 0's table, which matches 0x260 minus DT_ADDR_ADJ (608 -
                                 // 128).
                                 s_output[0].s_win[0].dt_win[480] = rxBytes[7];
-                                DTChangedEvent();
+                                if (DTChangedEvent != null) DTChangedEvent();
                                 break;
 
 
@@ -1549,7 +1542,7 @@ namespace CommonLib
                                 break;
                             case 0x83:
                                 s_output[output_index].s_win[0].dt_win[3] = val_16bit;
-                                DTChangedEvent();
+                                if (DTChangedEvent != null) DTChangedEvent();
                                 break;
                             default:
                                 update_input(cmd, rxBytes);
@@ -1564,7 +1557,7 @@ namespace CommonLib
 
                                     }
                                 }
-                                DTChangedEvent();
+                                if (DTChangedEvent != null) DTChangedEvent();
                                 break;
 
 

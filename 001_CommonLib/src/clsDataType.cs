@@ -8,10 +8,10 @@ namespace CommonLib
     {
 #pragma warning disable 1591
         /// <summary>
-        /// This count is kept by hand and is not derived from UserCommands, whose highest member is
-        /// dtWCB_FLAGS_3D_EXTRACTION = 665.
+        /// This count is kept by hand and is not derived from UserCommands; it covers codes 128 up
+        /// to its highest member, dtWCB_FLAGS_3D_EXTRACTION = 665.
         /// </summary>
-        public static int all_dt_numbers = 515;        
+        public static int all_dt_numbers = 538;        
         /// <summary>
         /// Members without an initializer take the previous value plus one. Inserting or removing a
         /// line in an unanchored run therefore shifts every later code until the next explicit
