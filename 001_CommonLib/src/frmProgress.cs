@@ -82,10 +82,13 @@ namespace CommonLib
         /// </summary>
         private bool Queue_done()
         {
-            return scaler.progress >= total || (!scaler.busy && Pending() == 0);
+            return scaler.progress >= total || (!scaler.busy && Pending(scaler) == 0);
         }
 
-        private int Pending()
+        /// <summary>
+        /// Messages still queued on the unit, its windows, sources and audio sources.
+        /// </summary>
+        internal static int Pending(Scaler scaler)
         {
             int n = scaler.MsgRead.Count + scaler.MsgWrite.Count;
             foreach (clsOutput op in scaler.s_output)
