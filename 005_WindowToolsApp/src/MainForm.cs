@@ -38,6 +38,7 @@ namespace WindowToolsApp
         #endregion
 
         Boolean bFile = false;
+        Boolean bLoaded = false;
         private System.Windows.Forms.HelpProvider helpProvider1;
 
         private System.Windows.Forms.MenuStrip menuStrip1;
@@ -158,7 +159,11 @@ namespace WindowToolsApp
 
         private void loadToolStripMenuItem_Click(object sender, EventArgs e)
         {
+            bLoaded = false;
             onLoadfile();
+            // Nothing was loaded (the dialog was cancelled or the file refused): the prog_*
+            // settings are an earlier load's, and no form is reopened from them.
+            if (!bLoaded) return;
 
             // onLoadfile runs first so the clsGlobal.prog_* values are filled from the chosen
             // file, then a tool form is reopened for each section the file holds.
@@ -469,7 +474,7 @@ namespace WindowToolsApp
 
         private void btnRes_Click(object sender, EventArgs e)
         {
-            res_Form = new ResolutionEdit.frmResolutionEdit();
+            res_Form = new ResolutionEdit.frmResolutionEdit(bFile);
             res_Form.onLoad += new CommonLib.userEvent(res_Form_onLoad);
             res_Form.onSave += new CommonLib.userEvent(res_Form_onSave);
             res_Form.Disposed += new EventHandler(res_Form_Disposed);
@@ -666,7 +671,7 @@ namespace WindowToolsApp
 
         private void Start_Macro()
         {
-            macro_form = new Presets.frmPresets("Macro");
+            macro_form = new Presets.frmPresets("Macro", bFile);
             macro_form.onSave += new CommonLib.userEvent(presets_onSave);
             macro_form.onLoad += new CommonLib.userEvent(presets_onLoad);
             macro_form.Disposed += new EventHandler(macro_form_Disposed);
@@ -754,6 +759,7 @@ namespace WindowToolsApp
                 if (loadfile.load_from_file(savefilepath))
                 {
                     bFile = true;
+                    bLoaded = true;
                     clsGlobal.bFile = true;
                     CommonLib.frmScalerAssign frm_assign = new CommonLib.frmScalerAssign(bFile);
                     frm_assign.ShowDialog();
