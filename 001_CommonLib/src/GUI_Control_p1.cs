@@ -324,9 +324,8 @@ namespace CommonLib
                     for (int i = 0; i < clsGlobal.DMC_file.displayCount; i++)
                     {
                         Display d = new Display();
-                        // Displays, channels and scalers are appended to the lists already held by
-                        // DMC_file, so loading twice without clearing them leaves old entries in
-                        // front and the [i] index points at them.
+                        // Displays, channels and scalers are appended to the lists of the
+                        // DMC_file made afresh above, so the [i] index points at this file's.
                         clsGlobal.DMC_file.displays.Add(d);
                         reader.ReadStartElement("display" + i.ToString());
                         clsGlobal.DMC_file.displays[i].assigned = Convert.ToBoolean(reader.ReadElementString("assigned"));
