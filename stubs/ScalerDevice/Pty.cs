@@ -1,4 +1,5 @@
-// Part of the stand-in for a scaler device: the pseudo-terminal that serves the Serial path.
+// Part of the stand-in for a scaler device, written from what CommonLib/Scaler.cs sends and
+// expects: the pseudo-terminal that serves the Serial path.
 using System;
 using System.Runtime.InteropServices;
 using System.Threading;
