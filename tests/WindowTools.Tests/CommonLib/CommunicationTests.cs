@@ -70,10 +70,9 @@ namespace WindowTools.Tests.CommonLibTests
         [Fact]
         public void RepliesReachScalerAsByteValuesEvenWhenAHandlerThrows()
         {
-            scaler.onTest += delegate { throw new InvalidOperationException(); };
+            scaler.onTest += delegate { if (scaler.testOK) throw new InvalidOperationException(); };
             scaler.test();
             unit = listener.AcceptTcpClient();
-            scaler.cur_statue = 0;
             // Version and resolution count complete the test, whose handler throws on the reader.
             Send(Encoding.ASCII.GetBytes("F04004100D200016880\rF04004100D800000830\r"));
             WaitFor(() => scaler.testOK);
