@@ -1832,7 +1832,7 @@ namespace CommonLib
         /// </summary>
         private void get_product()
         {
-            string sql = "SELECT * FROM ProductType WHERE Index=" + pro_type_index.ToString();
+            string sql = "SELECT * FROM ProductType WHERE [Index]=" + pro_type_index.ToString();
             dat_fromDB(sql);
 
             if (!clsGlobal.bFile & s_output.Count == 0)
@@ -2147,7 +2147,7 @@ namespace CommonLib
         /// </summary>
         private void get_SourceDt()
         {
-            string sql = "SELECT ProductValidDT.ProductType, DataTypes.*,ProductValidDT.* FROM DataTypes INNER JOIN ProductValidDT " +
+            string sql = "SELECT ProductValidDT.ProductType, DataTypes.*, DataTypes.dt AS [DataTypes.dt],ProductValidDT.* FROM DataTypes INNER JOIN ProductValidDT " +
                 "ON DataTypes.dt = ProductValidDT.dt WHERE (((ProductValidDT.ProductType)=" + pro_type_index.ToString() + ") AND ((DataTypes.Adjust)=True))";
 
             clsDB db = new clsDB();

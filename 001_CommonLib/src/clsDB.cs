@@ -3,7 +3,7 @@ using System;
 namespace CommonLib
 {
     /// <summary>
-    /// Opens and queries the password-protected Jet database at clsGlobal.dbSource.
+    /// Opens and queries the SQLite database at clsGlobal.dbSource (built from db/WTSDB.sql).
     /// </summary>
     public class clsDB
     {
@@ -35,12 +35,12 @@ namespace CommonLib
 
             try
             {
-                System.Data.OleDb.OleDbConnection con = new System.Data.OleDb.OleDbConnection(conString);
+                Mono.Data.Sqlite.SqliteConnection con = new Mono.Data.Sqlite.SqliteConnection(conString);
                 con.Open();
 
                 // The adapter is built from the connection string rather than from con, so it
                 // opens and closes its own connection.
-                System.Data.OleDb.OleDbDataAdapter dsAdapter = new System.Data.OleDb.OleDbDataAdapter(strSQL, conString);
+                Mono.Data.Sqlite.SqliteDataAdapter dsAdapter = new Mono.Data.Sqlite.SqliteDataAdapter(strSQL, conString);
                 dsAdapter.Fill(ds);
                 con.Close();
             }
