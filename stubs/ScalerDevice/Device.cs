@@ -244,11 +244,11 @@ namespace ScalerDevice
 
         void Serve(TcpClient c)
         {
-            NetworkStream s = c.GetStream();
-            Link link = new Link(this, r => s.Write(r, 0, r.Length));
             byte[] buf = new byte[512];
             try
             {
+                NetworkStream s = c.GetStream();
+                Link link = new Link(this, r => s.Write(r, 0, r.Length));
                 int n;
                 while (!stopped && (n = s.Read(buf, 0, buf.Length)) > 0)
                     for (int i = 0; i < n; i++) link.Feed(buf[i]);

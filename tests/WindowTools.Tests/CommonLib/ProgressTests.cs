@@ -41,7 +41,7 @@ namespace WindowTools.Tests.CommonLibTests
             Assert.True(s.bIO_finished);
             Assert.True(s.bInput_setting_finshed);
             Assert.Equal(d.Inputs.Count, s.lst_Src.Count);
-            Assert.Contains(s.lst_Src, src => src.src == "DVI-I 1" && src.iChip == 96);
+            Assert.Contains(s.lst_Src, src => src.src == "DVI-U 1" && src.iChip == 96);
         }
 
         [Fact]

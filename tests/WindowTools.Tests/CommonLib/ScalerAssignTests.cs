@@ -43,17 +43,17 @@ namespace WindowTools.Tests.CommonLibTests
         [Fact]
         public void AWrongAddressOrASilentUnitIsNotKept()
         {
-            TcpListener silent = new TcpListener(IPAddress.Parse("127.0.0.3"), 10001);
+            TcpListener silent = new TcpListener(IPAddress.Parse(Units.Address(1)), 10001);
             silent.Start();
             using (frmScalerAssign form = new frmScalerAssign())
             {
                 form.Show();
-                foreach (string address in new[] { "127.0.0.2", "127.0.0.3" })
+                foreach (string address in new[] { Units.Address(0), Units.Address(1) })
                 {
                     string[] parts = address.Split('.');
                     for (int i = 0; i < 4; i++) Units.Control<TextBox>(form, "txtIP" + (i + 1)).Text = parts[i];
                     Units.Control<Button>(form, "btnAdd").PerformClick();
-                    string expected = address == "127.0.0.2" ? "Can't access 127.0.0.2" : "Not responding.";
+                    string expected = address == Units.Address(0) ? "Can't access " + address : "Not responding.";
                     Assert.True(Units.WaitFor(() => Result(form).StartsWith(expected), 4000), Result(form));
                 }
             }
@@ -97,6 +97,8 @@ namespace WindowTools.Tests.CommonLibTests
         {
             Scaler s = units.Connect();
             Device d = units.Devices[0];
+            // Two of the unit's presets keep the test short.
+            s.preset_numbers = 2;
             // Preset 2 of the unit holds source 96 on window A.
             d.SetValue(0, 'A', 130, 96);
             s.Store_preset(2);

@@ -18,12 +18,12 @@ namespace WindowTools.Tests.Support
 
         static Units()
         {
-            clsGlobal.dbSource = AppDomain.CurrentDomain.BaseDirectory + "WTSDB.mdb";
+            clsGlobal.dbSource = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
             new clsDB().setDB();
         }
 
         /// <summary>
-        /// Starts a stand-in on 127.0.0.(2 + n) and returns it; identity values (command -> value)
+        /// Starts a stand-in on the next loopback address and returns it; identity values (command -> value)
         /// override its defaults, e.g. { 196, 114 } for a product 114 unit.
         /// </summary>
         public Device Start(Dictionary<int, int> identity = null)
@@ -48,9 +48,12 @@ namespace WindowTools.Tests.Support
             return s;
         }
 
+        // Each test run takes its own block of loopback addresses, so runs side by side don't meet.
+        static readonly string net = "127." + (System.Diagnostics.Process.GetCurrentProcess().Id % 250 + 1) + ".0.";
+
         public static string Address(int n)
         {
-            return "127.0.0." + (2 + n);
+            return net + (2 + n);
         }
 
         /// <summary>
