@@ -599,6 +599,8 @@ namespace MultiView
         #region page1  --   assigned scalers
         private void init_load()
         {
+            pnl_Adjust.Controls.Clear();
+            Lst_unit.Clear();
             combBGInput.Visible = false;
 
             System.Windows.Forms.Label lbl = new System.Windows.Forms.Label();
