@@ -33,11 +33,14 @@ namespace ScalerDevice
     /// write one value and are answered with a 20-character frame that echoes request bytes 1-4.
     /// OEM frames ('S', length, operation ...) read a block (A2), write a block (22), erase the
     /// resolution table (24) or reset the unit (04, no answer). Each answer follows the request
-    /// after REPLY_DELAY_MS, as a unit on a serial line would.
+    /// after REPLY_DELAY_MS, as a unit on a serial line would; the first answer on a new link
+    /// after FIRST_REPLY_DELAY_MS, since the host, starting cold, takes longer to take its first
+    /// message off the queue after sending it.
     /// </summary>
     public class Device : IDisposable
     {
         const int REPLY_DELAY_MS = 5;
+        const int FIRST_REPLY_DELAY_MS = 100;
         const int BLOCK_LEN = 32;
         const int LBL_LEN = 24;
         const int EDID_MEMORIES = 8;
@@ -468,6 +471,7 @@ namespace ScalerDevice
             readonly Action<byte[]> send;
             readonly List<byte> frame = new List<byte>();
             int kind;
+            bool answered;
 
             public Link(Device device, Action<byte[]> send)
             {
@@ -505,7 +509,8 @@ namespace ScalerDevice
                         break;
                 }
                 if (reply == null) return;
-                Thread.Sleep(REPLY_DELAY_MS);
+                Thread.Sleep(answered ? REPLY_DELAY_MS : FIRST_REPLY_DELAY_MS);
+                answered = true;
                 try { send(reply); }
                 catch (Exception) { }
             }
