@@ -18,6 +18,13 @@ namespace WindowTools.Tests.Support
 
         static Units()
         {
+            // Scaler traces every frame to the console; the test host's captured console can
+            // stall a sender long enough for a reply to overtake it.
+            Console.SetOut(System.IO.TextWriter.Null);
+        }
+
+        public Units()
+        {
             clsGlobal.dbSource = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
             new clsDB().setDB();
         }
