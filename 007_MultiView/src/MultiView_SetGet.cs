@@ -402,11 +402,10 @@ namespace MultiView
                         string res = scaler.res_datas[cur_output_res_idx - 1].Name;
                         string[] dimension = res.Split('x');
                         // The name is split at 'x'. The text before it parses into output_res_W,
-                        // and the first four characters after it (cut at any 'i') parse into
-                        // output_res_H. A name shorter than that makes Substring throw.
+                        // and the digits after it (cut at any 'i') parse into output_res_H.
                         int.TryParse(dimension[0], out scaler.output_res_W);
                         dimension = dimension[1].Split('i');
-                        string fliker = dimension[0].Trim().Substring(0, 4).Trim();
+                        string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
                         int.TryParse(fliker, out scaler.output_res_H);
 
                     }
@@ -997,7 +996,7 @@ namespace MultiView
                 // result.
                 int.TryParse(dimension[0], out output_res_W);
                 dimension = dimension[1].Split('i');
-                string fliker = dimension[0].Trim().Substring(0, 4).Trim();
+                string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
                 int.TryParse(fliker, out output_res_H);
                 // Both dimensions must reach 720 and 576 for the HD flag to be set.
                 if (output_res_W >= 720 & output_res_H >= 576)
