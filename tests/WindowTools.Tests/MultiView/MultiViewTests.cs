@@ -158,6 +158,19 @@ namespace WindowTools.Tests.MultiView
         }
 
         [Fact]
+        public void AThreeDigitOutputHeightIsRead()
+        {
+            clsS_Window w = Get<System.Collections.Generic.List<Scaler>>("MultiView_assigned")[0].s_output[0].s_win[0];
+            int was = w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES];
+            w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = 4;
+            f.GetOutputResolution();
+            Assert.Equal(1280, Get<int>("output_res_W"));
+            Assert.Equal(720, Get<int>("output_res_H"));
+            w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = was;
+            f.GetOutputResolution();
+        }
+
+        [Fact]
         public void ArrowsReorderTheCascadeAndReadTheNewFirstUnit()
         {
             Get<TabControl>("ctlMultiViewer").SelectedTab = Get<TabPage>("tabAdjust");
