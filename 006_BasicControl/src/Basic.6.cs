@@ -979,35 +979,35 @@ namespace BasicControl
 
         /// <summary>
         /// Maps the checked direction radio button to its TRANS_MOVE_TYPE value. If none is
-        /// checked, it falls back to Left_2_Right.
+        /// checked, it falls back to LEFT_2_RIGHT.
         /// </summary>
         private int GetTransMoveType()
         {
             if (opt_L2R.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Left_2_Right;
+                return (int)TRANS_MOVE_TYPE.LEFT_2_RIGHT;
             }
             else if (opt_R2L.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Right_2_Left;
+                return (int)TRANS_MOVE_TYPE.RIGHT_2_LEFT;
             }
             else if (opt_Up2Down.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Up_2_Down;
+                return (int)TRANS_MOVE_TYPE.UP_2_DOWN;
             }
             else if (opt_Down2Up.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Down_2_Up;
+                return (int)TRANS_MOVE_TYPE.DOWN_2_UP;
             }
             else if (opt_Diag.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Diag;
+                return (int)TRANS_MOVE_TYPE.DIAGONAL;
             }
             else if (opt_Diamond.Checked)
             {
-                return (int)clsUpdateApp.TRANS_MOVE_TYPE.Diamond;
+                return (int)TRANS_MOVE_TYPE.DIAMOND;
             }
-            else return (int)clsUpdateApp.TRANS_MOVE_TYPE.Left_2_Right;
+            else return (int)TRANS_MOVE_TYPE.LEFT_2_RIGHT;
         }
 
         /// <summary>
@@ -1018,22 +1018,22 @@ namespace BasicControl
         {
             switch (move_type)
             {
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Left_2_Right:
+                case (int)TRANS_MOVE_TYPE.LEFT_2_RIGHT:
                     opt_L2R.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Right_2_Left:
+                case (int)TRANS_MOVE_TYPE.RIGHT_2_LEFT:
                     opt_R2L.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Up_2_Down:
+                case (int)TRANS_MOVE_TYPE.UP_2_DOWN:
                     opt_Up2Down.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Down_2_Up:
+                case (int)TRANS_MOVE_TYPE.DOWN_2_UP:
                     opt_Down2Up.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Diag:
+                case (int)TRANS_MOVE_TYPE.DIAGONAL:
                     opt_Diag.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_MOVE_TYPE.Diamond:
+                case (int)TRANS_MOVE_TYPE.DIAMOND:
                     opt_Diamond.Checked = true;
                     break;
             }
@@ -1043,16 +1043,16 @@ namespace BasicControl
         {
             switch (transType)
             {
-                case (int)clsUpdateApp.TRANS_TYPE.Cut:
+                case TRANS_TYPE_CUT:
                     rad_Cut.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Fade:
+                case TRANS_TYPE_FADE:
                     rad_Fade.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Wipe:
+                case TRANS_TYPE_WIPE:
                     rad_Wipe.Checked = true;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Push:
+                case TRANS_TYPE_PUSH:
                     rad_Push.Checked = true;
                     break;
             }
@@ -1068,25 +1068,25 @@ namespace BasicControl
         {
             switch (transType)
             {
-                case (int)clsUpdateApp.TRANS_TYPE.Cut:
+                case TRANS_TYPE_CUT:
                     rad_Cut.Checked = true;
                     grpWipeSize.Visible = false;
                     grpMoveType.Visible = false;
                     grpTranTime.Visible = false;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Fade:
+                case TRANS_TYPE_FADE:
                     rad_Fade.Checked = true;
                     grpTranTime.Visible = true;
                     grpWipeSize.Visible = false;
                     grpMoveType.Visible = false;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Wipe:
+                case TRANS_TYPE_WIPE:
                     rad_Wipe.Checked = true;
                     grpTranTime.Visible = true;
                     grpWipeSize.Visible = true;
                     grpMoveType.Visible = true;
                     break;
-                case (int)clsUpdateApp.TRANS_TYPE.Push:
+                case TRANS_TYPE_PUSH:
                     rad_Push.Checked = true;
                     grpTranTime.Visible = true;
                     grpWipeSize.Visible = false;
@@ -1114,21 +1114,21 @@ namespace BasicControl
         {
             if (rad_Cut.Checked)
             {
-                return (int)clsUpdateApp.TRANS_TYPE.Cut;
+                return TRANS_TYPE_CUT;
             }
             else if (rad_Fade.Checked)
             {
-                return (int)clsUpdateApp.TRANS_TYPE.Fade;
+                return TRANS_TYPE_FADE;
             }
             else if (rad_Wipe.Checked)
             {
-                return (int)clsUpdateApp.TRANS_TYPE.Wipe;
+                return TRANS_TYPE_WIPE;
             }
             else if (rad_Push.Checked)
             {
-                return (int)clsUpdateApp.TRANS_TYPE.Push;
+                return TRANS_TYPE_PUSH;
             }
-            else return (int)clsUpdateApp.TRANS_TYPE.Cut;
+            else return TRANS_TYPE_CUT;
         }
 
     }
