@@ -687,7 +687,7 @@ namespace BasicControl
         private void LoadBlendSettings()
         {
 
-            combBlendEdge.Controls.Clear();
+            combBlendEdge.Items.Clear();
             combBlendEdge.Items.AddRange(str_Blend);
 
         }

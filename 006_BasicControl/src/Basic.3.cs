@@ -288,6 +288,8 @@ namespace BasicControl
         /// </summary>
         private void Get_logo_Info()
         {
+            combLogoWin.Items.Clear();
+            combLogoNum.Items.Clear();
             int num_logo = cur_scaler.logo_numbers;
             for (int i = 0; i < num_logo; i++)
             {
@@ -751,6 +753,7 @@ namespace BasicControl
             LoadBlendSettings();
             this.Update_BlendSettings();
             // Further changes from the unit refresh the screen through DTChangedEvent.
+            cur_scaler.DTChangedEvent -= DTChangedEvent;
             cur_scaler.DTChangedEvent += new DTChangedDelegate(DTChangedEvent);
         }
 

@@ -745,9 +745,9 @@ namespace BasicControl
                         }
                         trkFadel_Logo.Value = Good_val(win_new.dt_win[143], 0, 100);
                         combLogoNum.Text = win_new.dt_win[195].ToString();
-                        // The layer is clamped to 0–maxLayer while still 0-based, then shown
+                        // The layer is clamped to 0–(maxLayer - 1) while still 0-based, then shown
                         // 1-based.
-                        int logo_layerVal = Good_val(win_new.dt_win[196], 0, maxLayer);
+                        int logo_layerVal = Good_val(win_new.dt_win[196], 0, maxLayer - 1);
                         this.Layer_logo.Value = logo_layerVal + 1;
                     }
                 }

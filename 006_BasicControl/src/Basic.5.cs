@@ -778,8 +778,8 @@ namespace BasicControl
 
 			char[] charArray = mystring.ToCharArray(0, mystring.Length);
 			// The length is clamped to at least 1, so an empty label still enters the first loop
-			// at index 0. ToCharArray on an empty string gives no element 0, which makes that
-			// index fail. Text longer than LBL_CHR_ADJ_MAX is cut off at that length.
+			// at index 0 and sends a space there. Text longer than LBL_CHR_ADJ_MAX is cut off at
+			// that length.
 			int len1 = Good_val(mystring.Length, 1, LBL_CHR_ADJ_MAX);
 
 			if (len1 > 0)
@@ -793,7 +793,7 @@ namespace BasicControl
 					cmd = Constants.LBLCHRDT;
 					// Convert.ToByte throws OverflowException for any character above code 255, so
 					// the label must be 8-bit text.
-					this.cur_source.addtoWrite(cmd, (int)Convert.ToByte(charArray[i]));
+					this.cur_source.addtoWrite(cmd, (int)Convert.ToByte(i < charArray.Length ? charArray[i] : ' '));
 					if (i == 0) this.cur_source.sendNextMsg();
 				}
 				for (int i = len1; i < LBL_CHR_ADJ_MAX; i++)

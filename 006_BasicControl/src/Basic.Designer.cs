@@ -59,7 +59,7 @@ namespace BasicControl
 		/////////////////////TALLY
         private void Load_Tally()
         {
-            combTallyInput1.Controls.Clear();
+            foreach (ComboBox comb in new[] { combTallyInput1, combTallyInput2, combTallyInput3, combTallyInput4, combTallyInput5, combTallyInput6, combTallyInput7, combTallyInput8 }) comb.Items.Clear();
             string preset1;
             for (int f = 0; f < cur_scaler.preset_numbers; f++)
             {

@@ -45,7 +45,7 @@ namespace BasicControl
         private const string strNoneEBUnit = "Blend Size H";
         private const string strEBUnit_V = "Blend Size V (Top)";
         private const string strNoneEBUnit_V = "Blend Size V";
-        private const string strEBUnit_G = "Gamma V (Left)";
+        private const string strEBUnit_G = "Gamma H (Left)";
         private const string strNoneEBUnit_G = "Gamma H";
         private const string strEBUnit_G_V = "Gamma V (Top)";
         private const string strNoneEBUnit_G_V = "Gamma V";
