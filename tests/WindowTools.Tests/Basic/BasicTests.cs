@@ -23,9 +23,6 @@ namespace WindowTools.Tests.Basic
 
         protected BasicUnit(Dictionary<int, int> identity, Action<Device> before = null)
         {
-            // Another test may have pointed the suite at a missing database.
-            clsGlobal.dbSource = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
-            new clsDB().setDB();
             Units.Start(identity);
             D = Units.Devices[0];
             if (before != null) before(D);
