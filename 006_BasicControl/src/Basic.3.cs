@@ -753,7 +753,6 @@ namespace BasicControl
             LoadBlendSettings();
             this.Update_BlendSettings();
             // Further changes from the unit refresh the screen through DTChangedEvent.
-            cur_scaler.DTChangedEvent -= DTChangedEvent;
             cur_scaler.DTChangedEvent += new DTChangedDelegate(DTChangedEvent);
         }
 

@@ -1024,6 +1024,7 @@ namespace BasicControl
             {
                 if(combScaler_list.SelectedItem.ToString() == CommonLib.clsGlobal.Tested_S_List[i].scaler_display)
                 {
+                    cur_scaler.DTChangedEvent -= DTChangedEvent;
                     cur_scaler = CommonLib.clsGlobal.Tested_S_List[i];
                     Title_update(cur_scaler.scaler_display);
                     // Sets the unit's state to 8 before the screen is rebuilt in newScaler.
