@@ -73,16 +73,9 @@ namespace CommonLib
                         I_O.iSource = clsGlobal.Tested_S_List[i].lst_Src[h].iAddr;
                         I_O.iChip = clsGlobal.Tested_S_List[i].lst_Src[h].iChip;
                         I_O.iConn = clsGlobal.Tested_S_List[i].lst_Src[h].iConn;
-                        // SIS scalers use their own connector name table, so the same iConn can
-                        // map to a different name.
-                        if (clsGlobal.Tested_S_List[i].bSIS)
-                        {
-                            I_O.IOName = clsGlobal.CONN_text_6000[I_O.iConn];
-                        }
-                        else
-                        {
-                            I_O.IOName = clsGlobal.CONN_text[I_O.iConn];
-                        }
+                        // SIS and 8000 scalers use their own connector name tables, so the same
+                        // iConn can map to a different name.
+                        I_O.IOName = clsGlobal.Get_CONN_text(clsGlobal.Tested_S_List[i].bSIS, clsGlobal.Tested_S_List[i].b8000, I_O.iConn);
                         I_O.Label = clsGlobal.Tested_S_List[i].lst_Src[h].strDisplay_Label;
                         all_in_file.s_detail[i].SourceList.Add(I_O);
                     }
@@ -279,6 +272,7 @@ namespace CommonLib
             // The reader is created outside the try, so a missing file throws to the caller
             // instead of returning false.
             XmlReader reader = XmlReader.Create(fileName, settings);
+            clsGlobal.DMC_file = new EdgeBlender_DMC_file();
             //Load settings
             reader.Read();
             try
@@ -330,9 +324,8 @@ namespace CommonLib
                     for (int i = 0; i < clsGlobal.DMC_file.displayCount; i++)
                     {
                         Display d = new Display();
-                        // Displays, channels and scalers are appended to the lists already held by
-                        // DMC_file, so loading twice without clearing them leaves old entries in
-                        // front and the [i] index points at them.
+                        // Displays, channels and scalers are appended to the lists of the
+                        // DMC_file made afresh above, so the [i] index points at this file's.
                         clsGlobal.DMC_file.displays.Add(d);
                         reader.ReadStartElement("display" + i.ToString());
                         clsGlobal.DMC_file.displays[i].assigned = Convert.ToBoolean(reader.ReadElementString("assigned"));
