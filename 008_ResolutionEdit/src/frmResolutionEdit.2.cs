@@ -78,21 +78,20 @@ namespace ResolutionEdit
 				double K_VAL = 10;
 
 				// The aspect ratio is matched by its rounded text form, so the match depends on
-				// how the current culture formats doubles. A ratio such as 1.78 (1280/720) does
-				// not match "1.77" and falls to the default K_VAL of 10.
+				// how the current culture formats doubles.
 				switch (ratiostr)
 						{
 						case "1.33":
 							K_VAL = 4;
 							break;
-						case "1.77":
+						case "1.78":
 							K_VAL = 5;
 							break;
 						case "1.6":
 							K_VAL = 6;
 							break;
 						case "1.25":
-						case "1.66":
+						case "1.67":
 							K_VAL = 7;
 							break;
 						default:							
@@ -283,8 +282,8 @@ namespace ResolutionEdit
 					, System.Math.Round(horz_aspect_ratio_calc + HFPorch + HSync)
 					, System.Math.Round(Total_Pixels)
 					, System.Math.Round(Noninterlaced_v_rate)
-					, System.Math.Round(Noninterlaced_v_rate + VSync)
-					, System.Math.Round(Noninterlaced_v_rate + VSync + K_VAL)
+					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND)
+					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND + K_VAL)
 					, System.Math.Round(VTotal)
 					, b_interlaced
 					, string_vhsync);
@@ -507,8 +506,8 @@ namespace ResolutionEdit
 					System.Math.Round(HPixels + HBPorch1 + HSync),
 					System.Math.Round(TotalPixels),
 					System.Math.Round(VLines),
-					System.Math.Round(VLines + VBPorch),
-					System.Math.Round(VLines + VBPorch + 3),
+					System.Math.Round(VLines + MIN_PORCH),
+					System.Math.Round(VLines + MIN_PORCH + 3),
 					System.Math.Round(TotalVLines),
 					interlaced,
 					string_vhsync);
@@ -758,12 +757,12 @@ namespace ResolutionEdit
 					
 					if (chk_Interlaced.Checked)
 					{
-						interlace = txt_hactiveu.Text + " x " + txt_vactivel.Text + "i"
+						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + "i"
 								+ " " + txt_vrefresh.Text + "Hz";
 					}
 					else
 					{
-						interlace = txt_hactiveu.Text + " x " + txt_vactivel.Text + " " 
+						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + " " 
 							+ txt_vrefresh.Text + "Hz";
 					}
 
@@ -1025,11 +1024,11 @@ namespace ResolutionEdit
 					txt_vtotall.Text = System.Math.Round(d_res.d_vtotall).ToString();
 					if (d_res.d_hscanrate != 0)
 					{
-						d_res.d_vtotall = d_res.d_vtotall * (1 / d_res.d_hscanrate);
+						d_res.d_vtotalm = d_res.d_vtotall * (1 / d_res.d_hscanrate);
 					}
-					if (d_res.d_vtotall != 0)
+					if (d_res.d_vtotalm != 0)
 					{
-						d_res.d_vrefresh = 1000 / d_res.d_vtotall;
+						d_res.d_vrefresh = 1000 / d_res.d_vtotalm;
 					}
 				}
 				else if ((d_res.d_vactivel == 0) & (d_res.d_vfrontl > 0) & (d_res.d_vsyncl > 0) & (d_res.d_vbackl > 0) & (d_res.d_vtotall > 0))
@@ -1064,7 +1063,7 @@ namespace ResolutionEdit
 					d_res.d_vtotalm = d_res.d_vactivem + d_res.d_vfrontm + d_res.d_vsyncm + d_res.d_vbackm;
 					if (d_res.d_hscanrate != 0)
 					{
-						d_res.d_vtotall = d_res.d_vtotall / (1 / d_res.d_hscanrate);
+						d_res.d_vtotall = d_res.d_vtotalm / (1 / d_res.d_hscanrate);
 					}
 					if (d_res.d_vtotalm != 0)
 					{

@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Windows.Forms;
 using CommonLib;
 
@@ -582,14 +583,14 @@ namespace ResolutionEdit
         private void resView_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
             // The Delete key removes the selected rows from the stored timings by their grid
-            // index, then redraws the grid.
+            // index, highest first so the lower indices stay valid, then redraws the grid.
             if (e.KeyCode.Equals(Keys.Delete))
             {
                 if (resView.SelectedRows.Count > 0)
                 {
-                    for (int i = 0; i < resView.SelectedRows.Count; i++)
+                    foreach (int n in resView.SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index).OrderByDescending(i => i).ToList())
                     {
-                        cur_scaler.res_datas.RemoveAt(resView.SelectedRows[i].Index);
+                        cur_scaler.res_datas.RemoveAt(n);
                     }
                     update_screen();
                 }

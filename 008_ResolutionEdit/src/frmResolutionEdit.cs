@@ -819,11 +819,11 @@ namespace ResolutionEdit
 
         private void btnCalc_Click(object sender, EventArgs e)
         {
-            // Calculated timings are always flagged "R", with "I" appended when chk_Interlaced is
-            // checked. The calculation itself reads chkInterlaced, which is a separate checkbox.
+            // Calculated timings are always flagged "R", with "I" appended when chkInterlaced is
+            // checked, the box the calculation reads.
             this.s_res.s_flags = "R";
             this.chk_flags_rgb.Checked = true;
-            if (this.chk_Interlaced.Checked)
+            if (this.chkInterlaced.Checked)
             {
                 this.s_res.s_flags = this.s_res.s_flags + "I";
             }
