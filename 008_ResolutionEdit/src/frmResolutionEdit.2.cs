@@ -179,7 +179,7 @@ namespace ResolutionEdit
 					+ 2 * full_v_margin + 3 + H_Back_Porch); 
 
 				VBPorch = (double)
-					System.Math.Round(MIN_VSYNC_PLUS_BP 
+					System.Math.Floor(MIN_VSYNC_PLUS_BP 
 					/ Vert_Front_Porch) + 1;
 
 				// Keeps VBPorch at least K_VAL + 5, so VSync = VBPorch - K_VAL below is always at
@@ -200,28 +200,28 @@ namespace ResolutionEdit
 				double X_C_PRIME = C_PRIME - M_VAL * Vert_Front_Porch / 1000;
 
 				// Clamps the derived percentage to a floor of 20. Blanking is then at least 20/80
-				// of the active width, rounded to a multiple of 16.
+				// of the active width, rounded down to a multiple of 16.
 				if (X_C_PRIME < 20)
 				{
-					r_cell = System.Math.Round(TotalActivePixels * 20 
-						/ (100 - 20) / 16, 0) * 16;
+					r_cell = System.Math.Floor(TotalActivePixels * 20 
+						/ (100 - 20) / 16) * 16;
 				}
 				else
 				{
 
-					r_cell = System.Math.Round(TotalActivePixels * X_C_PRIME 
-						/ (100 - X_C_PRIME) / 16, 0) * 16;
+					r_cell = System.Math.Floor(TotalActivePixels * X_C_PRIME 
+						/ (100 - X_C_PRIME) / 16) * 16;
 				}
 
 				double Total_Pixels = TotalActivePixels + r_cell; 
 
-				double ori_clkFreq = (CLOCK_STEP * (Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
+				double ori_clkFreq = (CLOCK_STEP * System.Math.Floor(Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
 
-				// Rounds (8 * Total_Pixels / 800) to a whole number and multiplies by 8, giving
-				// roughly 8 % of the total, snapped to a multiple of 8. For example, 1056 total
-				// pixels gives round(10.56) = 11, times 8 = 88.
-				HSync = System.Math.Round(8 * Total_Pixels 
-					/ 800, 0) * 8;
+				// Rounds (8 * Total_Pixels / 800) down to a whole number and multiplies by 8, giving
+				// 8 % of the total, snapped down to a multiple of 8. For example, 1056 total
+				// pixels gives floor(10.56) = 10, times 8 = 80.
+				HSync = System.Math.Floor(8 * Total_Pixels 
+					/ 800) * 8;
 
 				//line pixel settings...
 				
@@ -438,9 +438,8 @@ namespace ResolutionEdit
 				
 				double TotalPixels = ATotalPixels + XCell_Gran_RND;
 				double PixelFreq = TotalPixels / ActualFR;
-				// HSync is 8 % of the total pixels, rounded to a whole pixel. It is not snapped to
-				// a multiple of 8 as in CVT.
-				double HSync = System.Math.Round(0.08 * TotalPixels);
+				// HSync is 8 % of the total pixels, rounded to a multiple of 8.
+				double HSync = System.Math.Round(0.08 * TotalPixels / 8) * 8;
 				double HBPorch1 = XCell_Gran_RND / 2 - HSync;
 				double VerticalLines = 1 + HBPorch;
 
