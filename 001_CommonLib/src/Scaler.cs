@@ -3642,11 +3642,13 @@ namespace CommonLib
         string get_flag(byte flg)
         {
             string s = "";
-            if ((flg & 0x80) != 0) s = "R";
-            if ((flg & 0x40) != 0) s += "Y";
-            if ((flg & 0x10) != 0) s += "C";
+            if ((flg & 0x01) != 0) s = "R";
+            if ((flg & 0x02) != 0) s += "Y";
+            if ((flg & 0x04) != 0) s += "C";
             if ((flg & 0x08) != 0) s += "I";
-            if ((flg & 0x04) != 0) s += "U";
+            if ((flg & 0x10) != 0) s += "U";
+            if ((flg & 0x20) != 0) s += "T";
+            if ((flg & 0x40) != 0) s += "L";
 
             return s;
         }
