@@ -1,0 +1,146 @@
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using CommonLib;
+using ResolutionEdit;
+using WindowTools.Tests.Support;
+using Xunit;
+
+namespace WindowTools.Tests.ResolutionEdit
+{
+    public class ResolutionEditTests
+    {
+        static void Call(object o, string name, params object[] args) =>
+            o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(o, args);
+
+        static void Type(frmResolutionEdit f, string box, string text)
+        {
+            Units.Control<TextBox>(f, box).Text = text;
+            Units.Invoke(f, box + "_KeyUp", new KeyEventArgs(Keys.Enter));
+        }
+
+        /// <summary>
+        /// Answers the next message box with the given button.
+        /// </summary>
+        static void Answer(DialogResult answer)
+        {
+            var t = new Timer { Interval = 50 };
+            t.Tick += delegate
+            {
+                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(m => m.Modal && m.GetType().Name.Contains("MessageBox"));
+                if (box == null) return;
+                t.Dispose();
+                box.DialogResult = answer;
+            };
+            t.Start();
+        }
+
+        [Fact]
+        public void Reads_the_units_table_adds_an_interlaced_CVT_mode_writes_it_and_reads_it_back()
+        {
+            using (var units = new Units())
+            {
+                Scaler s = units.Connect();
+                var d = units.Devices[0];
+                ResolutionData added;
+                using (var f = new frmResolutionEdit())
+                {
+                    f.Show();
+                    Assert.Equal(d.Resolutions.Select(r => r.Name), s.res_datas.Select(r => r.Name.Trim()));
+                    Units.WaitFor(() => Units.Control<DataGridView>(f, "resView").Rows[0].Displayed);
+                    Units.Control<TextBox>(f, "txtH").Text = "1920";
+                    Units.Control<TextBox>(f, "txtV").Text = "1080";
+                    Units.Control<TextBox>(f, "txtF").Text = "60";
+                    Units.Control<CheckBox>(f, "chkInterlaced").Checked = true;
+                    Answer(DialogResult.Yes);
+                    Units.Invoke(f, "btnCalc_Click");
+                    added = s.res_datas.Last();
+                    Assert.Equal(d.Resolutions.Count + 1, s.res_datas.Count);
+                    Assert.Equal("RI", added.Flags);
+                    Units.Invoke(f, "btnWrite_Click");
+                }
+                Assert.Equal(added.Name.Trim(), d.Resolutions.Last().Name);
+
+                s.res_datas.Clear();
+                using (var f = new frmResolutionEdit())
+                {
+                    f.Show();
+                    var back = s.res_datas.Last();
+                    Assert.Equal(d.Resolutions.Count, s.res_datas.Count);
+                    Assert.Equal(new object[] { added.Name, added.Flags, added.HWidth, added.VHeight, added.HFreq, added.HTotal, added.VTotal, added.HSync, added.VSync, added.HPos, added.VPos, added.Sync },
+                        new object[] { back.Name, back.Flags, back.HWidth, back.VHeight, back.HFreq, back.HTotal, back.VTotal, back.HSync, back.VSync, back.HPos, back.VPos, back.Sync });
+                }
+            }
+        }
+
+        // Standard CVT 1.1 and GTF timings: clock, h sync start/end/total, v sync start/end/total.
+        [Theory]
+        [InlineData("CVT", 1024, 768, 63.50, 1072, 1176, 1328, 771, 775, 798)]
+        [InlineData("CVT", 1920, 1080, 173.00, 2048, 2248, 2576, 1083, 1088, 1120)]
+        [InlineData("GTF", 1024, 768, 64.11, 1080, 1184, 1344, 769, 772, 795)]
+        [InlineData("GTF", 1920, 1080, 172.80, 2040, 2248, 2576, 1081, 1084, 1118)]
+        public void Generators_give_the_standard_timings(string mode, int h, int v, double clk, int hs, int he, int ht, int vs, int ve, int vt)
+        {
+            using (var f = new frmResolutionEdit())
+            {
+                if (mode == "CVT")
+                    Call(f, "CVT", (double)h, (double)v, 60.0, false, false, true);
+                else
+                    Call(f, "GTF", h, v, 60, false, false, false, false);
+                var l = Units.Control<res_linux_type>(f, "l_res");
+                Assert.Equal(new double[] { clk, h, hs, he, ht, v, vs, ve, vt },
+                    new[] { l.l_pixelclock, l.l_scnwidth, l.l_hsyncstart, l.l_hsyncend, l.l_htotal, l.l_scnheight, l.l_vsyncstart, l.l_vsynend, l.l_vtotal });
+            }
+        }
+
+        [Fact]
+        public void Detailed_entry_converts_pixels_and_lines_to_times_and_adds_the_mode()
+        {
+            using (var f = new frmResolutionEdit())
+            {
+                // Lines typed before any line rate is known are only stored.
+                Type(f, "txt_vsyncl", "2");
+                Type(f, "txt_vbackl", "33");
+                Type(f, "txtPixelclock", "25.175");
+                Type(f, "txt_hactivep", "640");
+                Assert.Equal("25.422", Units.Control<TextBox>(f, "txt_hactiveu").Text);
+                Type(f, "txt_hfrontu", "0.636");
+                Assert.Equal("16", Units.Control<TextBox>(f, "txt_hfrontp").Text);
+                Type(f, "txt_hfrontp", "16");
+                Type(f, "txt_hsyncp", "96");
+                Type(f, "txt_hbackp", "48");
+                Type(f, "txt_htotalp", "800");
+                Assert.Equal("31.469", Units.Control<TextBox>(f, "txt_hscanrate").Text);
+                Type(f, "txt_vactivel", "480");
+                Assert.Equal("15.253", Units.Control<TextBox>(f, "txt_vactivem").Text);
+                Type(f, "txt_vfrontm", "0.318");
+                Assert.Equal("10", Units.Control<TextBox>(f, "txt_vfrontl").Text);
+                Type(f, "txt_vfrontl", "10");
+
+                Units.Invoke(f, "btnNew_Click");
+                var r = f.cur_scaler.res_datas.Single();
+                Assert.StartsWith("640 x 480 59.94", r.Name);
+                Assert.Equal(new double[] { 640, 480, 800, 525, 96, 2, 48, 33, 31469 }, new double[] { r.HWidth, r.VHeight, r.HTotal, r.VTotal, r.HSync, r.VSync, r.HPos, r.VPos, r.HFreq });
+            }
+        }
+
+        [Fact]
+        public void Deleting_several_rows_removes_the_selected_ones()
+        {
+            using (var f = new frmResolutionEdit())
+            {
+                f.Show();
+                foreach (var n in new[] { "A", "B", "C", "D" })
+                    f.cur_scaler.res_datas.Add(new ResolutionData { Name = n });
+                Call(f, "update_screen");
+                var grid = Units.Control<DataGridView>(f, "resView");
+                grid.ClearSelection();
+                grid.Rows[1].Selected = true;
+                grid.Rows[3].Selected = true;
+                grid.Rows[2].Selected = true;
+                Units.Invoke(f, "resView_KeyUp", new KeyEventArgs(Keys.Delete));
+                Assert.Equal(new[] { "A" }, f.cur_scaler.res_datas.Select(r => r.Name));
+            }
+        }
+    }
+}
