@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 using CommonLib;
 
@@ -48,8 +49,8 @@ namespace Presets
         private CheckBox[] chk_scaler = new CheckBox[20];
         /// <summary>
         /// The first index is a scaler's position in Preset_assigned, not in Tested_S_List, and the
-        /// second is the button index. The array is sized once, when the form is created, from the
-        /// tested-scaler count by 50 buttons, and it is never reset when the buttons are rebuilt.
+        /// second is the button index. The array is sized when the form is created, from the
+        /// tested-scaler count by 50 buttons, and again by init_load when there are more buttons.
         /// </summary>
         private bool[,] run_which = new bool[clsGlobal.Tested_S_List.Count, 50];
         private int store_which = 0;
@@ -99,12 +100,13 @@ namespace Presets
         /// <summary>
         /// Returns the largest preset_numbers among the assigned scalers, but never less than 10.
         /// For example, scalers with 8 and 16 presets give 16; scalers with only 6 give 10; no
-        /// assigned scalers gives 10.
+        /// assigned scalers gives 10. The macro form always has MAX_MACRO_NUM.
         /// </summary>
         private int Get_Max_PresetNum()
         {
             int maxNum = 10;
             int num = 0;
+            if (strFormName == MACRO_FORM) return MAX_MACRO_NUM;
             if (Preset_assigned.Count > 0)
             {
                 for (int i = 0; i < Preset_assigned.Count; i++)
@@ -122,12 +124,17 @@ namespace Presets
         private void init_load(bool from_file)
         {
             // Outside demo mode the button count is replaced by the largest preset count among the
-            // assigned scalers. This overrides the 50 or 7 set in set_form, and it applies to the
-            // macro form as well.
+            // assigned scalers. This overrides the 50 set in set_form; the macro form keeps its 7.
             if (!clsGlobal.bDemo)
             {
                 P_M_button_num = Get_Max_PresetNum();
             }
+            if (run_which.GetLength(1) < P_M_button_num)
+            {
+                run_which = new bool[clsGlobal.Tested_S_List.Count, P_M_button_num];
+            }
+            // A restore takes names and run lists from this form's own section of the file.
+            bool restore = from_file && (strFormName == PRESET_FORM ? clsGlobal.prog_preset != null : clsGlobal.prog_macro != null);
 
             for (int i = 0; i < P_M_button_num; i++)
             {
@@ -143,7 +150,7 @@ namespace Presets
                 btnPresets[i].FlatAppearance.MouseOverBackColor = Color.Gray;
                 btnPresets[i].TabIndex = i;
                 btnPresets[i].Tag = i;
-                if (from_file && clsGlobal.prog_preset != null)
+                if (restore)
                 {
                     if (strFormName == PRESET_FORM)
                         btnPresets[i].Text = clsGlobal.prog_preset.presets[i].presetName.ToString();
@@ -171,7 +178,7 @@ namespace Presets
                     btnPresets_Store[i].FlatAppearance.MouseOverBackColor = Color.Gray;
                     btnPresets_Store[i].TabIndex = i;
                     btnPresets_Store[i].Tag = i;
-                    if (from_file && clsGlobal.prog_preset != null)
+                    if (restore)
                     {
                         btnPresets_Store[i].Text = clsGlobal.prog_preset.presets[i].presetName.ToString();
                     }
@@ -210,7 +217,7 @@ namespace Presets
                 preset_btn_Name[i].TabIndex = i;
                 preset_btn_Name[i].Tag = i;
                 panel_edit[i].Controls.Add(preset_btn_Name[i]);
-                if (from_file && clsGlobal.prog_preset != null)
+                if (restore)
                 {
                     if (strFormName == PRESET_FORM)
                         preset_btn_Name[i].Text = clsGlobal.prog_preset.presets[i].presetName.ToString();
@@ -234,17 +241,17 @@ namespace Presets
                 panel_edit[i].Controls.Add(chklist_scaler[i]);
                 flow_pnlEdit.Controls.Add(panel_edit[i]);
                 // When restoring, an item is checked only if that scaler's index appears in the
-                // preset's run_scaler_info. The file branch reads prog_preset.presets[i] even on
-                // the macro form.
-                if (from_file && clsGlobal.prog_preset != null)
+                // preset's run_scaler_info, or the macro's scaler_info on the macro form.
+                if (restore)
                 {
+                    List<int> run = strFormName == PRESET_FORM ? clsGlobal.prog_preset.presets[i].run_scaler_info.Select(x => x.scaler_index).ToList() : clsGlobal.prog_macro.macros[i].scaler_info.Select(x => x.scaler_index).ToList();
                     for (int s = 0; s < Preset_assigned.Count; s++)
                     {
                         chklist_scaler[i].Items.Add(Preset_assigned[s].scalerName, false);
                         run_which[s, i] = false;
-                        for (int r = 0; r < clsGlobal.prog_preset.presets[i].run_scaler_info.Count; r++)
+                        for (int r = 0; r < run.Count; r++)
                         {
-                            if (Preset_assigned[s].index == clsGlobal.prog_preset.presets[i].run_scaler_info[r].scaler_index)
+                            if (Preset_assigned[s].index == run[r])
                             {
                                 chklist_scaler[i].SetItemCheckState(s, CheckState.Checked);
                                 run_which[s, i] = true;
@@ -317,7 +324,7 @@ namespace Presets
                 {
                     // Preset scalers are matched by converting the saved index into a display name
                     // and comparing it with the checkbox text. Macro scalers are compared by their
-                    // saved name instead.
+                    // saved name with the unit's name instead.
                     for (int i = 0; i < clsGlobal.prog_preset.assigned_to_preset_scalers; i++)
                     {
                         for (int j = 0; j < chk_scaler.Length; j++)
@@ -337,7 +344,7 @@ namespace Presets
                     {
                         for (int j = 0; j < chk_scaler.Length; j++)
                         {
-                            if (clsGlobal.prog_macro.macro_scalers[i].scaler_name == chk_scaler[j].Text)
+                            if (clsGlobal.prog_macro.macro_scalers[i].scaler_name == clsGlobal.Tested_S_List[j].scalerName)
                                 chk_scaler[j].Checked = true;
                         }
                     }
@@ -723,6 +730,7 @@ namespace Presets
                     }
                 }
             }
+            preset_assigned_number = Preset_assigned.Count;
             Title_update();
             if (combScaler_list.Items.Count > 0)
             {
@@ -844,6 +852,8 @@ namespace Presets
 
         private void combScaler_list_SelectedIndexChanged(object sender, EventArgs e)
         {
+            // Mono raises this with no selection when the selected unit is un-assigned.
+            if (combScaler_list.SelectedItem == null) return;
             for (int i = 0; i < Preset_assigned.Count; i++)
             {
                 // The selected scaler is found by display text, so two assigned scalers with the
