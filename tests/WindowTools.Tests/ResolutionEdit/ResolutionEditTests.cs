@@ -10,7 +10,7 @@ namespace WindowTools.Tests.ResolutionEdit
 {
     public class ResolutionEditTests
     {
-        static void Call(object o, string name, params object[] args) =>
+        internal static void Call(object o, string name, params object[] args) =>
             o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(o, args);
 
         static void Type(frmResolutionEdit f, string box, string text)
@@ -20,17 +20,20 @@ namespace WindowTools.Tests.ResolutionEdit
         }
 
         /// <summary>
-        /// Answers the next message box with the given button.
+        /// Answers the next message boxes, one answer each, in order.
         /// </summary>
-        static void Answer(DialogResult answer)
+        internal static void Answer(params DialogResult[] answers)
         {
+            var left = new System.Collections.Generic.Queue<DialogResult>(answers);
+            Form last = null;
             var t = new Timer { Interval = 50 };
             t.Tick += delegate
             {
-                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(m => m.Modal && m.GetType().Name.Contains("MessageBox"));
+                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(m => m != last && m.Modal && m.GetType().Name.Contains("MessageBox"));
                 if (box == null) return;
-                t.Dispose();
-                box.DialogResult = answer;
+                last = box;
+                box.DialogResult = left.Dequeue();
+                if (left.Count == 0) t.Dispose();
             };
             t.Start();
         }
