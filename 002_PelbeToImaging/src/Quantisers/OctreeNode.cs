@@ -96,9 +96,7 @@ namespace PelbeTo.Imaging.Quantisers
 
                 if (child == null)
                 {
-                    // The child is created with the parent's level, so its depth label is one less
-                    // than its real depth in the tree.
-                    child = new OctreeNode(level, octree);
+                    child = new OctreeNode(level + 1, octree);
                     this.Children[index] = child;
                 }
 
