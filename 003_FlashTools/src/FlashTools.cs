@@ -22,6 +22,7 @@ namespace FlashTools
         private int cur_Mem_num = 0;
         private bool bBinary = true;
         private bool bWriting = false;
+        private bool bGamma = false;
 
         private BinaryWriter BWriter;
         private StreamWriter TWriter;
@@ -178,6 +179,7 @@ namespace FlashTools
             // bWriting must be set before RW_Init, because Get_Current_Scaler uses it to choose
             // which combo box names the unit.
             bWriting = false;
+            bGamma = false;
             EDID_Progress.Visible = true;
             RW_Init();
             if (saveFileDialog1.ShowDialog() == DialogResult.OK)
@@ -192,7 +194,7 @@ namespace FlashTools
                     if (fn.Contains(".bin"))
                     {
                         bBinary = true;
-                        BWriter = new BinaryWriter(File.Open(fn, FileMode.OpenOrCreate));
+                        BWriter = new BinaryWriter(File.Open(fn, FileMode.Create));
                     }
                     else
                     {
@@ -252,7 +254,10 @@ namespace FlashTools
                     // equals the current progress. The chain stops once block 7 has arrived.
                     if (progress < 8)
                     {
-                        cur_scaler.ReadEDID(cur_Mem_num, progress);
+                        if (bGamma)
+                            cur_scaler.ReadGamma(progress);
+                        else
+                            cur_scaler.ReadEDID(cur_Mem_num, progress);
                     }
                 }
                 else
@@ -371,6 +376,7 @@ namespace FlashTools
         {
             bool flag = false;
             bWriting = true;
+            bGamma = false;
             EDID_Progress.Visible = true;
             RW_Init();
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
@@ -506,9 +512,9 @@ namespace FlashTools
         }
 
         /// <summary>
-        /// The unit is matched by its display text against the read or write combo box, depending
-        /// on bWriting. If no name matches, the previous cur_scaler is kept. It becomes null only
-        /// when nothing is assigned.
+        /// The unit is matched by its display text against the read or write combo box of the EDID
+        /// or gamma tab, depending on bWriting and bGamma. If no name matches, the previous
+        /// cur_scaler is kept. It becomes null only when nothing is assigned.
         /// </summary>
         private void Get_Current_Scaler()
         {
@@ -518,14 +524,14 @@ namespace FlashTools
                 {
                     if (bWriting)
                     {
-                        if (s.scaler_display == comb_Write_Scaler.Text)
+                        if (s.scaler_display == (bGamma ? comb_Write_S_Gamma : comb_Write_Scaler).Text)
                         {
                             cur_scaler = s;
                         }
                     }
                     else
                     {
-                        if (s.scaler_display == comb_Read_Scaler.Text)
+                        if (s.scaler_display == (bGamma ? comb_Read_S_Gamma : comb_Read_Scaler).Text)
                         {
                             cur_scaler = s;
                         }
@@ -586,7 +592,9 @@ namespace FlashTools
         private void btnRead_Gamma_Click(object sender, EventArgs e)
         {
             bWriting = false;
+            bGamma = true;
             EDID_Progress.Visible = true;
+            RW_Init();
             
             if (saveFileDialog1.ShowDialog() == DialogResult.OK)
             {
@@ -600,7 +608,7 @@ namespace FlashTools
                     if (fn.Contains(".raw"))
                     {
                         bBinary = true;
-                        BWriter = new BinaryWriter(File.Open(fn, FileMode.OpenOrCreate));
+                        BWriter = new BinaryWriter(File.Open(fn, FileMode.Create));
                     }
                     else
                     {
