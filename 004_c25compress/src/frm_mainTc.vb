@@ -155,10 +155,9 @@ Public Class frm_mainTc
                     combScaler_list.Items.Add(Tested_S_List(i_idx).scaler_display)
                 End If
             End If
-            ' Selecting a name later maps its list position straight to a Tested_S_List index.
+            ' Selecting a name makes the listed unit of that name cur_scaler.
             If combScaler_list.Items.Count > 0 Then
                 combScaler_list.SelectedItem = combScaler_list.Items(0)
-                cur_scaler = Tested_S_List(0)
                 Me.Text = "Still Image Store: " & cur_scaler.scaler_display
                 cur_scaler.cur_statue = UART_STATE.TESTCARD
             Else
@@ -166,8 +165,7 @@ Public Class frm_mainTc
             End If
         Next
         If bDemo = True Then
-            ' Demo names have no Tested_S_List entry. Selecting one leaves cur_scaler unchanged
-            ' because of the index test in combScaler_list_SelectedIndexChanged.
+            ' Demo names have no Tested_S_List entry. Selecting one leaves cur_scaler unchanged.
             combScaler_list.Items.Add("Scaler 1")
             combScaler_list.Items.Add("Scaler 2")
         Else
@@ -1129,17 +1127,15 @@ endfound:
         If (total / 270336) * 100 > 100 Then
             lbl_tc_status.Text = "Image too large – reducing image size"
             hptr = Nothing
-            scaledWidth = (BackGround.Width) * 0.9
+            ' The width stays a multiple of 4, as OpenImage leaves it, so pairs never span two rows.
+            scaledWidth = Int(BackGround.Width * 0.9 / 4) * 4
             shrinkby = BackGround.Height / BackGround.Width
-            If shrinkby > 1 Then
-                shrinkby = BackGround.Width / BackGround.Height
-            End If
             newHeight = scaledWidth * shrinkby
-            myImage = BackGround.GetThumbnailImage(newHeight, scaledWidth, Nothing, hptr)
+            myImage = BackGround.GetThumbnailImage(scaledWidth, newHeight, Nothing, hptr)
             BackGround = myImage
 
-            txtscaleheight_value.Text = BackGround.Width
-            txtscalewidth_value.Text = BackGround.Height
+            txtscaleheight_value.Text = BackGround.Height
+            txtscalewidth_value.Text = BackGround.Width
             txtTCscaledPerc_value.Text = Format((BackGround.Width / master.Width) * 100, "###") & "%"
 
             ' False makes testcard_program run another pass on the reduced BackGround when autofit
@@ -1873,9 +1869,6 @@ abort_scale:
             hptr = Nothing
             scaledWidth = master.Width * (numlogoscale.Value / 100)
             shrinkby = master.Height / master.Width
-            If shrinkby > 1 Then
-                shrinkby = master.Width / master.Height
-            End If
             scaledHeight = scaledWidth * shrinkby
             myImage = master.GetThumbnailImage(scaledWidth, scaledHeight, Nothing, hptr)
             BackGround = myImage
@@ -1991,10 +1984,11 @@ abort_scale:
     End Sub
 
     Private Sub combScaler_list_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles combScaler_list.SelectedIndexChanged
-        ' The index test keeps demo entries, which have no list entry, from indexing past
-        ' Tested_S_List.
-        If combScaler_list.SelectedIndex < Tested_S_List.Count Then
-            cur_scaler = Tested_S_List(combScaler_list.SelectedIndex)
+        ' The combo lists only units with slots, so the unit is found by its name. Demo entries
+        ' name no unit and leave cur_scaler unchanged.
+        Dim named As Scaler = Tested_S_List.Find(Function(s) s.scaler_display = combScaler_list.SelectedItem)
+        If named IsNot Nothing Then
+            cur_scaler = named
             Me.Text = "Still Image Store: " & cur_scaler.scaler_display
             cur_scaler.cur_statue = UART_STATE.TESTCARD
         End If
