@@ -210,7 +210,7 @@ Public Class ColorConverter
             Next
 
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels, 0, pData, iOffset)
-            pData = pData.ToInt32 + iOffset
+            pData = pData.ToInt64 + iOffset
 
             iFilterWidth -= 1
 
@@ -391,7 +391,7 @@ Public Class ColorConverter
             Next
 
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels3, 0, pData, iOffset)
-            pData = pData.ToInt32 + iOffset
+            pData = pData.ToInt64 + iOffset
 
             iFilterWidth -= 1
 
