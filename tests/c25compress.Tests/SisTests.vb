@@ -1,0 +1,96 @@
+''' <summary>
+''' Tests of the still image store form (frm_mainTc), created as the hub creates it.
+''' </summary>
+Public Class SisTests
+    Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function Member(form As Object, name As String) As Object
+        Dim field As FieldInfo = GetType(c25compress.frm_mainTc).GetField(name, Hidden)
+        If field IsNot Nothing Then Return field.GetValue(form)
+        Return GetType(c25compress.frm_mainTc).GetProperty(name, Hidden).GetValue(form)
+    End Function
+
+    Private Shared Function CallPrivate(form As Object, name As String, ParamArray args() As Object) As Object
+        Return GetType(c25compress.frm_mainTc).GetMethod(name, Hidden).Invoke(form, args)
+    End Function
+
+    Private Shared Sub SetField(form As Object, name As String, value As Object)
+        GetType(c25compress.frm_mainTc).GetField(name, Hidden).SetValue(form, value)
+    End Sub
+
+    Private Shared Sub SetImage(form As Object, image As Bitmap)
+        SetField(form, "BackGround", image)
+        SetField(form, "master", image)
+    End Sub
+
+    Private Shared Function Field(entry As Object, name As String) As Integer
+        Return CInt(entry.GetType().GetField(name).GetValue(entry))
+    End Function
+
+    ' 16 by 4: the left half red, the right half blue.
+    Private Shared Function RedAndBlue() As Bitmap
+        Dim image As New Bitmap(16, 4)
+        For y As Integer = 0 To 3
+            For x As Integer = 0 To 15
+                image.SetPixel(x, y, If(x < 8, Color.Red, Color.Blue))
+            Next
+        Next
+        Return image
+    End Function
+
+    ' Noise has no repeated pairs, so a 480 by 320 test card needs 307200 bytes, over the budget.
+    Private Shared Function Noise(width As Integer, height As Integer) As Bitmap
+        Dim random As New Random(1)
+        Dim image As New Bitmap(width, height)
+        For y As Integer = 0 To height - 1
+            For x As Integer = 0 To width - 1
+                image.SetPixel(x, y, Color.FromArgb(random.Next(256), random.Next(256), random.Next(256)))
+            Next
+        Next
+        Return image
+    End Function
+
+    <Fact>
+    Public Sub AutofitShrinksATestCardUntilItFitsAndKeepsItsAspect()
+        Using form As New c25compress.frm_mainTc()
+            SetImage(form, Noise(480, 320))
+
+            Dim passes As Integer = 1
+            While Not CBool(CallPrivate(form, "testcard_convert_422"))
+                passes += 1
+            End While
+
+            Dim fitted As Image = CType(Member(form, "BackGround"), Image)
+            Assert.Equal(2, passes)
+            Assert.Equal(0, fitted.Width Mod 4)
+            Assert.Equal(432, fitted.Width)
+            Assert.Equal(288, fitted.Height)
+            Assert.Equal("288", CType(Member(form, "txtscaleheight_value"), Label).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeyedLogoCompressesToAPaletteOfRunsPerField()
+        Using form As New c25compress.frm_mainTc()
+            SetImage(form, RedAndBlue())
+            SetField(form, "KeyColor", Color.Blue)
+            CType(Member(form, "chkkeyer"), CheckBox).Checked = True
+            CType(Member(form, "chkenhance"), CheckBox).Checked = True
+            form.ProcessLogo(Nothing, EventArgs.Empty)
+
+            Dim args() As Object = {Nothing, Nothing}
+            Assert.True(CBool(CallPrivate(form, "Compress444", args)))
+
+            ' Each field is two rows of 8 red then 8 blue, the blue keyed out.
+            Dim palette As Array = CType(args(0), Array)
+            Assert.Equal(New Integer() {0, 1, 0, 1, 0, 1, 0, 1}, CType(args(1), Integer()))
+            Assert.Equal(4, form.oe_point)
+            Assert.Equal(3, palette.Length)
+            Assert.Equal(8, Field(palette.GetValue(0), "yuvlength"))
+            Assert.Equal(255, Field(palette.GetValue(0), "A"))
+            Assert.Equal(80, Field(palette.GetValue(0), "y"))
+            Assert.Equal(8, Field(palette.GetValue(1), "yuvlength"))
+            Assert.Equal(0, Field(palette.GetValue(1), "A"))
+        End Using
+    End Sub
+End Class
