@@ -4,10 +4,10 @@
 Public Class SisTests
     Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    Private Shared Function Member(form As Object, name As String) As Object
-        Dim field As FieldInfo = GetType(c25compress.frm_mainTc).GetField(name, Hidden)
+    Friend Shared Function Member(form As Object, name As String) As Object
+        Dim field As FieldInfo = form.GetType().GetField(name, Hidden)
         If field IsNot Nothing Then Return field.GetValue(form)
-        Return GetType(c25compress.frm_mainTc).GetProperty(name, Hidden).GetValue(form)
+        Return form.GetType().GetProperty(name, Hidden).GetValue(form)
     End Function
 
     Private Shared Function CallPrivate(form As Object, name As String, ParamArray args() As Object) As Object
@@ -28,7 +28,7 @@ Public Class SisTests
     End Function
 
     ' 16 by 4: the left half red, the right half blue.
-    Private Shared Function RedAndBlue() As Bitmap
+    Friend Shared Function RedAndBlue() As Bitmap
         Dim image As New Bitmap(16, 4)
         For y As Integer = 0 To 3
             For x As Integer = 0 To 15
@@ -39,7 +39,7 @@ Public Class SisTests
     End Function
 
     ' Noise has no repeated pairs, so a 480 by 320 test card needs 307200 bytes, over the budget.
-    Private Shared Function Noise(width As Integer, height As Integer) As Bitmap
+    Friend Shared Function Noise(width As Integer, height As Integer) As Bitmap
         Dim random As New Random(1)
         Dim image As New Bitmap(width, height)
         For y As Integer = 0 To height - 1
