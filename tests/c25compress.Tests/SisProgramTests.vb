@@ -1,25 +1,26 @@
 ''' <summary>
 ''' Programming through units added in Configure Scalers, as the C# tests' Support adds them, and
-''' connected to stand-ins on loopback addresses of their own. The first unit has no test card or
-''' logo slots, so the form lists only the second.
+''' connected to stand-ins on loopback addresses of their own (this run's block, hosts the C# tests
+''' leave free). The first unit has no test card or logo slots, so the form lists only the second.
 ''' </summary>
 Public Class SisProgramTests
     Implements IDisposable
-    Private ReadOnly slotless As New ScalerDevice.Device("127.0.0.200")
-    Private ReadOnly device As New ScalerDevice.Device("127.0.0.201")
+    Private Shared ReadOnly Net As String = "127." & (Process.GetCurrentProcess().Id Mod 250 + 1) & ".0."
+    Private ReadOnly slotless As New ScalerDevice.Device(Net & "200")
+    Private ReadOnly device As New ScalerDevice.Device(Net & "201")
     Private ReadOnly form As c25compress.frm_mainTc
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "sis" & Guid.NewGuid().ToString("N"))
 
     Shared Sub New()
-        CommonLib.clsGlobal.dbSource = AppDomain.CurrentDomain.BaseDirectory & "WTSDB.mdb"
+        CommonLib.clsGlobal.dbSource = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb")
         Call New CommonLib.clsDB().setDB()
     End Sub
 
     Public Sub New()
         slotless.Identity(217) = 0
         slotless.Identity(335) = 0
-        Add(slotless, "127.0.0.200")
-        Add(device, "127.0.0.201")
+        Add(slotless, Net & "200")
+        Add(device, Net & "201")
         Directory.CreateDirectory(folder)
         form = New c25compress.frm_mainTc()
         form.Show()
