@@ -12,11 +12,13 @@ Public Class SisProgramTests
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "sis" & Guid.NewGuid().ToString("N"))
 
     Shared Sub New()
-        CommonLib.clsGlobal.dbSource = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb")
-        Call New CommonLib.clsDB().setDB()
+        ' Scaler traces every frame to the console, which the test host captures slowly.
+        Console.SetOut(TextWriter.Null)
     End Sub
 
     Public Sub New()
+        CommonLib.clsGlobal.dbSource = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb")
+        Call New CommonLib.clsDB().setDB()
         slotless.Identity(217) = 0
         slotless.Identity(335) = 0
         Add(slotless, Net & "200")
