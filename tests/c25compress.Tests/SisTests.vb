@@ -70,6 +70,16 @@ Public Class SisTests
     End Sub
 
     <Fact>
+    Public Sub LogoShrinkKeepsAPortraitAspect()
+        Using form As New c25compress.frm_mainTc()
+            SetImage(form, New Bitmap(40, 80))
+            CType(Member(form, "numlogoscale"), NumericUpDown).Value = 50
+
+            Assert.Equal(New Size(20, 40), CType(Member(form, "BackGround"), Image).Size)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub KeyedLogoCompressesToAPaletteOfRunsPerField()
         Using form As New c25compress.frm_mainTc()
             SetImage(form, RedAndBlue())
