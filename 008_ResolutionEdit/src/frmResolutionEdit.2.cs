@@ -56,6 +56,11 @@ namespace ResolutionEdit
 
 		
 
+		// Mono 6.8's JIT aborts compiling CVT and GTF where Math.Round or Math.Floor is emitted
+		// inline at these three places; the calls there go through methods of their own.
+		static double Round(double d) { return System.Math.Round(d); }
+		static double Floor(double d) { return System.Math.Floor(d); }
+
 		private void CVT(double d_hpixels, double d_vlines, double d_refresh, bool b_interlaced, bool b_margins, bool b_crtmode)
 			{
 				const double MARGIN_PERCENT = 1.8;
@@ -215,7 +220,7 @@ namespace ResolutionEdit
 
 				double Total_Pixels = TotalActivePixels + r_cell; 
 
-				double ori_clkFreq = (CLOCK_STEP * System.Math.Floor(Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
+				double ori_clkFreq = (CLOCK_STEP * Floor(Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
 
 				// Rounds (8 * Total_Pixels / 800) down to a whole number and multiplies by 8, giving
 				// 8 % of the total, snapped down to a multiple of 8. For example, 1056 total
@@ -284,7 +289,7 @@ namespace ResolutionEdit
 					, System.Math.Round(Noninterlaced_v_rate)
 					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND)
 					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND + K_VAL)
-					, System.Math.Round(VTotal)
+					, Round(VTotal)
 					, b_interlaced
 					, string_vhsync);
 
@@ -507,7 +512,7 @@ namespace ResolutionEdit
 					System.Math.Round(VLines),
 					System.Math.Round(VLines + MIN_PORCH),
 					System.Math.Round(VLines + MIN_PORCH + 3),
-					System.Math.Round(TotalVLines),
+					Round(TotalVLines),
 					interlaced,
 					string_vhsync);
 					

@@ -1,6 +1,5 @@
 using System.Linq;
 using System.Reflection;
-using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using CommonLib;
 using ResolutionEdit;
@@ -11,29 +10,6 @@ namespace WindowTools.Tests.ResolutionEdit
 {
     public class ResolutionEditTests
     {
-        [DllImport("__Internal")]
-        static extern uint mono_parse_default_optimizations(string p);
-
-        [DllImport("__Internal")]
-        static extern void mono_set_defaults(int verbose, uint opts);
-
-        /// <summary>
-        /// Mono 6.8's JIT aborts compiling CVT and GTF with its intrinsics on. The suite starts
-        /// with them off (MONO_ENV_OPTIONS=-O=-intrins), which the test host cannot take, so CVT
-        /// and GTF are compiled here once with them off, and the host's own setting comes back.
-        /// </summary>
-        static ResolutionEditTests()
-        {
-            if (System.Type.GetType("Mono.Runtime") == null) return;
-            mono_set_defaults(0, mono_parse_default_optimizations("-intrins"));
-            using (var f = new frmResolutionEdit())
-            {
-                Call(f, "CVT", 640.0, 480.0, 60.0, false, false, true);
-                Call(f, "GTF", 640, 480, 60, false, false, false, false);
-            }
-            mono_set_defaults(0, mono_parse_default_optimizations("intrins"));
-        }
-
         internal static void Call(object o, string name, params object[] args) =>
             o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(o, args);
 
