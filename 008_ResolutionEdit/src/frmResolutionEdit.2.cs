@@ -56,6 +56,11 @@ namespace ResolutionEdit
 
 		
 
+		// Mono 6.8's JIT aborts compiling CVT and GTF where Math.Round or Math.Floor is emitted
+		// inline at these three places; the calls there go through methods of their own.
+		static double Round(double d) { return System.Math.Round(d); }
+		static double Floor(double d) { return System.Math.Floor(d); }
+
 		private void CVT(double d_hpixels, double d_vlines, double d_refresh, bool b_interlaced, bool b_margins, bool b_crtmode)
 			{
 				const double MARGIN_PERCENT = 1.8;
@@ -78,21 +83,20 @@ namespace ResolutionEdit
 				double K_VAL = 10;
 
 				// The aspect ratio is matched by its rounded text form, so the match depends on
-				// how the current culture formats doubles. A ratio such as 1.78 (1280/720) does
-				// not match "1.77" and falls to the default K_VAL of 10.
+				// how the current culture formats doubles.
 				switch (ratiostr)
 						{
 						case "1.33":
 							K_VAL = 4;
 							break;
-						case "1.77":
+						case "1.78":
 							K_VAL = 5;
 							break;
 						case "1.6":
 							K_VAL = 6;
 							break;
 						case "1.25":
-						case "1.66":
+						case "1.67":
 							K_VAL = 7;
 							break;
 						default:							
@@ -180,7 +184,7 @@ namespace ResolutionEdit
 					+ 2 * full_v_margin + 3 + H_Back_Porch); 
 
 				VBPorch = (double)
-					System.Math.Round(MIN_VSYNC_PLUS_BP 
+					System.Math.Floor(MIN_VSYNC_PLUS_BP 
 					/ Vert_Front_Porch) + 1;
 
 				// Keeps VBPorch at least K_VAL + 5, so VSync = VBPorch - K_VAL below is always at
@@ -201,28 +205,28 @@ namespace ResolutionEdit
 				double X_C_PRIME = C_PRIME - M_VAL * Vert_Front_Porch / 1000;
 
 				// Clamps the derived percentage to a floor of 20. Blanking is then at least 20/80
-				// of the active width, rounded to a multiple of 16.
+				// of the active width, rounded down to a multiple of 16.
 				if (X_C_PRIME < 20)
 				{
-					r_cell = System.Math.Round(TotalActivePixels * 20 
-						/ (100 - 20) / 16, 0) * 16;
+					r_cell = System.Math.Floor(TotalActivePixels * 20 
+						/ (100 - 20) / 16) * 16;
 				}
 				else
 				{
 
-					r_cell = System.Math.Round(TotalActivePixels * X_C_PRIME 
-						/ (100 - X_C_PRIME) / 16, 0) * 16;
+					r_cell = System.Math.Floor(TotalActivePixels * X_C_PRIME 
+						/ (100 - X_C_PRIME) / 16) * 16;
 				}
 
 				double Total_Pixels = TotalActivePixels + r_cell; 
 
-				double ori_clkFreq = (CLOCK_STEP * (Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
+				double ori_clkFreq = (CLOCK_STEP * Floor(Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
 
-				// Rounds (8 * Total_Pixels / 800) to a whole number and multiplies by 8, giving
-				// roughly 8 % of the total, snapped to a multiple of 8. For example, 1056 total
-				// pixels gives round(10.56) = 11, times 8 = 88.
-				HSync = System.Math.Round(8 * Total_Pixels 
-					/ 800, 0) * 8;
+				// Rounds (8 * Total_Pixels / 800) down to a whole number and multiplies by 8, giving
+				// 8 % of the total, snapped down to a multiple of 8. For example, 1056 total
+				// pixels gives floor(10.56) = 10, times 8 = 80.
+				HSync = System.Math.Floor(8 * Total_Pixels 
+					/ 800) * 8;
 
 				//line pixel settings...
 				
@@ -283,9 +287,9 @@ namespace ResolutionEdit
 					, System.Math.Round(horz_aspect_ratio_calc + HFPorch + HSync)
 					, System.Math.Round(Total_Pixels)
 					, System.Math.Round(Noninterlaced_v_rate)
-					, System.Math.Round(Noninterlaced_v_rate + VSync)
-					, System.Math.Round(Noninterlaced_v_rate + VSync + K_VAL)
-					, System.Math.Round(VTotal)
+					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND)
+					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND + K_VAL)
+					, Round(VTotal)
 					, b_interlaced
 					, string_vhsync);
 
@@ -439,9 +443,8 @@ namespace ResolutionEdit
 				
 				double TotalPixels = ATotalPixels + XCell_Gran_RND;
 				double PixelFreq = TotalPixels / ActualFR;
-				// HSync is 8 % of the total pixels, rounded to a whole pixel. It is not snapped to
-				// a multiple of 8 as in CVT.
-				double HSync = System.Math.Round(0.08 * TotalPixels);
+				// HSync is 8 % of the total pixels, rounded to a multiple of 8.
+				double HSync = System.Math.Round(0.08 * TotalPixels / 8) * 8;
 				double HBPorch1 = XCell_Gran_RND / 2 - HSync;
 				double VerticalLines = 1 + HBPorch;
 
@@ -507,9 +510,9 @@ namespace ResolutionEdit
 					System.Math.Round(HPixels + HBPorch1 + HSync),
 					System.Math.Round(TotalPixels),
 					System.Math.Round(VLines),
-					System.Math.Round(VLines + VBPorch),
-					System.Math.Round(VLines + VBPorch + 3),
-					System.Math.Round(TotalVLines),
+					System.Math.Round(VLines + MIN_PORCH),
+					System.Math.Round(VLines + MIN_PORCH + 3),
+					Round(TotalVLines),
 					interlaced,
 					string_vhsync);
 					
@@ -758,12 +761,12 @@ namespace ResolutionEdit
 					
 					if (chk_Interlaced.Checked)
 					{
-						interlace = txt_hactiveu.Text + " x " + txt_vactivel.Text + "i"
+						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + "i"
 								+ " " + txt_vrefresh.Text + "Hz";
 					}
 					else
 					{
-						interlace = txt_hactiveu.Text + " x " + txt_vactivel.Text + " " 
+						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + " " 
 							+ txt_vrefresh.Text + "Hz";
 					}
 
@@ -1025,11 +1028,11 @@ namespace ResolutionEdit
 					txt_vtotall.Text = System.Math.Round(d_res.d_vtotall).ToString();
 					if (d_res.d_hscanrate != 0)
 					{
-						d_res.d_vtotall = d_res.d_vtotall * (1 / d_res.d_hscanrate);
+						d_res.d_vtotalm = d_res.d_vtotall * (1 / d_res.d_hscanrate);
 					}
-					if (d_res.d_vtotall != 0)
+					if (d_res.d_vtotalm != 0)
 					{
-						d_res.d_vrefresh = 1000 / d_res.d_vtotall;
+						d_res.d_vrefresh = 1000 / d_res.d_vtotalm;
 					}
 				}
 				else if ((d_res.d_vactivel == 0) & (d_res.d_vfrontl > 0) & (d_res.d_vsyncl > 0) & (d_res.d_vbackl > 0) & (d_res.d_vtotall > 0))
@@ -1064,7 +1067,7 @@ namespace ResolutionEdit
 					d_res.d_vtotalm = d_res.d_vactivem + d_res.d_vfrontm + d_res.d_vsyncm + d_res.d_vbackm;
 					if (d_res.d_hscanrate != 0)
 					{
-						d_res.d_vtotall = d_res.d_vtotall / (1 / d_res.d_hscanrate);
+						d_res.d_vtotall = d_res.d_vtotalm / (1 / d_res.d_hscanrate);
 					}
 					if (d_res.d_vtotalm != 0)
 					{
