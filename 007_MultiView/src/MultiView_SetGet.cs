@@ -991,8 +991,7 @@ namespace MultiView
             {
                 string res = MultiView_assigned[0].res_datas[cur_output_res_idx - 1].Name;
                 string[] dimension = res.Split('x');
-                // Same name parsing as Get_Scaler_res, but the parts go into output_res_W and
-                // output_res_H in width-then-height order. Every assigned unit is then given the
+                // Same name parsing as Get_Scaler_res. Every assigned unit is then given the
                 // result.
                 int.TryParse(dimension[0], out output_res_W);
                 dimension = dimension[1].Split('i');
