@@ -197,18 +197,23 @@ namespace SourceSelector
 
         /// <summary>
         /// Queues the source write on window A of the first output of each scaler the source runs
-        /// on. State 2 lets the window queue go out and keeps the echoed source in dt_win.
+        /// on; state 2 lets the window queue go out and keeps the echoed source in dt_win. A unit
+        /// loaded from a file without window data has no window objects and gets the write
+        /// directly.
         /// </summary>
         private void frmSourceSelect_Click(object sender, EventArgs e)
         {
             clsAll_in_file.source_prog.source_set set = sources[(int)((Button)sender).Tag];
             foreach (Scaler s in Source_assigned)
             {
-                if (set.run_scaler_info.Exists(x => x.scaler_index == s.index) && s.s_output.Count > 0 && s.s_output[0].s_win.Count > 0)
+                if (!set.run_scaler_info.Exists(x => x.scaler_index == s.index)) continue;
+                if (s.s_output.Count > 0 && s.s_output[0].s_win.Count > 0)
                 {
                     s.cur_statue = 2;
                     s.s_output[0].s_win[0].source = set.source_index;
                 }
+                else
+                    s.sendWriteMessage((int)dtCommand.win1_connsrc, 0, 'A', 0, set.source_index);
             }
         }
 
