@@ -416,6 +416,26 @@ namespace CommonLib
                 clsGlobal.prog_EdgeBlender.VideoWall = clsGlobal.DMC_file.wall;
                 clsGlobal.prog_EdgeBlender.X = clsGlobal.DMC_file.x;
                 clsGlobal.prog_EdgeBlender.Y = clsGlobal.DMC_file.y;
+                clsGlobal.prog_EdgeBlender.Channel_Numbers = clsGlobal.DMC_file.channelCount;
+                clsGlobal.prog_EdgeBlender.inputX = clsGlobal.DMC_file.inputX;
+                clsGlobal.prog_EdgeBlender.inputY = clsGlobal.DMC_file.inputY;
+                clsGlobal.prog_EdgeBlender.outputX = clsGlobal.DMC_file.outputX;
+                clsGlobal.prog_EdgeBlender.outputY = clsGlobal.DMC_file.outputY;
+                clsGlobal.prog_EdgeBlender.bezelX = clsGlobal.DMC_file.bezelX;
+                clsGlobal.prog_EdgeBlender.bezelY = clsGlobal.DMC_file.bezelY;
+                clsGlobal.prog_EdgeBlender.blendX = clsGlobal.DMC_file.blendX;
+                clsGlobal.prog_EdgeBlender.blendY = clsGlobal.DMC_file.blendY;
+                clsGlobal.prog_EdgeBlender.scaleX = clsGlobal.DMC_file.scaleX;
+                clsGlobal.prog_EdgeBlender.scaleY = clsGlobal.DMC_file.scaleY;
+                clsGlobal.prog_EdgeBlender.marginX = clsGlobal.DMC_file.marginX;
+                clsGlobal.prog_EdgeBlender.marginY = clsGlobal.DMC_file.marginY;
+                clsGlobal.prog_EdgeBlender.sizeX = clsGlobal.DMC_file.sizeX;
+                clsGlobal.prog_EdgeBlender.sizeY = clsGlobal.DMC_file.sizeY;
+                clsGlobal.prog_EdgeBlender.outputType = clsGlobal.DMC_file.outputType;
+                clsGlobal.prog_EdgeBlender.cropTop = clsGlobal.DMC_file.cropTop;
+                clsGlobal.prog_EdgeBlender.cropLeft = clsGlobal.DMC_file.cropLeft;
+                clsGlobal.prog_EdgeBlender.cropWidth = clsGlobal.DMC_file.cropWidth;
+                clsGlobal.prog_EdgeBlender.cropHeight = clsGlobal.DMC_file.cropHeight;
                 
                 for (int i = 0; i < clsGlobal.DMC_file.displayCount; i++)
                 {
