@@ -564,7 +564,7 @@ namespace EdgeBlender
             // columnHeader2
             // 
             this.columnHeader2.Text = "Channel";
-            this.columnHeader2.Width = 55;
+            this.columnHeader2.Width = 60;
             // 
             // columnHeader3
             // 
@@ -579,7 +579,7 @@ namespace EdgeBlender
             // columnHeader5
             // 
             this.columnHeader5.Text = "Output start";
-            this.columnHeader5.Width = 70;
+            this.columnHeader5.Width = 80;
             // 
             // columnHeader6
             // 

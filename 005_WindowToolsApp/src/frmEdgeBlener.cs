@@ -189,9 +189,13 @@ namespace EdgeBlender
                 EB_assigned.Add(s);
                 // Scalers from a .dmc file get no outputs when tested, as a file is loaded.
                 if (s.s_output.Count == 0) s.CreateOutputLst();
-                foreach (clsOutput op in s.s_output)
+                int outputs = s.s_output.Count;
+                // A .dmc file's scalers give one channel each, two for a dual one.
+                if (clsGlobal.bEMC_file_load && i < clsGlobal.DMC_file.scalers.Count)
+                    outputs = Math.Min(outputs, clsGlobal.DMC_file.scalers[i].dual ? 2 : 1);
+                for (int op = 0; op < outputs; op++)
                 {
-                    if (op.s_win.Count > 0) channel_win.Add(op.s_win[0]);
+                    if (s.s_output[op].s_win.Count > 0) channel_win.Add(s.s_output[op].s_win[0]);
                 }
             }
             combSource.Items.Clear();
