@@ -167,6 +167,8 @@ namespace WindowTools.Tests.EdgeBlender
             units.Start();
             Assert.True(new clsFile().load_from_file(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "wall2x1.dmc")));
             clsGlobal.bFile = true;
+            // The file's units are pointed at this test's stand-ins.
+            for (int i = 0; i < 2; i++) clsGlobal.Tested_S_List[i].ipAddress = Units.Address(i).Split('.');
             using (frmScalerAssign assign = new frmScalerAssign(true))
             {
                 assign.Show();
