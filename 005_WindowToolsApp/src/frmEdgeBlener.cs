@@ -432,6 +432,7 @@ namespace EdgeBlender
             Left = prog.location_X;
             Height = prog.size_H;
             Width = prog.size_W;
+            EdgeBlender_setting.Mediawallsource = prog.Mediawallsource;
             bLoading = true;
             for (int i = 0; i < prog.AssignedScalers.Count; i++)
             {
