@@ -1,0 +1,154 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Windows.Forms;
+using CommonLib;
+using WindowToolsApp;
+using WindowTools.Tests.Support;
+using Xunit;
+
+namespace WindowTools.Tests.Hub
+{
+    /// <summary>
+    /// The suite's main window: which tools its units allow, and Save as / Load of suite files.
+    /// </summary>
+    public class MainFormTests : IDisposable
+    {
+        private Units units = new Units();
+        private MainForm main;
+        private string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".xml");
+
+        public MainFormTests()
+        {
+            // Beside the test assembly the hub finds no database of its own: it says so and goes on.
+            using (Dialogs dialogs = new Dialogs(DialogResult.OK))
+                main = new MainForm();
+            new clsDB().setDB();
+            main.Show();
+        }
+
+        public void Dispose()
+        {
+            foreach (Form f in new System.Collections.ArrayList(Application.OpenForms)) if (f != main) f.Dispose();
+            main.Dispose();
+            units.Dispose();
+            File.Delete(path);
+        }
+
+        private Button Tool(string name)
+        {
+            return Units.Control<Button>(main, name);
+        }
+
+        private string Enabled()
+        {
+            string on = "";
+            foreach (string b in new[] { "btnPreset", "btnMacro", "btnSource", "btnRes", "Basic", "btnMultiview", "btnEdge", "btnVedioWall", "SIS", "btnProtcol", "btn3D", "btn8000" })
+                if (Tool(b).Enabled) on += b + " ";
+            return on.Trim();
+        }
+
+        private void Set_prog(bool ready)
+        {
+            typeof(MainForm).GetMethod("set_prog", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(main, new object[] { ready });
+        }
+
+        /// <summary>
+        /// Closes Configure Scalers once every unit it tests has answered.
+        /// </summary>
+        private static Func<Form, bool> CloseWhenTested()
+        {
+            return f => f is frmScalerAssign && clsGlobal.Tested_S_List.TrueForAll(s => s.testOK && !s.busy && s.MsgRead.Count == 0) && Close(f);
+        }
+
+        private static bool Close(Form f)
+        {
+            f.Close();
+            return true;
+        }
+
+        [Fact]
+        public void ToolsFollowWhatTheUnitsAllow()
+        {
+            string all = "btnPreset btnMacro btnSource btnRes Basic btnMultiview btnEdge btnVedioWall SIS btnProtcol btn3D btn8000";
+            Assert.Equal("", Enabled());
+
+            units.Connect();
+            Set_prog(true);
+            Assert.Equal(all, Enabled());
+
+            clsGlobal.Tested_S_List.Clear();
+            units.Connect(new Dictionary<int, int> { { 196, 114 } });
+            Set_prog(true);
+            Assert.Equal("btnPreset btnSource btnRes Basic btnMultiview btnEdge btnVedioWall SIS btnProtcol btn3D", Enabled());
+
+            clsGlobal.Tested_S_List.Clear();
+            Set_prog(false);
+            Assert.Equal("", Enabled());
+
+            Units.Control<ToolStripMenuItem>(main, "demoModeToolStripMenuItem").Checked = true;
+            Assert.Equal(all, Enabled());
+        }
+
+        [Fact]
+        public void SaveAsThenLoadBringsBackTheUnitsAndTheOpenTools()
+        {
+            units.Connect();
+            units.Connect();
+            Set_prog(true);
+            Tool("btnPreset").PerformClick();
+            Form presets = Units.Control<Form>(main, "presets_form");
+            Units.Control<CheckBox[]>(presets, "chk_scaler")[1].Checked = true;
+            Units.Invoke(presets, "btnNext_Click");
+            Tool("Basic").PerformClick();
+            Form basic = Units.Control<Form>(main, "BasicControl_Form");
+            basic.Location = new System.Drawing.Point(40, 30);
+
+            using (Dialogs dialogs = new Dialogs(path, DialogResult.OK))
+                Units.Invoke(main, "saveAsToolStripMenuItem_Click");
+            Assert.True(File.Exists(path));
+            using (Dialogs dialogs = new Dialogs(DialogResult.OK, DialogResult.OK))
+            {
+                presets.Close();
+                basic.Close();
+            }
+
+            using (Dialogs dialogs = new Dialogs(DialogResult.Yes, path, CloseWhenTested()))
+                Units.Invoke(main, "loadToolStripMenuItem_Click");
+
+            Assert.Equal(new[] { "unit1", "unit2" }, clsGlobal.Tested_S_List.ConvertAll(s => s.scalerName));
+            Assert.Equal(Units.Address(1), clsGlobal.Tested_S_List[1].strAddress);
+            Assert.True(clsGlobal.Tested_S_List.TrueForAll(s => s.testOK));
+            var reopened = Units.Control<global::Presets.frmPresets>(main, "presets_form");
+            Assert.NotNull(reopened);
+            Assert.Equal(1, clsGlobal.prog_preset.assigned_to_preset_scalers);
+            Assert.Equal(clsGlobal.Tested_S_List[1].scaler_display, Units.Control<ComboBox>(reopened, "combScaler_list").Items[0]);
+            Assert.Equal(new System.Drawing.Point(40, 30), Units.Control<Form>(main, "BasicControl_Form").Location);
+        }
+
+        [Fact]
+        public void LoadingADmcFileGivesTheEdgeBlenderItsWallAndUnits()
+        {
+            string dmc = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "wall2x1.dmc"));
+            units.Start();
+            units.Start();
+            string[] a0 = Units.Address(0).Split('.'), a1 = Units.Address(1).Split('.');
+            dmc = dmc.Replace("<ip0>127</ip0><ip1>0</ip1><ip2>0</ip2><ip3>2</ip3>", "<ip0>127</ip0><ip1>" + a0[1] + "</ip1><ip2>0</ip2><ip3>" + a0[3] + "</ip3>")
+                     .Replace("<ip0>127</ip0><ip1>0</ip1><ip2>0</ip2><ip3>3</ip3>", "<ip0>127</ip0><ip1>" + a1[1] + "</ip1><ip2>0</ip2><ip3>" + a1[3] + "</ip3>");
+            string file = Path.ChangeExtension(path, ".dmc");
+            File.WriteAllText(file, dmc);
+
+            using (Dialogs dialogs = new Dialogs(file, CloseWhenTested()))
+                Units.Invoke(main, "loadToolStripMenuItem_Click");
+            File.Delete(file);
+
+            Assert.Equal(2, clsGlobal.Tested_S_List.Count);
+            Assert.True(clsGlobal.Tested_S_List.TrueForAll(s => s.testOK));
+            var edge = Units.Control<global::EdgeBlender.frmEdgeBlener>(main, "EdgeBlend_Form");
+            Assert.NotNull(edge);
+            edge.Setting_Save();
+            Assert.Equal(2, edge.EdgeBlender_setting.X);
+            Assert.Equal(1, edge.EdgeBlender_setting.Y);
+        }
+    }
+}
