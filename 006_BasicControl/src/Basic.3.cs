@@ -999,7 +999,7 @@ namespace BasicControl
                     // only has a four-way command.
                     if (b4Way_Blend) command = 635;
                     else command = 392;
-                    SendWriteMsg(trk_B_GammaH.Value, command, enable);
+                    cur_scaler.sendWriteMessage(command, 0, cur_blend_win, cur_op_idx, trk_B_GammaH.Value);
                 }
             }
         }
@@ -1021,7 +1021,7 @@ namespace BasicControl
                     trk_B_GammaV.Value = (int)newValue;
                     if (b4Way_Blend) command = 637;
                     else command = 397;
-                    SendWriteMsg(trk_B_GammaV.Value, command, enable);
+                    cur_scaler.sendWriteMessage(command, 0, cur_blend_win, cur_op_idx, trk_B_GammaV.Value);
                 }
             }
         }
@@ -1043,7 +1043,7 @@ namespace BasicControl
                     trk_B_GammaH_Right.Value = (int)newValue;
 
                     int command = 636;
-                    SendWriteMsg(trk_B_GammaH_Right.Value, command, enable);
+                    cur_scaler.sendWriteMessage(command, 0, cur_blend_win, cur_op_idx, trk_B_GammaH_Right.Value);
                 }
             }
         }
@@ -1065,7 +1065,7 @@ namespace BasicControl
                     trk_B_GammaV_Bottom.Value = (int)newValue;
 
                     int command = 638;
-                    SendWriteMsg(trk_B_GammaV_Bottom.Value, command, enable);
+                    cur_scaler.sendWriteMessage(command, 0, cur_blend_win, cur_op_idx, trk_B_GammaV_Bottom.Value);
                 }
             }
         }

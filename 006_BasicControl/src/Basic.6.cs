@@ -577,9 +577,7 @@ namespace BasicControl
         {
             if (this.txt_Y_Soft.Text != "")
             {
-                // The typed softness check allows up to 255, while UpdateKeyer clamps softness to
-                // 50.
-                if (System.Convert.ToInt16(this.txt_Y_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Soft.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_Y_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Soft.Text) <= KEYER_SOFT_MAX)
                 {
                     this.trk_Y_Soft.Value = System.Convert.ToInt16(this.txt_Y_Soft.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_Y_Soft;
@@ -592,7 +590,7 @@ namespace BasicControl
         {
             if (this.txt_U_Soft.Text != "")
             {
-                if (System.Convert.ToInt16(this.txt_U_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Soft.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_U_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Soft.Text) <= KEYER_SOFT_MAX)
                 {
                     this.trk_U_Soft.Value = System.Convert.ToInt16(this.txt_U_Soft.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_U_Soft;
@@ -605,7 +603,7 @@ namespace BasicControl
         {
             if (this.txt_V_Soft.Text != "")
             {
-                if (System.Convert.ToInt16(this.txt_V_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Soft.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_V_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Soft.Text) <= KEYER_SOFT_MAX)
                 {
                     this.trk_V_Soft.Value = System.Convert.ToInt16(this.txt_V_Soft.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_V_Soft;

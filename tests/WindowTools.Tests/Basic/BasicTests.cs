@@ -291,6 +291,7 @@ namespace WindowTools.Tests.Basic
             Sent(295, 1, 'B');
             Slide("trk_Y_Min", 30);
             Sent(175, 30, 'B');
+            Type("txt_U_Soft", "60");
             Type("txt_U_Soft", "20");
             Sent(291, 20, 'B');
             Check("chk_V_Invert");
@@ -380,6 +381,8 @@ namespace WindowTools.Tests.Basic
             Sent(395, 100, 'B');
             Slide("trk_B_GammaH", 150);
             Sent(392, 150, 'B');
+            Type("txt_B_GammaV", "1.2");
+            Sent(397, 120, 'B');
             Slide("trk_Comp_Side", 20);
             Sent(413, 20, 'B');
         }
