@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Text;
 using System.Windows.Forms;
 using CommonLib;
@@ -17,6 +18,8 @@ namespace ProtocolTool
         /// thread; the timer shows them.
         /// </summary>
         private StringBuilder rt_received = new StringBuilder();
+        private Dictionary<Scaler, int> sentShown = new Dictionary<Scaler, int>();
+        private Dictionary<Scaler, int> receivedShown = new Dictionary<Scaler, int>();
 
         public frmProtocol()
         {
@@ -65,6 +68,10 @@ namespace ProtocolTool
             clsGlobal.bProtocolRealTime = chkRealTime.Checked;
         }
 
+        /// <summary>
+        /// Appends what each watched scaler has recorded since the last tick, a line per scaler
+        /// and tick. Appended, not set: Mono lays a text box out again whole when its text is set.
+        /// </summary>
         private void tmrRefresh_Tick(object sender, EventArgs e)
         {
             StringBuilder sent = new StringBuilder();
@@ -73,8 +80,8 @@ namespace ProtocolTool
             {
                 if (s.AssignProtocol > 0)
                 {
-                    sent.Append(s.scaler_display + ": " + s.SentMsg + "\r\n");
-                    if (!clsGlobal.bProtocolRealTime) received.Append(s.scaler_display + ": " + s.ReceivedMsg + "\r\n");
+                    sent.Append(NewPart(s, s.SentMsg, sentShown));
+                    if (!clsGlobal.bProtocolRealTime) received.Append(NewPart(s, s.ReceivedMsg, receivedShown));
                 }
             }
             if (clsGlobal.bProtocolRealTime)
@@ -82,10 +89,23 @@ namespace ProtocolTool
                 lock (rt_received)
                 {
                     received.Append(rt_received.ToString());
+                    rt_received.Length = 0;
                 }
             }
-            if (txtSent.Text != sent.ToString()) txtSent.Text = sent.ToString();
-            if (txtReceived.Text != received.ToString()) txtReceived.Text = received.ToString();
+            if (sent.Length > 0) txtSent.AppendText(sent.ToString());
+            if (received.Length > 0) txtReceived.AppendText(received.ToString());
+        }
+
+        /// <summary>
+        /// The part of msg not shown yet, after the scaler's name; from the start again once the
+        /// record has been cleared.
+        /// </summary>
+        private static string NewPart(Scaler s, string msg, Dictionary<Scaler, int> shown)
+        {
+            int from;
+            if (!shown.TryGetValue(s, out from) || from > msg.Length) from = 0;
+            shown[s] = msg.Length;
+            return msg.Length > from ? s.scaler_display + ": " + msg.Substring(from) + "\r\n" : "";
         }
 
         private void btnClear_Click(object sender, EventArgs e)
@@ -102,6 +122,10 @@ namespace ProtocolTool
             {
                 rt_received.Length = 0;
             }
+            sentShown.Clear();
+            receivedShown.Clear();
+            txtSent.Clear();
+            txtReceived.Clear();
         }
 
         /// <summary>
