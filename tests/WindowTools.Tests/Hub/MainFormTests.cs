@@ -50,7 +50,7 @@ namespace WindowTools.Tests.Hub
 
         private void Set_prog(bool ready)
         {
-            typeof(MainForm).GetMethod("set_prog", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(main, new object[] { ready });
+            Units.Call(main, "set_prog", ready);
         }
 
         /// <summary>

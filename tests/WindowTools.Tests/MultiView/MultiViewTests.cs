@@ -38,8 +38,8 @@ namespace WindowTools.Tests.MultiView
             Form.Show();
             Units.Control<CheckBox[]>(Form, "chk_scaler")[1].Checked = true;
             MultiViewTests.Call(Form, "btnNext_Click", null, EventArgs.Empty);
-            MultiViewTests.Answer(DialogResult.Yes);
-            MultiViewTests.Call(Form, "btnConfig_Click", null, EventArgs.Empty);
+            using (new Dialogs(DialogResult.Yes))
+                MultiViewTests.Call(Form, "btnConfig_Click", null, EventArgs.Empty);
             Idle();
         }
 
@@ -72,28 +72,7 @@ namespace WindowTools.Tests.MultiView
 
         internal static void Call(object target, string handler, object sender, EventArgs e)
         {
-            target.GetType().GetMethod(handler, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public)
-                .Invoke(target, new object[] { sender ?? target, e });
-        }
-
-        /// <summary>
-        /// Presses the button r of the next message box once it has been up a moment (a press
-        /// before its loop runs leaves it open).
-        /// </summary>
-        internal static void Answer(DialogResult r)
-        {
-            System.Windows.Forms.Timer t = new System.Windows.Forms.Timer();
-            int seen = 0;
-            t.Interval = 50;
-            t.Tick += delegate
-            {
-                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(x => x.Visible && x.GetType().Name.Contains("MessageBox"));
-                seen = box == null ? 0 : seen + 1;
-                if (seen < 4) return;
-                t.Dispose();
-                box.Controls.OfType<Button>().First(x => x.Text == r.ToString()).PerformClick();
-            };
-            t.Start();
+            Units.Call(target, handler, sender ?? target, e);
         }
 
         private T Get<T>(string name)
@@ -378,16 +357,16 @@ namespace WindowTools.Tests.MultiView
         public void PresetsAreStoredAndRunOnEveryUnit()
         {
             foreach (Device d in c.Units.Devices) d.SetValue(0, 'A', 545, 70);
-            Answer(DialogResult.OK);
-            Call(f, "preset_store_Click", Get<Button>("preset3_store"), EventArgs.Empty);
+            using (new Dialogs(DialogResult.OK))
+                Call(f, "preset_store_Click", Get<Button>("preset3_store"), EventArgs.Empty);
             foreach (Device d in c.Units.Devices)
             {
                 Wait(d, 'A', 551, 3);
                 d.SetValue(0, 'A', 545, 500);
             }
             Control before = Get<Panel>("pnl_display").Controls[0];
-            Answer(DialogResult.OK);
-            Call(f, "preset_run_Click", Get<Button>("preset3_run"), EventArgs.Empty);
+            using (new Dialogs(DialogResult.OK))
+                Call(f, "preset_run_Click", Get<Button>("preset3_run"), EventArgs.Empty);
             foreach (Device d in c.Units.Devices) Wait(d, 'A', 545, 70);
             // The canvas is read back and rebuilt once the units had time to load it.
             Assert.True(Units.WaitFor(() => !Get<Panel>("pnl_display").Controls.Contains(before), 8000));

@@ -7,7 +7,6 @@ using Presets;
 using ScalerDevice;
 using WindowTools.Tests.Support;
 using Xunit;
-using static WindowTools.Tests.ResolutionEdit.ResolutionEditTests;
 
 namespace WindowTools.Tests.Presets
 {
@@ -41,7 +40,7 @@ namespace WindowTools.Tests.Presets
 
         static void Press(frmPresets f, string handler, string buttons, int n)
         {
-            Call(f, handler, Units.Control<List<Button>>(f, buttons)[n], EventArgs.Empty);
+            Units.Call(f, handler, Units.Control<List<Button>>(f, buttons)[n], EventArgs.Empty);
         }
 
         static bool Sent(Device d, int cmd, int val)
@@ -59,8 +58,8 @@ namespace WindowTools.Tests.Presets
                 Assign(f, 0, 1);
                 Assert.Equal("Preset: " + s0.scaler_display + ", " + s1.scaler_display, f.Text);
                 d0.SetValue(0, 'A', 0x83, 11);
-                Answer(DialogResult.Yes);
-                Press(f, "frmPresets_Store_Click", "btnPresets_Store", 2);
+                using (new Dialogs(DialogResult.Yes))
+                    Press(f, "frmPresets_Store_Click", "btnPresets_Store", 2);
                 Assert.True(Sent(d0, 0x225, 3) && Sent(d0, 0x227, 3));
                 d0.SetValue(0, 'A', 0x83, 22);
                 Press(f, "frmPresets_Click", "btnPresets", 2);
@@ -96,11 +95,11 @@ namespace WindowTools.Tests.Presets
                 Units.Control<CheckBox[]>(f, "chk_scaler")[0].Checked = false;
                 Units.Control<List<CheckedListBox>>(f, "chklist_scaler")[1].SetItemChecked(0, false);
                 Units.Control<List<TextBox>>(f, "preset_btn_Name")[0].Text = "Opening";
-                Answer(DialogResult.Yes, DialogResult.OK);
-                Units.Invoke(f, "saveToolStripMenuItem_Click");
+                using (new Dialogs(DialogResult.Yes, DialogResult.OK))
+                    Units.Invoke(f, "saveToolStripMenuItem_Click");
                 Assert.Null(saved);
-                Answer(DialogResult.No);
-                Units.Invoke(f, "saveToolStripMenuItem_Click");
+                using (new Dialogs(DialogResult.No))
+                    Units.Invoke(f, "saveToolStripMenuItem_Click");
             }
             Assert.Equal(1, saved.assigned_to_preset_scalers);
 

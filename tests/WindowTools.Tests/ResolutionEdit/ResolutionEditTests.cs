@@ -1,5 +1,4 @@
 using System.Linq;
-using System.Reflection;
 using System.Windows.Forms;
 using CommonLib;
 using ResolutionEdit;
@@ -10,32 +9,10 @@ namespace WindowTools.Tests.ResolutionEdit
 {
     public class ResolutionEditTests
     {
-        internal static void Call(object o, string name, params object[] args) =>
-            o.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(o, args);
-
         static void Type(frmResolutionEdit f, string box, string text)
         {
             Units.Control<TextBox>(f, box).Text = text;
             Units.Invoke(f, box + "_KeyUp", new KeyEventArgs(Keys.Enter));
-        }
-
-        /// <summary>
-        /// Answers the next message boxes, one answer each, in order.
-        /// </summary>
-        internal static void Answer(params DialogResult[] answers)
-        {
-            var left = new System.Collections.Generic.Queue<DialogResult>(answers);
-            Form last = null;
-            var t = new Timer { Interval = 50 };
-            t.Tick += delegate
-            {
-                Form box = Application.OpenForms.Cast<Form>().FirstOrDefault(m => m != last && m.Modal && m.GetType().Name.Contains("MessageBox"));
-                if (box == null) return;
-                last = box;
-                box.DialogResult = left.Dequeue();
-                if (left.Count == 0) t.Dispose();
-            };
-            t.Start();
         }
 
         [Fact]
@@ -55,8 +32,8 @@ namespace WindowTools.Tests.ResolutionEdit
                     Units.Control<TextBox>(f, "txtV").Text = "1080";
                     Units.Control<TextBox>(f, "txtF").Text = "60";
                     Units.Control<CheckBox>(f, "chkInterlaced").Checked = true;
-                    Answer(DialogResult.Yes);
-                    Units.Invoke(f, "btnCalc_Click");
+                    using (new Dialogs(DialogResult.Yes))
+                        Units.Invoke(f, "btnCalc_Click");
                     added = s.res_datas.Last();
                     Assert.Equal(d.Resolutions.Count + 1, s.res_datas.Count);
                     Assert.Equal("RI", added.Flags);
@@ -87,9 +64,9 @@ namespace WindowTools.Tests.ResolutionEdit
             using (var f = new frmResolutionEdit())
             {
                 if (mode == "CVT")
-                    Call(f, "CVT", (double)h, (double)v, 60.0, false, false, true);
+                    Units.Call(f, "CVT", (double)h, (double)v, 60.0, false, false, true);
                 else
-                    Call(f, "GTF", h, v, 60, false, false, false, false);
+                    Units.Call(f, "GTF", h, v, 60, false, false, false, false);
                 var l = Units.Control<res_linux_type>(f, "l_res");
                 Assert.Equal(new double[] { clk, h, hs, he, ht, v, vs, ve, vt },
                     new[] { l.l_pixelclock, l.l_scnwidth, l.l_hsyncstart, l.l_hsyncend, l.l_htotal, l.l_scnheight, l.l_vsyncstart, l.l_vsynend, l.l_vtotal });
@@ -135,7 +112,7 @@ namespace WindowTools.Tests.ResolutionEdit
                 f.Show();
                 foreach (var n in new[] { "A", "B", "C", "D" })
                     f.cur_scaler.res_datas.Add(new ResolutionData { Name = n });
-                Call(f, "update_screen");
+                Units.Call(f, "update_screen");
                 var grid = Units.Control<DataGridView>(f, "resView");
                 grid.ClearSelection();
                 grid.Rows[1].Selected = true;

@@ -99,8 +99,15 @@ namespace WindowTools.Tests.Support
         /// </summary>
         public static void Invoke(object form, string handler, EventArgs e = null)
         {
-            form.GetType().GetMethod(handler, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public)
-                .Invoke(form, new object[] { form, e ?? EventArgs.Empty });
+            Call(form, handler, form, e ?? EventArgs.Empty);
+        }
+
+        /// <summary>
+        /// Runs a method of an object by name.
+        /// </summary>
+        public static object Call(object target, string name, params object[] args)
+        {
+            return target.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);
         }
 
         /// <summary>
