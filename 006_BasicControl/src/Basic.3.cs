@@ -980,16 +980,14 @@ namespace BasicControl
         {
             float newValue;
             int command;
-            bool enable = true;
-            if (txt_B_GammaH.Text == "") enable = false;
-            else
+            if (txt_B_GammaH.Text != "")
             {
                 if (Single.TryParse(txt_B_GammaH.Text, out newValue))
                 {
                     if (newValue < (float)0.0) { return; }
                     // Anything below 0.01 returns here without sending. For example, "0.004"
                     // becomes 0.4, which truncates to 0.
-                    if ((int)(newValue * 100) < 1) { enable = false; return; }
+                    if ((int)(newValue * 100) < 1) { return; }
                     // Gamma is kept as hundredths. For example, "1.5" becomes 150, which is then
                     // clamped to 1..BLEND_GAMMA_MAX before it sets the slider and is sent.
                     newValue = (float)newValue * 100;
@@ -1008,14 +1006,12 @@ namespace BasicControl
         {
             float newValue;
             int command;
-            bool enable = true;
-            if (txt_B_GammaV.Text == "") enable = false;
-            else
+            if (txt_B_GammaV.Text != "")
             {
                 if (Single.TryParse(txt_B_GammaV.Text, out newValue))
                 {
                     if (newValue < (float)0.0) { return; }
-                    if ((int)(newValue * 100) < 1) { enable = false; return; }
+                    if ((int)(newValue * 100) < 1) { return; }
                     newValue = (float)newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaV.Value = (int)newValue;
@@ -1029,15 +1025,12 @@ namespace BasicControl
         private void txt_B_GammaH_Right_KeyUp(object sender, KeyEventArgs e)
         {
             float newValue;
-
-            bool enable = true;
-            if (txt_B_GammaH_Right.Text == "") enable = false;
-            else
+            if (txt_B_GammaH_Right.Text != "")
             {
                 if (Single.TryParse(txt_B_GammaH_Right.Text, out newValue))
                 {
                     if (newValue < (float)0.0) { return; }
-                    if ((int)(newValue * 100) < 1) { enable = false; return; }
+                    if ((int)(newValue * 100) < 1) { return; }
                     newValue = (float)newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaH_Right.Value = (int)newValue;
@@ -1051,15 +1044,12 @@ namespace BasicControl
         private void txt_B_GammaV_Bottom_KeyUp(object sender, KeyEventArgs e)
         {
             float newValue;
-
-            bool enable = true;
-            if (txt_B_GammaV_Bottom.Text == "") enable = false;
-            else
+            if (txt_B_GammaV_Bottom.Text != "")
             {
                 if (Single.TryParse(txt_B_GammaV_Bottom.Text, out newValue))
                 {
                     if (newValue < (float)0.0) { return; }
-                    if ((int)(newValue * 100) < 1) { enable = false; return; }
+                    if ((int)(newValue * 100) < 1) { return; }
                     newValue = (float)newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaV_Bottom.Value = (int)newValue;
