@@ -1700,9 +1700,9 @@ abort_scale:
 
         If chktofile.Checked = True Then
             If Not Trim(txttcname.Text) = "" Then
-                filename = ".\" & txttcname.Text & ".c2l"
+                filename = txttcname.Text & ".c2l"
             Else
-                filename = ".\default.c2l"
+                filename = "default.c2l"
             End If
 
             ' Append mode: a second send with the same name adds to the end of the earlier file

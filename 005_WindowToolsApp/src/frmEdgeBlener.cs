@@ -328,6 +328,7 @@ namespace EdgeBlender
             ResolutionData res = EB_assigned[0].res_datas[combOutRes.SelectedIndex - 1];
             Set_Num(num_OutputX, res.HWidth);
             Set_Num(num_OutputY, res.VHeight);
+            Wall_Changed(sender, e);
         }
 
         /// <summary>

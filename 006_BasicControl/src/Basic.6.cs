@@ -968,7 +968,7 @@ namespace BasicControl
 
                     if (bUpdateAll)
                     {
-                        this.txt_Trans_Time.Text = this.trk_Trans_Time.Value.ToString();
+                        this.txt_Trans_Time.Text = (Convert.ToDouble(this.trk_Trans_Time.Value) / 10).ToString("0.0");
                         this.txt_Wipe_Size.Text = this.trk_Wipe_Size.Value.ToString();
                     }
                 }

@@ -137,6 +137,7 @@ namespace BasicControl
             // Device data is read before the source list.
             Read_scaler_dt();
             Read_sources();
+            UpdateScreen(true, true);
         }
 
         private void comb_InputType_CV_YC_SelectedIndexChanged(object sender, EventArgs e)

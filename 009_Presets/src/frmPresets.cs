@@ -1016,7 +1016,7 @@ namespace Presets
             {
                 preset_setting.presets[i] = new clsAll_in_file.preset_prog.preset_set();
                 preset_setting.presets[i].preset_index = i + 1;
-                preset_setting.presets[i].presetName = preset_btn_Name[i].Text;
+                preset_setting.presets[i].presetName = i < preset_btn_Name.Count ? preset_btn_Name[i].Text : strFormName + (i + 1).ToString();
                 get_run_scalerinfo(i);
             }
         }
@@ -1041,13 +1041,13 @@ namespace Presets
                 }
             }
             macro_setting.macros = new clsAll_in_file.macro_prog.macro_set[MAX_MACRO_NUM];
-            // This loop reads the first seven name boxes and check lists, so at least that many
-            // buttons must exist.
+            // Names come from the name boxes; before any unit is assigned there are none, and the
+            // default names are saved.
             for (int i = 0; i < MAX_MACRO_NUM; i++)
             {
                 macro_setting.macros[i] = new clsAll_in_file.macro_prog.macro_set();
                 macro_setting.macros[i].macro_index = i + 1;
-                macro_setting.macros[i].macroName = preset_btn_Name[i].Text;
+                macro_setting.macros[i].macroName = i < preset_btn_Name.Count ? preset_btn_Name[i].Text : strFormName + (i + 1).ToString();
                 get_macro_run_scalerinfo(i);
             }
         }

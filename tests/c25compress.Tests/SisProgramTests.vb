@@ -109,9 +109,17 @@ Public Class SisProgramTests
 
         CType(SisTests.Member(form, "txttcname"), TextBox).Text = "card"
         CType(SisTests.Member(form, "numtcnumber"), NumericUpDown).Value = 3
-        Press("btn_program_tc")
+        CType(SisTests.Member(form, "chktofile"), CheckBox).Checked = True
+        Dim current As String = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(folder)
+        Try
+            Press("btn_program_tc")
+        Finally
+            Directory.SetCurrentDirectory(current)
+        End Try
 
         AssertCompletePackets(0, 3, "card")
+        Assert.True(System.IO.File.Exists(Path.Combine(folder, "card.c2l")))
     End Sub
 
     <Fact>

@@ -324,6 +324,8 @@ namespace WindowTools.Tests.Basic
             Assert.True(C<GroupBox>("grpWipeSize").Visible);
             Slide("trk_Trans_Time", 25);
             Sent(245, 25);
+            u.Form.UpdateScreen(true, false);
+            Assert.Equal("2.5", C<TextBox>("txt_Trans_Time").Text);
             Type("txt_Wipe_Size", "500");
             Sent(326, 500);
             Check("opt_Diag");
@@ -364,8 +366,10 @@ namespace WindowTools.Tests.Basic
             yes.Stop();
             Assert.True(Logged("OEM 04 01 55 AA 55 B2"));
             u.D.SetValue(0, 'A', 261, 420);
+            u.D.SetValue(0, 'A', 245, 300);
             C<Button>("btnRefresh").PerformClick();
             Assert.Equal(420, u.S.s_output[0].s_win[0].dt_win[261 - 128]);
+            Assert.Equal("30.0", C<TextBox>("txt_Trans_Time").Text);
         }
 
         [Fact]

@@ -134,14 +134,20 @@ namespace WindowTools.Tests.EdgeBlender
         [Fact]
         public void VideoWall_sends_each_output_its_share_and_turns_blending_off()
         {
+            Scaler s = units.Connect();
             units.Connect();
-            units.Connect();
+            // The first unit's resolutions, read as the Resolution tool reads them.
+            s.create_res_list();
+            new frmProgress(s, false, false, true, false, false, false).ShowDialog();
             units.Devices[1].SetValue(1, WIN_A, (int)dtCommand.win1_edgeblend_enable, 15);
             frmEdgeBlener form = Open(false, true);
             Set(form, "num_Y", 2);
             Set(form, "num_BlendX", 80);
             Set(form, "num_BlendY", 40);
             Set(form, "num_MarginY", 20);
+            // 1920x1080@60, the size already shown, still goes to the units.
+            units.Devices[0].SetValue(0, WIN_A, (int)dtCommand.win1_resolution, 4);
+            Units.Control<ComboBox>(form, "combOutRes").SelectedIndex = 6;
             Send(form);
             // The hub keeps the closed form and still saves it with a file.
             form.Close();
@@ -154,6 +160,7 @@ namespace WindowTools.Tests.EdgeBlender
             Assert.Equal("980, 940, 550, 530", Window(units.Devices[1], 1, inH));
             Assert.Equal("0, 1920, 20, 1040", Window(units.Devices[1], 1, outH));
             Assert.Equal("0, 0, 0, 0", Window(units.Devices[1], 1, blend));
+            Assert.Equal(6, units.Devices[0].Value(0, WIN_A, (int)dtCommand.win1_resolution));
         }
 
         /// <summary>

@@ -115,6 +115,24 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
+        public void AFormWithNoUnitAssignedSavesASectionThatLoadsAgain()
+        {
+            units.Connect();
+            using (var p = Open("Preset", false))
+            using (var m = Open("Macro", false))
+            {
+                p.Setting_Save();
+                m.Macro_Setting_Save();
+                Assert.Empty(p.preset_setting.preset_scalers);
+                Assert.Equal("Preset1", p.preset_setting.presets[0].presetName);
+                Assert.Equal("Macro1", m.macro_setting.macros[0].macroName);
+                clsGlobal.prog_preset = p.preset_setting;
+            }
+            using (var f = Open("Preset", true))
+                Assert.Equal("Preset1", Units.Control<List<Button>>(f, "btnPresets")[0].Text);
+        }
+
+        [Fact]
         public void Macro_form_restores_from_its_own_section_beside_a_preset_section()
         {
             Scaler s0 = units.Connect();
