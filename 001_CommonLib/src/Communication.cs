@@ -42,7 +42,13 @@ namespace Communication
         {
             Stream s = stream;
             stream = null;
-            try { if (s != null) s.Close(); } catch (Exception) { }
+            try
+            {
+                if (s != null) s.Close();
+            }
+            catch (Exception)
+            {
+            }
         }
 
         public void send(string msg)
@@ -59,7 +65,9 @@ namespace Communication
                 stream.Write(buf, 0, len);
                 stream.Flush();
             }
-            catch (Exception) { }
+            catch (Exception)
+            {
+            }
         }
 
         protected void startReader()
@@ -76,13 +84,24 @@ namespace Communication
             while (!Ethernet.bStop && s == stream)
             {
                 int n;
-                try { n = s.Read(buf, 0, buf.Length); }
-                catch (Exception) { break; }
+                try
+                {
+                    n = s.Read(buf, 0, buf.Length);
+                }
+                catch (Exception)
+                {
+                    break;
+                }
                 if (n <= 0) break;
                 for (int i = 0; i < n && s == stream; i++)
                 {
-                    try { if (onComms != null) onComms((char)buf[i]); }
-                    catch (Exception) { }
+                    try
+                    {
+                        if (onComms != null) onComms((char)buf[i]);
+                    }
+                    catch (Exception)
+                    {
+                    }
                 }
             }
         }
@@ -108,8 +127,14 @@ namespace Communication
             {
                 port = null;
                 if (address == null || !address.StartsWith("/dev/")) return false;
-                try { stream = new FileStream(address, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1); }
-                catch (Exception) { return false; }
+                try
+                {
+                    stream = new FileStream(address, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1);
+                }
+                catch (Exception)
+                {
+                    return false;
+                }
             }
             startReader();
             return true;
@@ -118,7 +143,13 @@ namespace Communication
         public override void close()
         {
             base.close();
-            try { if (port != null) port.Close(); } catch (Exception) { }
+            try
+            {
+                if (port != null) port.Close();
+            }
+            catch (Exception)
+            {
+            }
             port = null;
         }
     }
@@ -162,7 +193,13 @@ namespace Communication
         public override void close()
         {
             base.close();
-            try { if (client != null) client.Close(); } catch (Exception) { }
+            try
+            {
+                if (client != null) client.Close();
+            }
+            catch (Exception)
+            {
+            }
             client = null;
         }
     }

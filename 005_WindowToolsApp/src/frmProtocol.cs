@@ -70,7 +70,7 @@ namespace ProtocolTool
 
         /// <summary>
         /// Appends what each watched scaler has recorded since the last tick, a line per scaler
-        /// and tick. Appended, not set: Mono lays a text box out again whole when its text is set.
+        /// and tick.
         /// </summary>
         private void tmrRefresh_Tick(object sender, EventArgs e)
         {

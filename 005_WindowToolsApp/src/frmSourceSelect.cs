@@ -100,8 +100,14 @@ namespace SourceSelector
                 set.sourceName = saved.sourceName;
                 foreach (clsAll_in_file.source_prog.input_scaler_info info in saved.run_scaler_info)
                 {
-                    Scaler s = Source_assigned.Find(x => x.scalerName == info.scaler_name);
-                    if (s != null) set.run_scaler_info.Add(Get_info(s));
+                    foreach (Scaler s in Source_assigned)
+                    {
+                        if (s.scalerName == info.scaler_name)
+                        {
+                            set.run_scaler_info.Add(Get_info(s));
+                            break;
+                        }
+                    }
                 }
                 sources.Add(set);
             }
@@ -115,6 +121,15 @@ namespace SourceSelector
             info.scaler_index = s.index;
             info.scaler_name = s.scalerName;
             return info;
+        }
+
+        private static bool Has_scaler(clsAll_in_file.source_prog.source_set set, Scaler s)
+        {
+            foreach (clsAll_in_file.source_prog.input_scaler_info info in set.run_scaler_info)
+            {
+                if (info.scaler_index == s.index) return true;
+            }
+            return false;
         }
 
         private void Add_Assigned_Scaler()
@@ -137,7 +152,15 @@ namespace SourceSelector
             {
                 foreach (clsSource src in s.lst_Src)
                 {
-                    clsAll_in_file.source_prog.source_set set = sources.Find(x => x.source_index == src.iChip);
+                    clsAll_in_file.source_prog.source_set set = null;
+                    foreach (clsAll_in_file.source_prog.source_set found in sources)
+                    {
+                        if (found.source_index == src.iChip)
+                        {
+                            set = found;
+                            break;
+                        }
+                    }
                     if (set == null)
                     {
                         set = new clsAll_in_file.source_prog.source_set();
@@ -145,7 +168,7 @@ namespace SourceSelector
                         set.sourceName = src.src;
                         sources.Add(set);
                     }
-                    if (!set.run_scaler_info.Exists(x => x.scaler_index == s.index)) set.run_scaler_info.Add(Get_info(s));
+                    if (!Has_scaler(set, s)) set.run_scaler_info.Add(Get_info(s));
                 }
             }
         }
@@ -206,7 +229,7 @@ namespace SourceSelector
             clsAll_in_file.source_prog.source_set set = sources[(int)((Button)sender).Tag];
             foreach (Scaler s in Source_assigned)
             {
-                if (!set.run_scaler_info.Exists(x => x.scaler_index == s.index)) continue;
+                if (!Has_scaler(set, s)) continue;
                 if (s.s_output.Count > 0 && s.s_output[0].s_win.Count > 0)
                 {
                     s.cur_statue = 2;
@@ -266,7 +289,6 @@ namespace SourceSelector
             {
                 source_setting.source_scalers.Add(Get_info(s));
             }
-            source_setting.assigned_to_source_scalers = source_setting.source_scalers.Count;
             source_setting.sources = new List<clsAll_in_file.source_prog.source_set>(sources);
         }
     }

@@ -59,7 +59,14 @@ namespace BasicControl
 		/////////////////////TALLY
         private void Load_Tally()
         {
-            foreach (ComboBox comb in new[] { combTallyInput1, combTallyInput2, combTallyInput3, combTallyInput4, combTallyInput5, combTallyInput6, combTallyInput7, combTallyInput8 }) comb.Items.Clear();
+            combTallyInput1.Items.Clear();
+            combTallyInput2.Items.Clear();
+            combTallyInput3.Items.Clear();
+            combTallyInput4.Items.Clear();
+            combTallyInput5.Items.Clear();
+            combTallyInput6.Items.Clear();
+            combTallyInput7.Items.Clear();
+            combTallyInput8.Items.Clear();
             string preset1;
             for (int f = 0; f < cur_scaler.preset_numbers; f++)
             {

@@ -1,5 +1,4 @@
 using System;
-using System.Linq;
 using System.Windows.Forms;
 using CommonLib;
 
@@ -588,9 +587,12 @@ namespace ResolutionEdit
             {
                 if (resView.SelectedRows.Count > 0)
                 {
-                    foreach (int n in resView.SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index).OrderByDescending(i => i).ToList())
+                    for (int i = resView.Rows.Count - 1; i >= 0; i--)
                     {
-                        cur_scaler.res_datas.RemoveAt(n);
+                        if (resView.Rows[i].Selected)
+                        {
+                            cur_scaler.res_datas.RemoveAt(i);
+                        }
                     }
                     update_screen();
                 }

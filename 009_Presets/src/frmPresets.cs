@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Drawing;
-using System.Linq;
 using System.Windows.Forms;
 using CommonLib;
 
@@ -244,7 +243,21 @@ namespace Presets
                 // preset's run_scaler_info, or the macro's scaler_info on the macro form.
                 if (restore)
                 {
-                    List<int> run = strFormName == PRESET_FORM ? clsGlobal.prog_preset.presets[i].run_scaler_info.Select(x => x.scaler_index).ToList() : clsGlobal.prog_macro.macros[i].scaler_info.Select(x => x.scaler_index).ToList();
+                    List<int> run = new List<int>();
+                    if (strFormName == PRESET_FORM)
+                    {
+                        foreach (clsAll_in_file.preset_prog.scaler_info info in clsGlobal.prog_preset.presets[i].run_scaler_info)
+                        {
+                            run.Add(info.scaler_index);
+                        }
+                    }
+                    else
+                    {
+                        foreach (clsAll_in_file.macro_prog.macro_scaler_info info in clsGlobal.prog_macro.macros[i].scaler_info)
+                        {
+                            run.Add(info.scaler_index);
+                        }
+                    }
                     for (int s = 0; s < Preset_assigned.Count; s++)
                     {
                         chklist_scaler[i].Items.Add(Preset_assigned[s].scalerName, false);
