@@ -37,7 +37,6 @@ namespace EdgeBlender
             this.tabAssign = new System.Windows.Forms.TabPage();
             this.panel18 = new System.Windows.Forms.Panel();
             this.label120 = new System.Windows.Forms.Label();
-            this.labelHelp_assign = new System.Windows.Forms.Label();
             this.btnNext = new System.Windows.Forms.Button();
             this.tabWall = new System.Windows.Forms.TabPage();
             this.lbl_Displays = new System.Windows.Forms.Label();
@@ -69,7 +68,6 @@ namespace EdgeBlender
             this.combOutputType = new System.Windows.Forms.ComboBox();
             this.lbl_Source = new System.Windows.Forms.Label();
             this.combSource = new System.Windows.Forms.ComboBox();
-            this.labelHelp_wall = new System.Windows.Forms.Label();
             this.pnl_Wall = new System.Windows.Forms.Panel();
             this.lst_Channels = new System.Windows.Forms.ListView();
             this.columnHeader1 = new System.Windows.Forms.ColumnHeader();
@@ -175,7 +173,6 @@ namespace EdgeBlender
             | System.Windows.Forms.AnchorStyles.Right)));
             this.panel18.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(34)))), ((int)(((byte)(34)))), ((int)(((byte)(34)))));
             this.panel18.Controls.Add(this.label120);
-            this.panel18.Controls.Add(this.labelHelp_assign);
             this.panel18.Location = new System.Drawing.Point(0, 3);
             this.panel18.Name = "panel18";
             this.panel18.Size = new System.Drawing.Size(662, 61);
@@ -189,16 +186,6 @@ namespace EdgeBlender
             this.label120.Name = "label120";
             this.label120.Size = new System.Drawing.Size(662, 4);
             this.label120.TabIndex = 1;
-            // 
-            // labelHelp_assign
-            // 
-            this.labelHelp_assign.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(34)))), ((int)(((byte)(34)))), ((int)(((byte)(34)))));
-            this.labelHelp_assign.ForeColor = System.Drawing.Color.White;
-            this.labelHelp_assign.Location = new System.Drawing.Point(17, 10);
-            this.labelHelp_assign.Name = "labelHelp_assign";
-            this.labelHelp_assign.Size = new System.Drawing.Size(630, 40);
-            this.labelHelp_assign.TabIndex = 0;
-            this.labelHelp_assign.Text = "Help text appears here.";
             // 
             // btnNext
             // 
@@ -247,7 +234,6 @@ namespace EdgeBlender
             this.tabWall.Controls.Add(this.combOutputType);
             this.tabWall.Controls.Add(this.lbl_Source);
             this.tabWall.Controls.Add(this.combSource);
-            this.tabWall.Controls.Add(this.labelHelp_wall);
             this.tabWall.Controls.Add(this.pnl_Wall);
             this.tabWall.Controls.Add(this.lst_Channels);
             this.tabWall.Controls.Add(this.btnSend);
@@ -520,15 +506,6 @@ namespace EdgeBlender
             this.combSource.TabIndex = 28;
             this.combSource.SelectedIndexChanged += new System.EventHandler(this.Wall_Changed);
             // 
-            // labelHelp_wall
-            // 
-            this.labelHelp_wall.ForeColor = System.Drawing.Color.White;
-            this.labelHelp_wall.Location = new System.Drawing.Point(10, 312);
-            this.labelHelp_wall.Name = "labelHelp_wall";
-            this.labelHelp_wall.Size = new System.Drawing.Size(255, 90);
-            this.labelHelp_wall.TabIndex = 29;
-            this.labelHelp_wall.Text = "Help text appears here.";
-            // 
             // pnl_Wall
             // 
             this.pnl_Wall.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
@@ -659,7 +636,6 @@ namespace EdgeBlender
         private System.Windows.Forms.TabPage tabAssign;
         private System.Windows.Forms.Panel panel18;
         private System.Windows.Forms.Label label120;
-        private System.Windows.Forms.Label labelHelp_assign;
         private System.Windows.Forms.Button btnNext;
         private System.Windows.Forms.TabPage tabWall;
         private System.Windows.Forms.Label lbl_Displays;
@@ -691,7 +667,6 @@ namespace EdgeBlender
         private System.Windows.Forms.ComboBox combOutputType;
         private System.Windows.Forms.Label lbl_Source;
         private System.Windows.Forms.ComboBox combSource;
-        private System.Windows.Forms.Label labelHelp_wall;
         private System.Windows.Forms.Panel pnl_Wall;
         private System.Windows.Forms.ListView lst_Channels;
         private System.Windows.Forms.ColumnHeader columnHeader1;

@@ -62,7 +62,7 @@ namespace EdgeBlender
         /// and overlapping by the blend on an edge blend, and the (cropped) input is spread over them.
         /// On an edge blend only the inner edges are blended, with the blend size and gamma.
         /// </summary>
-        public static Channel Calc_Channel(clsAll_in_file.EdgeBlender_prog wall, int col, int row, int gamma)
+        private static Channel Calc_Channel(clsAll_in_file.EdgeBlender_prog wall, int col, int row, int gamma)
         {
             Channel ch = new Channel();
             int cropW = wall.cropWidth > 0 ? wall.cropWidth : wall.inputX - wall.cropLeft;
@@ -121,8 +121,6 @@ namespace EdgeBlender
             lbl_Gamma.Visible = num_Gamma.Visible = !bVideoWall;
             combOutputType.Items.AddRange(str_output_type);
             combOutputType.SelectedIndex = 0;
-            Init_Help_Tip();
-            HelpTipsUpdate();
             init_assign();
             if (bFile && clsGlobal.prog_EdgeBlender != null)
             {
@@ -130,18 +128,6 @@ namespace EdgeBlender
             }
             else
                 ctlEdge.SelectedTab = tabAssign;
-        }
-
-        private void Init_Help_Tip()
-        {
-            labelHelp_assign.Text = "Tick the scalers whose outputs drive the " + (bVideoWall ? "video wall" : "edge blend") + ", then press Next";
-            labelHelp_wall.Text = "Set the wall and pick the scaler output of each display; the table shows what each one receives. Press Send to set the scalers.";
-        }
-
-        private void HelpTipsUpdate()
-        {
-            labelHelp_assign.Visible = clsGlobal.bHelpTips;
-            labelHelp_wall.Visible = clsGlobal.bHelpTips;
         }
 
         #region Assignment
@@ -508,12 +494,12 @@ namespace EdgeBlender
 
         private void saveToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            if (onSave != null) onSave();
+            onSave();
         }
 
         private void loadToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            if (onLoad != null) onLoad();
+            onLoad();
             Close();
         }
 

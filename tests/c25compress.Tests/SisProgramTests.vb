@@ -117,7 +117,7 @@ Public Class SisProgramTests
     <Fact>
     Public Sub AKeyedLogoProgrammedReachesItsSlot()
         CType(SisTests.Member(form, "TabControl1"), TabControl).SelectedIndex = 1
-        GetType(c25compress.frm_mainTc).GetField("BackGround", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, SisTests.RedAndBlue())
+        SisTests.SetField(form, "BackGround", SisTests.RedAndBlue())
         CType(SisTests.Member(form, "chkkeyer"), CheckBox).Checked = True
         CType(SisTests.Member(form, "txtlogoname"), TextBox).Text = "logo"
         CType(SisTests.Member(form, "numlogonumber"), NumericUpDown).Value = 2

@@ -14,7 +14,7 @@ Public Class SisTests
         Return GetType(c25compress.frm_mainTc).GetMethod(name, Hidden).Invoke(form, args)
     End Function
 
-    Private Shared Sub SetField(form As Object, name As String, value As Object)
+    Friend Shared Sub SetField(form As Object, name As String, value As Object)
         GetType(c25compress.frm_mainTc).GetField(name, Hidden).SetValue(form, value)
     End Sub
 

@@ -6,6 +6,7 @@ using System.Windows.Forms;
 using CommonLib;
 using ScalerDevice;
 using WindowTools.Tests.Support;
+using static WindowTools.Tests.Support.Units;
 using Xunit;
 
 namespace WindowTools.Tests.Basic
@@ -68,11 +69,6 @@ namespace WindowTools.Tests.Basic
         protected static readonly MouseEventArgs Mouse = new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0);
 
         protected T C<T>(string name) { return Units.Control<T>(u.Form, name); }
-
-        protected static void Raise(Control c, string ev, EventArgs e)
-        {
-            typeof(Control).GetMethod("On" + ev, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(c, new object[] { e });
-        }
 
         protected void Slide(string name, int value)
         {
@@ -353,15 +349,8 @@ namespace WindowTools.Tests.Basic
             C<Button>("btnStore").PerformClick();
             Sent(200, 1);
             // Answers Yes to the reset confirmation.
-            Timer yes = new Timer { Interval = 100 };
-            yes.Tick += delegate
-            {
-                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f != u.Form).ToList())
-                    foreach (Button b in f.Controls.OfType<Button>().Where(b => b.Text.Replace("&", "") == "Yes")) b.PerformClick();
-            };
-            yes.Start();
-            C<Button>("btnReset").PerformClick();
-            yes.Stop();
+            using (new Dialogs(DialogResult.Yes))
+                C<Button>("btnReset").PerformClick();
             Assert.True(Logged("OEM 04 01 55 AA 55 B2"));
             u.D.SetValue(0, 'A', 261, 420);
             C<Button>("btnRefresh").PerformClick();

@@ -2,9 +2,9 @@ using System;
 using System.Net;
 using System.Net.Sockets;
 using System.Text;
-using System.Threading;
 using CommonLib;
 using Communication;
+using WindowTools.Tests.Support;
 using Xunit;
 
 namespace WindowTools.Tests.CommonLibTests
@@ -46,12 +46,6 @@ namespace WindowTools.Tests.CommonLibTests
             unit.GetStream().Write(bytes, 0, bytes.Length);
         }
 
-        private static void WaitFor(Func<bool> done)
-        {
-            DateTime end = DateTime.Now.AddSeconds(5);
-            while (!done() && DateTime.Now < end) Thread.Sleep(10);
-        }
-
         [Fact]
         public void TestSendsTheConnectionReadsAndTakesTheReplies()
         {
@@ -63,7 +57,7 @@ namespace WindowTools.Tests.CommonLibTests
             Assert.Equal("F84004100D297", ReadFrame());
             Send(Encoding.ASCII.GetBytes("F04004100D200016880\r"));
             Assert.Equal("F84004100C489", ReadFrame());
-            WaitFor(() => scaler.version == 360);
+            Units.WaitFor(() => scaler.version == 360);
             Assert.Equal(360, scaler.version);
         }
 
@@ -75,12 +69,12 @@ namespace WindowTools.Tests.CommonLibTests
             unit = listener.AcceptTcpClient();
             // Version and resolution count complete the test, whose handler throws on the reader.
             Send(Encoding.ASCII.GetBytes("F04004100D200016880\rF04004100D800000830\r"));
-            WaitFor(() => scaler.testOK);
+            Units.WaitFor(() => scaler.testOK);
             Assert.True(scaler.testOK);
 
             scaler.cur_statue = UART_STATE.TESTCARD;
             Send(0x53, 0x02, 0x40, 0x95);
-            WaitFor(() => scaler.sis_back);
+            Units.WaitFor(() => scaler.sis_back);
             Assert.True(scaler.sis_back);
         }
 

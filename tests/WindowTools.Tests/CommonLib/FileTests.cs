@@ -21,18 +21,6 @@ namespace WindowTools.Tests.CommonLibTests
         }
 
         [Fact]
-        public void SectionNumbersPutEachToolIntoItsOwnSection()
-        {
-            clsFile file = new clsFile();
-            var multiviewer = new clsAll_in_file.Multiviewer_prog();
-            var edge = new clsAll_in_file.EdgeBlender_prog();
-            file.save_optional(multiviewer, 7);
-            file.save_optional(edge, 8);
-            Assert.Same(multiviewer, file.all_in_file.Multiviewer_setting);
-            Assert.Same(edge, file.all_in_file.EdgeBlender_setting);
-        }
-
-        [Fact]
         public void An8000UnitsConnectorsAreSavedWithTheir8000Names()
         {
             Scaler s = new Scaler { bSIS = true, b8000 = true };

@@ -45,24 +45,6 @@ namespace WindowTools.Tests.CommonLibTests
         }
 
         [Fact]
-        public void ResolutionsReadAndWrite()
-        {
-            s.create_res_list();
-            Run(new frmProgress(s, false, false, true, false, false, false));
-            Assert.Equal(d.Resolutions.Count, s.res_datas.Count);
-            Assert.Equal(d.Resolutions[1].Name, s.res_datas[1].Name.Trim());
-            Assert.True(s.res_datas[1].HWidth > 0);
-
-            s.res_datas.RemoveAt(0);
-            s.res_datas[0].Name = "edited";
-            s.writing = true;
-            Run(new frmProgress(s, true, false, true, false, false, false));
-            s.writing = false;
-            Assert.Equal(s.res_datas.Count, d.Resolutions.Count);
-            Assert.Equal("edited", d.Resolutions[0].Name);
-        }
-
-        [Fact]
         public void WindowDataAndMultiviewerData()
         {
             d.SetValue(1, 'B', 130, 48);

@@ -4,18 +4,19 @@ using System.IO;
 using System.Linq;
 using System.Reflection;
 using CommonLib;
+using WindowTools.Tests.Support;
 using Xunit;
 
 namespace WindowTools.Tests.Database
 {
     // The product lookups of Scaler on the WTSDB.mdb the build creates beside the test assembly.
-    public class ProductDbTests
+    public class ProductDbTests : IDisposable
     {
-        static void UseShippedDb()
+        private Units units = new Units();
+
+        public void Dispose()
         {
-            clsGlobal.bFile = false;
-            clsGlobal.dbSource = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
-            Assert.True(new clsDB().setDB());
+            units.Dispose();
         }
 
         // Hands Scaler the unit's reply to the product type read (command 196 = 0xC4), one
@@ -33,7 +34,6 @@ namespace WindowTools.Tests.Database
         [Fact]
         public void ProductIndexFillsCountsFlagsAndOutputs()
         {
-            UseShippedDb();
             Scaler s = AnswerProductType(126);
 
             Assert.Equal("C2-8000-UNKNOWN", s.productLabel);
@@ -52,7 +52,6 @@ namespace WindowTools.Tests.Database
         [Fact]
         public void ProductLabelFillsCountsAndDerivedFlags()
         {
-            UseShippedDb();
             Scaler sis = new Scaler();
             sis.set_product("2375A");
             Assert.Equal(2, sis.s_output.Count);
@@ -68,7 +67,6 @@ namespace WindowTools.Tests.Database
         [Fact]
         public void ValidDataTypesHoldTheWindowCommandsOfTheProduct()
         {
-            UseShippedDb();
             Scaler s8000 = AnswerProductType(126);
             Scaler s6204 = AnswerProductType(114);
 
@@ -85,7 +83,6 @@ namespace WindowTools.Tests.Database
         [Fact]
         public void SourceDataTypesFollowTheInputTypeColumns()
         {
-            UseShippedDb();
             Scaler s = AnswerProductType(109);
 
             Assert.Subset(new HashSet<int>(s.RGB_Dt), new HashSet<int> { 163, 182, 254, 531, 576 });

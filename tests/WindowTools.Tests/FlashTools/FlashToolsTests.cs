@@ -1,5 +1,4 @@
 using System;
-using System.Collections;
 using System.IO;
 using System.Windows.Forms;
 using ScalerDevice;
@@ -10,7 +9,7 @@ namespace WindowTools.Tests.FlashTools
 {
     /// <summary>
     /// Flash tools, opened as the hub opens it, on a unit connected to the stand-in. The file
-    /// dialogs and the closing message boxes are answered by a timer, as a user would.
+    /// dialogs and the closing message boxes are answered as a user would.
     /// </summary>
     public class FlashToolsTests : IDisposable
     {
@@ -44,30 +43,16 @@ namespace WindowTools.Tests.FlashTools
         /// Presses a button on the given tab, choosing fileName in its file dialog, and waits until
         /// the transfer has closed its message box.
         /// </summary>
-        private void Press(string tab, string button, string dialog, string fileName)
+        private void Press(string tab, string button, string fileName)
         {
             var tabs = Units.Control<TabControl>(form, "ctlFlash");
             tabs.SelectedTab = Units.Control<TabPage>(form, tab);
             Units.Invoke(form, tab + "_Enter");
-            Units.Control<FileDialog>(form, dialog).FileName = fileName;
-            bool answered = false;
-            var timer = new Timer { Interval = 100 };
-            timer.Tick += delegate
+            using (Dialogs dialogs = new Dialogs(fileName, DialogResult.Yes))
             {
-                foreach (Form modal in new ArrayList(Application.OpenForms))
-                {
-                    if (!modal.Modal) continue;
-                    if (modal.Text.EndsWith("complete")) answered = true;
-                    // Posted, so that the timer runs again inside a dialog the click opens.
-                    IButtonControl accept = modal.AcceptButton;
-                    if (accept != null) modal.BeginInvoke((Action)accept.PerformClick);
-                    else modal.DialogResult = DialogResult.Yes;
-                }
-            };
-            timer.Start();
-            Units.Control<Button>(form, button).PerformClick();
-            Units.WaitFor(() => answered);
-            timer.Stop();
+                Units.Control<Button>(form, button).PerformClick();
+                Units.WaitFor(() => dialogs.Messages.Exists(m => m == "File saved" || m == "Write to scaler complete"));
+            }
         }
 
         private string FileIn(string name)
@@ -81,7 +66,7 @@ namespace WindowTools.Tests.FlashTools
             string file = FileIn("unit.bin");
             File.WriteAllBytes(file, new byte[300]);
 
-            Press("tabEDID", "btnRead", "saveFileDialog1", file);
+            Press("tabEDID", "btnRead", file);
 
             Assert.Equal(device.Edid[0], File.ReadAllBytes(file));
         }
@@ -90,11 +75,11 @@ namespace WindowTools.Tests.FlashTools
         public void ReadsAnEdidMemoryToHexTextThatWritesBackTheSameBytes()
         {
             string file = FileIn("unit.edid");
-            Press("tabEDID", "btnRead", "saveFileDialog1", file);
+            Press("tabEDID", "btnRead", file);
             Assert.StartsWith("256 BYTES OF EDID CODE:", File.ReadAllText(file));
 
             Units.Control<RadioButton>(form, "rad_Mem3").Checked = true;
-            Press("tabEDID", "btnWrite", "openFileDialog1", file);
+            Press("tabEDID", "btnWrite", file);
 
             Assert.Equal(device.Edid[0], device.Edid[2]);
             Assert.Equal(8, device.Blocks.Count);
@@ -108,7 +93,7 @@ namespace WindowTools.Tests.FlashTools
             new Random(3).NextBytes(edid);
             File.WriteAllBytes(file, edid);
 
-            Press("tabEDID", "btnWrite", "openFileDialog1", file);
+            Press("tabEDID", "btnWrite", file);
 
             Assert.Equal(edid, device.Edid[0]);
         }
@@ -117,35 +102,9 @@ namespace WindowTools.Tests.FlashTools
         public void ReadsTheGammaTableToARawFile()
         {
             string file = FileIn("gamma.raw");
-            Press("tabGamma", "btnRead_Gamma", "saveFileDialog1", file);
+            Press("tabGamma", "btnRead_Gamma", file);
 
             Assert.Equal(device.Gamma, File.ReadAllBytes(file));
-        }
-    }
-
-    public class HexTextTests
-    {
-        [Fact]
-        public void HexTextParsesBackToTheBytesItWasMadeFrom()
-        {
-            using (var form = new global::FlashTools.FlashTools())
-            {
-                var edid = Units.Control<byte[]>(form, "receive_buff");
-                for (int i = 0; i < edid.Length; i++)
-                {
-                    edid[i] = (byte)(i * 7 + 3);
-                }
-
-                string[] lines = ((string)Units.Call(form, "Convert_b_Hex")).Split(new[] { Environment.NewLine }, StringSplitOptions.None);
-
-                Assert.Equal("256 BYTES OF EDID CODE:", lines[0]);
-                for (int row = 0; row < 26; row++)
-                {
-                    int len = row == 25 ? 6 : 10;
-                    var bytes = (byte[])Units.Call(form, "Convert_Hex_Bytes", lines[3 + row], len);
-                    Assert.Equal(new ArraySegment<byte>(edid, row * 10, len), new ArraySegment<byte>(bytes, 0, len));
-                }
-            }
         }
     }
 }

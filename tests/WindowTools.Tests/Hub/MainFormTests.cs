@@ -127,6 +127,21 @@ namespace WindowTools.Tests.Hub
         }
 
         [Fact]
+        public void EventManagerListsOnlyThe8000Units()
+        {
+            Scaler unit8000 = units.Connect();
+            units.Connect(new Dictionary<int, int> { { 196, 114 } });
+            Set_prog(true);
+            Tool("btn8000").PerformClick();
+
+            Assert.Equal(unit8000.scaler_display, Assert.Single(Units.Control<ListBox>(main.Form8000, "lstScaler").Items));
+        }
+
+        /// <summary>
+        /// The hub loads the .dmc file, tests its units and opens the edge blender from the file:
+        /// the wall is the file's, and Send gives each unit the file's channel as it was saved.
+        /// </summary>
+        [Fact]
         public void LoadingADmcFileGivesTheEdgeBlenderItsWallAndUnits()
         {
             string dmc = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "wall2x1.dmc"));
@@ -149,6 +164,18 @@ namespace WindowTools.Tests.Hub
             edge.Setting_Save();
             Assert.Equal(2, edge.EdgeBlender_setting.X);
             Assert.Equal(1, edge.EdgeBlender_setting.Y);
+            Units.Control<Button>(edge, "btnSend").PerformClick();
+            Assert.True(Units.WaitFor(() => clsGlobal.Tested_S_List.TrueForAll(s => !s.busy
+                && s.s_output.TrueForAll(op => op.s_win.TrueForAll(w => w.MsgWrite.Count == 0))), 20000));
+
+            // The file's channel 1 (second unit): its half of the input, blended on the left with
+            // gamma 100, at output resolution 5, as saved.
+            ScalerDevice.Device right = units.Devices[1];
+            Assert.Equal(896, right.Value(0, 'A', (int)dtCommand.win1_hsizeSource));
+            Assert.Equal(1024, right.Value(0, 'A', (int)dtCommand.win1_hsize));
+            Assert.Equal(1, right.Value(0, 'A', (int)dtCommand.win1_edgeblend_enable));
+            Assert.Equal(100, right.Value(0, 'A', (int)dtCommand.win1_eb_hbgamma));
+            Assert.Equal(5, right.Value(0, 'A', (int)dtCommand.win1_resolution));
         }
     }
 }

@@ -37,9 +37,9 @@ namespace WindowTools.Tests.MultiView
             Form = new global::MultiView.MultiView(false);
             Form.Show();
             Units.Control<CheckBox[]>(Form, "chk_scaler")[1].Checked = true;
-            MultiViewTests.Call(Form, "btnNext_Click", null, EventArgs.Empty);
+            Units.Invoke(Form, "btnNext_Click");
             using (new Dialogs(DialogResult.Yes))
-                MultiViewTests.Call(Form, "btnConfig_Click", null, EventArgs.Empty);
+                Units.Invoke(Form, "btnConfig_Click");
             Idle();
         }
 
@@ -70,11 +70,6 @@ namespace WindowTools.Tests.MultiView
             f = c.Form;
         }
 
-        internal static void Call(object target, string handler, object sender, EventArgs e)
-        {
-            Units.Call(target, handler, sender ?? target, e);
-        }
-
         private T Get<T>(string name)
         {
             return Units.Control<T>(f, name);
@@ -87,8 +82,7 @@ namespace WindowTools.Tests.MultiView
 
         private static void Mouse(Control ctl, string what, int x, int y)
         {
-            typeof(Control).GetMethod("OnMouse" + what, BindingFlags.Instance | BindingFlags.NonPublic)
-                .Invoke(ctl, new object[] { new MouseEventArgs(MouseButtons.Left, 1, x, y, 0) });
+            Units.Raise(ctl, "Mouse" + what, new MouseEventArgs(MouseButtons.Left, 1, x, y, 0));
         }
 
         /// <summary>Clicks a window on the canvas ("unit2" + index) and returns it.</summary>
@@ -156,17 +150,17 @@ namespace WindowTools.Tests.MultiView
             System.Collections.IList units = Get<System.Collections.IList>("Lst_unit");
             Scaler first = c.A.MultiViewer_index == 0 ? c.A : c.B, second = first == c.A ? c.B : c.A;
             second.s_output[0].s_win[0].dt_win[138] = 2;
-            Call(units[0], "btnLeft_Click", Units.Control<Button>(units[0], "btnRight"), EventArgs.Empty);
+            Units.Call(units[0], "btnLeft_Click", Units.Control<Button>(units[0], "btnRight"), EventArgs.Empty);
             Assert.Equal(0, second.MultiViewer_index);
             Assert.True(first.bLast_Multiviewer);
             Assert.False(second.bLast_Multiviewer);
             // The new first unit's lock mode 2 shows as the background input.
             Assert.True(Get<CheckBox>("chkBGInput").Checked);
             units = Get<System.Collections.IList>("Lst_unit");
-            Call(units[1], "btnLeft_Click", Units.Control<Button>(units[1], "btnLeft"), EventArgs.Empty);
+            Units.Call(units[1], "btnLeft_Click", Units.Control<Button>(units[1], "btnLeft"), EventArgs.Empty);
             Assert.Equal(0, first.MultiViewer_index);
             // The canvas is built again in the order it had.
-            Call(f, "btnConfig_Click", null, EventArgs.Empty);
+            Units.Invoke(f, "btnConfig_Click");
             c.Idle();
         }
 
@@ -176,11 +170,11 @@ namespace WindowTools.Tests.MultiView
             CheckBox bg = Get<CheckBox>("chkBGInput");
             Device d = Dev(c.A.bLast_Multiviewer ? c.A : c.B);
             bg.Checked = false;
-            Call(f, "chkBGInput_MouseDown", bg, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
+            Units.Call(f, "chkBGInput_MouseDown", bg, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
             bg.Checked = true;
             Wait(d, 'A', 266, 2);
             Wait(d, 'A', 329, 16);
-            Call(f, "chkBGInput_MouseDown", bg, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
+            Units.Call(f, "chkBGInput_MouseDown", bg, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
             bg.Checked = false;
             Wait(d, 'A', 266, 0);
             Assert.Equal(16, d.Value(0, 'A', 329));
@@ -218,8 +212,8 @@ namespace WindowTools.Tests.MultiView
         private void Type(TextBox box, string text)
         {
             box.Text = text;
-            Call(f, "txtZoom_KeyUp", box, new KeyEventArgs(Keys.D0));
-            Call(f, "txtZoom_KeyUp", box, new KeyEventArgs(Keys.Return));
+            Units.Call(f, "txtZoom_KeyUp", box, new KeyEventArgs(Keys.D0));
+            Units.Call(f, "txtZoom_KeyUp", box, new KeyEventArgs(Keys.Return));
         }
 
         [Fact]
@@ -235,7 +229,7 @@ namespace WindowTools.Tests.MultiView
             // Typed without Return: sent when typing pauses.
             c.Idle();
             y.Text = "24";
-            Call(f, "txtZoom_KeyUp", y, new KeyEventArgs(Keys.D4));
+            Units.Call(f, "txtZoom_KeyUp", y, new KeyEventArgs(Keys.D4));
             Assert.True(Units.WaitFor(() => d.Value(0, 'D', 541) == 24, 6000));
         }
 
@@ -247,15 +241,15 @@ namespace WindowTools.Tests.MultiView
             Get<TextBox>("txtPanH").Text = "50";
             Get<TextBox>("txtPanV").Text = "50";
             Get<TrackBar>("trkZoom").Value = 200;
-            Call(f, "trkZoom_MouseUp", Get<TrackBar>("trkZoom"), new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
+            Units.Call(f, "trkZoom_MouseUp", Get<TrackBar>("trkZoom"), new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
             // No input resolution was read, so the input is 1280x1024: half of it, centred.
             Wait(d, 'B', 540, 640);
             Wait(d, 'B', 542, 512);
             Wait(d, 'B', 539, 320);
             Wait(d, 'B', 541, 256);
             Button plus = Get<Button>("btnPanHPlus");
-            Call(f, "btnPanHPlus_Click", plus, EventArgs.Empty);
-            Call(f, "PanHChange", plus, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
+            Units.Call(f, "btnPanHPlus_Click", plus, EventArgs.Empty);
+            Units.Call(f, "PanHChange", plus, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
             Wait(d, 'B', 539, 1280 * 52 / 200);
         }
 
@@ -264,7 +258,7 @@ namespace WindowTools.Tests.MultiView
         {
             Pick(c.A.scalerName + "0");
             Get<TextBox>("txtOUT_H").Text = "1600";
-            Call(f, "btnAspReset_Click", null, EventArgs.Empty);
+            Units.Invoke(f, "btnAspReset_Click");
             Wait(Dev(c.A), 'A', 546, 1600 * 1024 / 1280);
         }
 
@@ -275,28 +269,28 @@ namespace WindowTools.Tests.MultiView
             Device d = Dev(c.B);
             CheckBox on = Get<CheckBox>("chkWindowEnable"), border = Get<CheckBox>("chkBorber");
             on.Checked = false;
-            Call(f, "chkWindowEnable_MouseUp", on, null);
+            Units.Call(f, "chkWindowEnable_MouseUp", on, null);
             Wait(d, 'B', 299, 0);
             Assert.False(w.bEnable);
             on.Checked = true;
-            Call(f, "chkWindowEnable_MouseUp", on, null);
+            Units.Call(f, "chkWindowEnable_MouseUp", on, null);
             Wait(d, 'B', 299, 1);
             Assert.True(w.bEnable);
             border.Checked = true;
-            Call(f, "chkBorber_MouseUp", border, null);
+            Units.Call(f, "chkBorber_MouseUp", border, null);
             Wait(d, 'B', 336, 1);
             Get<TrackBar>("trk_H_Size").Value = 5;
-            Call(f, "trk_H_Size_MouseUp", null, null);
+            Units.Call(f, "trk_H_Size_MouseUp", f, null);
             Wait(d, 'B', 337, 5);
             Wait(d, 'B', 338, 5);
             foreach (string t in new[] { "trk_Y_Border", "trk_U_Border", "trk_V_Border" }) Get<TrackBar>(t).Value = 255;
-            Call(f, "trk_Y_Border_MouseUp", null, null);
+            Units.Call(f, "trk_Y_Border_MouseUp", f, null);
             // White in HD video range.
             Wait(d, 'B', 341, 235);
             Wait(d, 'B', 342, 128);
             Wait(d, 'B', 343, 128);
             Get<TrackBar>("trk_Opacity").Value = 40;
-            Call(f, "trk_Opacity_MouseUp", null, null);
+            Units.Call(f, "trk_Opacity_MouseUp", f, null);
             Wait(d, 'B', 344, 40);
         }
 
@@ -315,9 +309,9 @@ namespace WindowTools.Tests.MultiView
             Type(Get<TextBox>("txtOUT_H"), "960");
             Assert.True(Units.WaitFor(() => c.A.s_output[0].s_win[2].dt_win[SubAddress.ADDR_SW_OUTHSIZE] == 960));
             Button src = Source(c.A);
-            Call(f, "src_MouseDown", src, new MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0));
+            Units.Call(f, "src_MouseDown", src, new MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0));
             int chip = c.A.lst_Src.First(x => x.src == src.Name).iChip;
-            Call(f, "pnl_win_DragDrop", w, new DragEventArgs(new DataObject(src.Text), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy));
+            Units.Call(f, "pnl_win_DragDrop", w, new DragEventArgs(new DataObject(src.Text), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy));
             Wait(d, 'C', 130, chip);
             Wait(d, 'C', 546, 960 * 720 / 1280);
         }
@@ -327,15 +321,15 @@ namespace WindowTools.Tests.MultiView
         {
             Pick(c.B.scalerName + "0");
             Button src = Source(c.B);
-            Call(f, "src_MouseDown", src, new MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0));
+            Units.Call(f, "src_MouseDown", src, new MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0));
             c.Idle();
             int chip = c.B.lst_Src.First(x => x.src == src.Name).iChip;
             Device d = Dev(c.B);
             Get<TextBox>("txtLabel").Text = "CAM 1";
-            Call(f, "btnWrite_Click", null, EventArgs.Empty);
+            Units.Invoke(f, "btnWrite_Click");
             Assert.Equal("CAM 1", d.Label(chip).TrimEnd());
             Assert.StartsWith("CAM 1", src.Text.Split('\n')[1]);
-            Call(f, "btnPos_Click", Get<RadioButton>("btnPos_5"), EventArgs.Empty);
+            Units.Call(f, "btnPos_Click", Get<RadioButton>("btnPos_5"), EventArgs.Empty);
             Assert.True(Units.WaitFor(() => d.SourceValue(chip, 589) == 2 && d.SourceValue(chip, 590) == 3));
             c.Idle();
             Get<ComboBox>("comb_ForeColor").SelectedIndex = 4;
@@ -349,7 +343,7 @@ namespace WindowTools.Tests.MultiView
             Layer_ctl dragged = layers.Controls.OfType<Layer_ctl>().First(x => x.window_index == 0);
             Layer_ctl target = layers.Controls.OfType<Layer_ctl>().First(x => x.window_index == 3);
             System.Drawing.Point p = layers.PointToScreen(new System.Drawing.Point(target.Left + 2, target.Top + 2));
-            Call(f, "Layer_DragDrop", layers, new DragEventArgs(new DataObject(dragged), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move));
+            Units.Call(f, "Layer_DragDrop", layers, new DragEventArgs(new DataObject(dragged), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move));
             Wait(Dev(dragged.linked_scaler), 'A', 324, 4);
         }
 
@@ -358,7 +352,7 @@ namespace WindowTools.Tests.MultiView
         {
             foreach (Device d in c.Units.Devices) d.SetValue(0, 'A', 545, 70);
             using (new Dialogs(DialogResult.OK))
-                Call(f, "preset_store_Click", Get<Button>("preset3_store"), EventArgs.Empty);
+                Units.Call(f, "preset_store_Click", Get<Button>("preset3_store"), EventArgs.Empty);
             foreach (Device d in c.Units.Devices)
             {
                 Wait(d, 'A', 551, 3);
@@ -366,7 +360,7 @@ namespace WindowTools.Tests.MultiView
             }
             Control before = Get<Panel>("pnl_display").Controls[0];
             using (new Dialogs(DialogResult.OK))
-                Call(f, "preset_run_Click", Get<Button>("preset3_run"), EventArgs.Empty);
+                Units.Call(f, "preset_run_Click", Get<Button>("preset3_run"), EventArgs.Empty);
             foreach (Device d in c.Units.Devices) Wait(d, 'A', 545, 70);
             // The canvas is read back and rebuilt once the units had time to load it.
             Assert.True(Units.WaitFor(() => !Get<Panel>("pnl_display").Controls.Contains(before), 8000));
@@ -380,7 +374,7 @@ namespace WindowTools.Tests.MultiView
             Device d = c.Units.Devices[0];
             lock (d.Log) reads = d.Log.Count;
             d.SetValue(0, 'B', 544, 777);
-            Call(f, "btnRefresh_Click", null, EventArgs.Empty);
+            Units.Invoke(f, "btnRefresh_Click");
             Assert.Equal(2, Get<System.Collections.IList>("Lst_unit").Count);
             Assert.Equal(777, c.A.s_output[0].s_win[1].dt_win[SubAddress.ADDR_SW_OUTHSIZE]);
             lock (d.Log) Assert.Contains(d.Log.Skip(reads), l => l.Contains("win=Z") && l.Contains("cmd=324"));
@@ -391,7 +385,7 @@ namespace WindowTools.Tests.MultiView
         {
             bool saved = false;
             f.onSave += delegate { saved = true; };
-            Call(f, "saveAsToolStripMenuItem_Click", null, EventArgs.Empty);
+            Units.Invoke(f, "saveAsToolStripMenuItem_Click");
             Assert.True(saved);
             f.Setting_Save();
             Assert.Equal(new[] { "unit1", "unit2" }, f.M_View_setting.AssignedScalers.Select(x => x.scaler_name));
@@ -414,7 +408,7 @@ namespace WindowTools.Tests.MultiView
             using (global::MultiView.MultiView f = new global::MultiView.MultiView(false))
             {
                 f.Show();
-                MultiViewTests.Call(f, "btnNext_Click", null, EventArgs.Empty);
+                Units.Invoke(f, "btnNext_Click");
                 Assert.Equal("tabAssign", Units.Control<TabControl>(f, "ctlMultiViewer").SelectedTab.Name);
                 f.Close();
             }

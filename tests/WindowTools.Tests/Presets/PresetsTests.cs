@@ -49,7 +49,7 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
-        public void A_stored_preset_run_later_restores_the_units_window_values()
+        public void AStoredPresetRunLaterRestoresTheUnitsWindowValues()
         {
             Scaler s0 = units.Connect(), s1 = units.Connect();
             Device d0 = units.Devices[0], d1 = units.Devices[1];
@@ -69,7 +69,7 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
-        public void Macro_runs_on_the_unit_with_one_button_a_macro()
+        public void MacroRunsOnTheUnitWithOneButtonAMacro()
         {
             units.Connect();
             using (var f = Open("Macro", false))
@@ -83,7 +83,7 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
-        public void Save_asks_to_read_preset_data_and_the_saved_section_restores_the_form()
+        public void SaveAsksToReadPresetDataAndTheSavedSectionRestoresTheForm()
         {
             units.Connect();
             Scaler s1 = units.Connect();
@@ -115,7 +115,7 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
-        public void Macro_form_restores_from_its_own_section_beside_a_preset_section()
+        public void MacroFormRestoresFromItsOwnSectionBesideAPresetSection()
         {
             Scaler s0 = units.Connect();
             clsAll_in_file.macro_prog saved = null;
@@ -144,7 +144,7 @@ namespace WindowTools.Tests.Presets
         }
 
         [Fact]
-        public void A_unit_with_more_than_50_presets_gets_a_button_each()
+        public void AUnitWithMoreThan50PresetsGetsAButtonEach()
         {
             units.Connect().preset_numbers = 60;
             using (var f = Open("Preset", false))

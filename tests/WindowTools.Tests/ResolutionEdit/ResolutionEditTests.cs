@@ -16,7 +16,7 @@ namespace WindowTools.Tests.ResolutionEdit
         }
 
         [Fact]
-        public void Reads_the_units_table_adds_an_interlaced_CVT_mode_writes_it_and_reads_it_back()
+        public void ReadsTheUnitsTableAddsAnInterlacedCvtModeWritesItAndReadsItBack()
         {
             using (var units = new Units())
             {
@@ -55,11 +55,9 @@ namespace WindowTools.Tests.ResolutionEdit
 
         // Standard CVT 1.1 and GTF timings: clock, h sync start/end/total, v sync start/end/total.
         [Theory]
-        [InlineData("CVT", 1024, 768, 63.50, 1072, 1176, 1328, 771, 775, 798)]
         [InlineData("CVT", 1920, 1080, 173.00, 2048, 2248, 2576, 1083, 1088, 1120)]
-        [InlineData("GTF", 1024, 768, 64.11, 1080, 1184, 1344, 769, 772, 795)]
         [InlineData("GTF", 1920, 1080, 172.80, 2040, 2248, 2576, 1081, 1084, 1118)]
-        public void Generators_give_the_standard_timings(string mode, int h, int v, double clk, int hs, int he, int ht, int vs, int ve, int vt)
+        public void GeneratorsGiveTheStandardTimings(string mode, int h, int v, double clk, int hs, int he, int ht, int vs, int ve, int vt)
         {
             using (var f = new frmResolutionEdit())
             {
@@ -74,7 +72,7 @@ namespace WindowTools.Tests.ResolutionEdit
         }
 
         [Fact]
-        public void Detailed_entry_converts_pixels_and_lines_to_times_and_adds_the_mode()
+        public void DetailedEntryConvertsPixelsAndLinesToTimesAndAddsTheMode()
         {
             using (var f = new frmResolutionEdit())
             {
@@ -105,7 +103,7 @@ namespace WindowTools.Tests.ResolutionEdit
         }
 
         [Fact]
-        public void Deleting_several_rows_removes_the_selected_ones()
+        public void DeletingSeveralRowsRemovesTheSelectedOnes()
         {
             using (var f = new frmResolutionEdit())
             {

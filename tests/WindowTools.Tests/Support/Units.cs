@@ -27,6 +27,8 @@ namespace WindowTools.Tests.Support
         {
             clsGlobal.dbSource = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
             new clsDB().setDB();
+            // A .dmc file loaded by an earlier test stays in force until the next load.
+            clsGlobal.bEMC_file_load = false;
         }
 
         /// <summary>
@@ -108,6 +110,14 @@ namespace WindowTools.Tests.Support
         public static object Call(object target, string name, params object[] args)
         {
             return target.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);
+        }
+
+        /// <summary>
+        /// Raises a control's event (On + ev) as the control does itself.
+        /// </summary>
+        public static void Raise(Control c, string ev, EventArgs e)
+        {
+            typeof(Control).GetMethod("On" + ev, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(c, new object[] { e });
         }
 
         /// <summary>
