@@ -652,9 +652,14 @@ namespace CommonLib
                     #endregion
 
                     #region fill source. save dt in source(channel)
-                    clsGlobal.Tested_S_List[i].output_numbers = all_in_file.s_detail[i].dt_output_val.Count;
+                    // A unit saved before its window values were read has no outputs in the file;
+                    // it keeps the outputs set_product made for its product.
+                    if (all_in_file.s_detail[i].dt_output_val.Count > 0)
+                    {
+                        clsGlobal.Tested_S_List[i].output_numbers = all_in_file.s_detail[i].dt_output_val.Count;
 
-                    fill_op_dt(i);
+                        fill_op_dt(i);
+                    }
                     #endregion
 
                     #region fill preset
