@@ -47,6 +47,9 @@ namespace ScalerDevice
         const int EDID_LEN = 256;
 
         const int CMD_RESOLUTIONS = 216;
+        const int CMD_OUTPUT_RES = 131;
+        /// <summary>The output resolution until one is written: entry 6 (1-based) of the table, 1920x1080@60.</summary>
+        const int OUTPUT_RES = 6;
         const int CMD_CHIP = 404;
         const int CMD_CONNECTOR = 405;
         const int CMD_PRESET_SELECT = 0x225;
@@ -328,7 +331,8 @@ namespace ScalerDevice
             }
             if (src == 0 && Identity.TryGetValue(cmd, out v)) return v;
             if (src != 0) return srcValues.TryGetValue((src, cmd), out v) ? v : 0;
-            return winValues.TryGetValue((output, win, cmd), out v) ? v : 0;
+            if (winValues.TryGetValue((output, win, cmd), out v)) return v;
+            return cmd == CMD_OUTPUT_RES ? OUTPUT_RES : 0;
         }
 
         /// <summary>

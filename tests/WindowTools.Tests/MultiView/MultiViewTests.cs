@@ -26,8 +26,7 @@ namespace WindowTools.Tests.MultiView
             B = Units.Connect();
             foreach (Device d in Units.Devices)
             {
-                // Output 1920x1080, the last entry of the table; windows A-D on, in layers 1-4.
-                d.SetValue(0, 'A', 131, 6);
+                // Windows A-D on, in layers 1-4; the output is the stand-in's own, 1920x1080.
                 for (int w = 0; w < 4; w++)
                 {
                     d.SetValue(0, 'A' + w, 299, 1);
