@@ -56,7 +56,7 @@ namespace WindowTools.Tests.Hub
         /// <summary>
         /// Closes Configure Scalers once every unit it tests has answered.
         /// </summary>
-        private static Func<Form, bool> CloseWhenTested()
+        internal static Func<Form, bool> CloseWhenTested()
         {
             return f => f is frmScalerAssign && clsGlobal.Tested_S_List.TrueForAll(s => s.testOK && !s.busy && s.MsgRead.Count == 0) && Close(f);
         }

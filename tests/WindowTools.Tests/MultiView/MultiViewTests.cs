@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
@@ -417,6 +418,51 @@ namespace WindowTools.Tests.MultiView
                 Assert.Equal("tabAssign", Units.Control<TabControl>(f, "ctlMultiViewer").SelectedTab.Name);
                 f.Close();
             }
+        }
+
+        [Fact]
+        public void AloneItLoadsASuiteFileAndSavesIt()
+        {
+            string path = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".xml"), again = Path.ChangeExtension(path, ".again.xml");
+            using (Units units = new Units())
+            {
+                units.Connect();
+                units.Connect();
+                WindowToolsApp.MainForm main;
+                using (new Dialogs(DialogResult.OK))
+                    main = new WindowToolsApp.MainForm();
+                main.Show();
+                Units.Call(main, "set_prog", true);
+                Units.Control<Button>(main, "btnMultiview").PerformClick();
+                Form suite = Units.Control<Form>(main, "M_View_Form");
+                Units.Control<CheckBox[]>(suite, "chk_scaler")[1].Checked = true;
+                using (new Dialogs(path, DialogResult.OK))
+                    Units.Invoke(main, "saveAsToolStripMenuItem_Click");
+                suite.Dispose();
+                main.Dispose();
+
+                Type program = typeof(global::MultiView.MultiView).Assembly.GetType("MultiView.Program");
+                program.GetMethod("Start", BindingFlags.Static | BindingFlags.NonPublic).Invoke(null, new object[] { false });
+                FieldInfo form = program.GetField("form", BindingFlags.Static | BindingFlags.NonPublic);
+                Form alone = (Form)form.GetValue(null);
+                using (new Dialogs(path, Hub.MainFormTests.CloseWhenTested()))
+                    Units.Invoke(alone, "loadToolStripMenuItem_Click");
+                Form loaded = (Form)form.GetValue(null);
+                Assert.True(alone.IsDisposed);
+                Assert.Equal(new[] { "unit1", "unit2" }, clsGlobal.Tested_S_List.ConvertAll(s => s.scalerName));
+                Assert.True(clsGlobal.Tested_S_List.TrueForAll(s => s.testOK));
+                // The second unit is checked only by the file's Multiviewer section.
+                Assert.All(Units.Control<CheckBox[]>(loaded, "chk_scaler"), x => Assert.True(x.Checked));
+
+                using (new Dialogs(again))
+                    Units.Invoke(loaded, "saveAsToolStripMenuItem_Click");
+                string saved = File.ReadAllText(again);
+                Assert.Contains("<comm_addr>" + Units.Address(1) + "</comm_addr>", saved);
+                Assert.Contains("<scaler_name>unit2</scaler_name>", saved);
+                loaded.Close();
+            }
+            File.Delete(path);
+            File.Delete(again);
         }
     }
 }
