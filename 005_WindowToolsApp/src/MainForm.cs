@@ -228,14 +228,28 @@ namespace WindowToolsApp
         }
 
         /// <summary>
-        /// Scalers are closed before the form is disposed and the application exits.
+        /// Closes the form as its close box does: FormClosing closes the scalers and the tool forms,
+        /// FormClosed ends the application.
         /// </summary>
         private void exitToolStripMenuItem_Click(object sender, EventArgs e)
         {
-            clear_all();
+            this.Close();
+        }
 
-            this.Dispose();
-            Application.Exit();
+        /// <summary>
+        /// The scalers are closed first, then each tool form is closed and asks its own question
+        /// while this form still stands: under Mono, a question asked after this form is disposed
+        /// takes the end of the message loop that the disposing posted as its own end (Cancel),
+        /// and an end posted once this form is gone is lost. A tool form kept open keeps the program.
+        /// </summary>
+        private void MainForm_FormClosing(object sender, FormClosingEventArgs e)
+        {
+            clear_all();
+            foreach (Form f in new System.Collections.ArrayList(Application.OpenForms))
+            {
+                if (f != this) f.Close();
+            }
+            e.Cancel = Application.OpenForms.Count > 1;
         }
 
         /// <summary>
@@ -1585,6 +1599,7 @@ namespace WindowToolsApp
             this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
             this.Text = "CORIOtools Suite";
             this.Load += new System.EventHandler(this.MainForm_Load);
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.MainForm_FormClosing);
             this.FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.MainForm_FormClosed);
             this.menuStrip1.ResumeLayout(false);
             this.menuStrip1.PerformLayout();

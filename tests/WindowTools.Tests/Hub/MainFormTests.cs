@@ -127,6 +127,33 @@ namespace WindowTools.Tests.Hub
         }
 
         [Fact]
+        public void ExitWithPresetOpenAsksPresetThenEndsTheLoopAndClosesTheUnits()
+        {
+            Scaler unit = units.Connect();
+            Set_prog(true);
+            Tool("btnPreset").PerformClick();
+            Form presets = Units.Control<Form>(main, "presets_form");
+            Units.Control<CheckBox[]>(presets, "chk_scaler")[0].Checked = true;
+            Units.Invoke(presets, "btnNext_Click");
+            // Ends a loop that Exit left running, so the test fails instead of hanging; Mono loses an
+            // end posted while the disposed main form is the loop's, so the guard takes it away first.
+            ApplicationContext loop = new ApplicationContext(main);
+            Timer guard = new Timer { Interval = 10000, Enabled = true };
+            guard.Tick += delegate { guard.Stop(); loop.MainForm = null; loop.ExitThread(); };
+
+            using (Dialogs dialogs = new Dialogs(DialogResult.OK))
+            {
+                main.BeginInvoke((Action)(() => Units.Invoke(main, "exitToolStripMenuItem_Click")));
+                Application.Run(loop);
+                Assert.True(guard.Enabled);
+                Assert.Contains("continue?", dialogs.Messages[0]);
+            }
+            guard.Dispose();
+            Assert.True(presets.IsDisposed);
+            Assert.Null(Units.Control<object>(unit, "comms"));
+        }
+
+        [Fact]
         public void LoadingADmcFileGivesTheEdgeBlenderItsWallAndUnits()
         {
             string dmc = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "wall2x1.dmc"));

@@ -130,7 +130,7 @@ namespace WindowTools.Tests.Support
             foreach (Scaler s in clsGlobal.Tested_S_List) s.close();
             clsGlobal.Tested_S_List.Clear();
             foreach (Device d in Devices) d.Dispose();
-            clsGlobal.bDemo = clsGlobal.bFile = false;
+            clsGlobal.bDemo = clsGlobal.bFile = Communication.Ethernet.bStop = false;
             clsGlobal.prog_preset = null;
             clsGlobal.prog_macro = null;
             clsGlobal.prog_source = null;
