@@ -953,7 +953,6 @@ namespace WindowToolsApp
         /// </summary>
         private void MainForm_FormClosed(object sender, FormClosedEventArgs e)
         {
-            clear_all();
             Communication.Ethernet.bStop = true;
 
             this.Dispose();
