@@ -153,12 +153,30 @@ namespace EdgeBlender
 
         private void btnNext_Click(object sender, EventArgs e)
         {
+            Read_resolutions();
             Add_Assigned_Scaler();
             bAssigned = true;
             btnNext.Visible = false;
             Build_Mapping();
             Calc_Channels();
             ctlEdge.SelectedTab = tabWall;
+        }
+
+        /// <summary>
+        /// Each ticked scaler's resolution list is read once, as the other tools read it, so that an
+        /// output resolution can be chosen.
+        /// </summary>
+        private void Read_resolutions()
+        {
+            for (int i = 0; i < chk_scaler.Length; i++)
+            {
+                Scaler s = clsGlobal.Tested_S_List[i];
+                if (!chk_scaler[i].Checked || s.res_datas.Count != 0 || s.resolutions == 0) continue;
+                s.create_res_list();
+                frmProgress read_res = new frmProgress(s, false, false, true, false, false, false);
+                read_res.scaler = s;
+                read_res.ShowDialog();
+            }
         }
 
         /// <summary>

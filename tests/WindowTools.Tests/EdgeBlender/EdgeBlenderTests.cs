@@ -95,11 +95,8 @@ namespace WindowTools.Tests.EdgeBlender
         [Fact]
         public void VideoWallSendsEachOutputItsShareAndTurnsBlendingOff()
         {
-            Scaler s = units.Connect();
             units.Connect();
-            // The first unit's resolutions, read as the Resolution tool reads them.
-            s.create_res_list();
-            new frmProgress(s, false, false, true, false, false, false).ShowDialog();
+            units.Connect();
             units.Devices[1].SetValue(1, WIN_A, (int)dtCommand.win1_edgeblend_enable, 15);
             frmEdgeBlener form = Open(false, true);
             Set(form, "num_Y", 2);
