@@ -170,7 +170,7 @@ namespace WindowToolsApp
             if ((clsGlobal.prog_preset != null) && btnPreset.Enabled)
             {
                 // Each reopened form replaces any form already held in the same field, so the old
-                // instance is no longer reachable from here.
+                // instance is no longer reachable from here, and its closing leaves the field alone.
                 presets_form = new Presets.frmPresets("Preset",bFile);
                 presets_form.onSave += new CommonLib.userEvent(presets_onSave);
                 presets_form.onLoad += new CommonLib.userEvent(presets_onLoad);
@@ -470,10 +470,12 @@ namespace WindowToolsApp
 
         /// <summary>
         /// Section 1 is cleared so a later save no longer includes preset data, and the field is
-        /// nulled so onSavefile skips this form.
+        /// nulled so onSavefile skips this form. An older form that a load replaced leaves both to
+        /// the form the field now holds (this and the other Disposed handlers).
         /// </summary>
         private void presets_form_Disposed(object sender, EventArgs e)
         {
+            if (sender != presets_form) return;
             clsGlobal.set_pro_table(1, false);
             presets_form = null;
 
@@ -500,6 +502,7 @@ namespace WindowToolsApp
         /// </summary>
         private void res_Form_Disposed(object sender, EventArgs e)
         {
+            if (sender != res_Form) return;
             clsGlobal.set_pro_table(4, false);
             res_Form = null;
 
@@ -696,6 +699,7 @@ namespace WindowToolsApp
         /// </summary>
         private void macro_form_Disposed(object sender, EventArgs e)
         {
+            if (sender != macro_form) return;
             clsGlobal.set_pro_table(2, false);
             macro_form = null;
 
@@ -712,6 +716,7 @@ namespace WindowToolsApp
         /// </summary>
         private void source_form_Disposed(object sender, EventArgs e)
         {
+            if (sender != source_form) return;
             clsGlobal.set_pro_table(3, false);
             source_form = null;
 
@@ -724,6 +729,7 @@ namespace WindowToolsApp
         /// </summary>
         private void Basic_Disposed(object sender, EventArgs e)
         {
+            if (sender != BasicControl_Form) return;
             clsGlobal.set_pro_table(5, false);
             BasicControl_Form = null;
 

@@ -124,6 +124,14 @@ namespace WindowTools.Tests.Hub
             Assert.Equal(1, clsGlobal.prog_preset.assigned_to_preset_scalers);
             Assert.Equal(clsGlobal.Tested_S_List[1].scaler_display, Units.Control<ComboBox>(reopened, "combScaler_list").Items[0]);
             Assert.Equal(new System.Drawing.Point(40, 30), Units.Control<Form>(main, "BasicControl_Form").Location);
+
+            // Loaded again with the preset form open: closing the older form leaves the new one to be saved.
+            using (Dialogs dialogs = new Dialogs(DialogResult.Yes, path, CloseWhenTested(), DialogResult.OK))
+            {
+                Units.Invoke(main, "loadToolStripMenuItem_Click");
+                reopened.Close();
+            }
+            Assert.NotNull(Units.Control<Form>(main, "presets_form"));
         }
 
         [Fact]
