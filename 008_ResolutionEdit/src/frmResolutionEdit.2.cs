@@ -532,8 +532,8 @@ namespace ResolutionEdit
 				if (rad_Custom.Checked)
 				{
 					// The non-short-circuit & evaluates every test, but each one only reads the
-					// text boxes. int.Parse throws on text that is not numeric.
-					if ((txtH.Text != "") & (txt_aspa.Text != "") & (txt_aspb.Text != ""))
+					// text boxes. Only whole numbers in all three boxes give a height.
+					if (int.TryParse(txtH.Text, out _) & int.TryParse(txt_aspa.Text, out _) & int.TryParse(txt_aspb.Text, out _))
 					{
 						int aspa = int.Parse(txt_aspa.Text);
 						if (aspa > 0)
@@ -548,7 +548,7 @@ namespace ResolutionEdit
 
 		private void rad_4_3_CheckedChanged(object sender, System.EventArgs e)
 			{
-				if ((txtH.Text != "") & (rad_4_3.Checked == true))
+				if (int.TryParse(txtH.Text, out _) & (rad_4_3.Checked == true))
 				{
 
 					int aspa = int.Parse(txtH.Text);
@@ -561,7 +561,7 @@ namespace ResolutionEdit
 
 		private void rad_16_9_CheckedChanged(object sender, System.EventArgs e)
 			{
-				if ((txtH.Text != "") & (rad_16_9.Checked == true))
+				if (int.TryParse(txtH.Text, out _) & (rad_16_9.Checked == true))
 				{
 
 					int aspa = int.Parse(txtH.Text);
@@ -1110,9 +1110,9 @@ namespace ResolutionEdit
 
 		private void txtPixelclock_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
 		{
-			// Recalculates on every key release while the box holds text. The parse itself happens
-			// in pixelclockcalc.
-			if (txtPixelclock.Text != "") pixelclockcalc();
+			// Recalculates on every key release while the box holds a number. The value itself is
+			// read in pixelclockcalc.
+			if (double.TryParse(txtPixelclock.Text, out _)) pixelclockcalc();
 		}
 
 		}

@@ -74,29 +74,31 @@ namespace ResolutionEdit
                 if (d_res.d_vtotall != 0)
                 {
                     detailed_calc_pixelclk();
+                    // Lines / kHz gives ms, so the times need a line rate, as does the block below.
+                    if (d_res.d_hscanrate == 0) return;
                     if (d_res.d_vactivel != 0)
                     {
-                        d_res.d_vactivem = d_res.d_vactivel / d_res.d_pixelclk;
+                        d_res.d_vactivem = d_res.d_vactivel / d_res.d_hscanrate;
                         txt_vactivem.Text = d_res.d_vactivem.ToString("##0.000");
                     }
                     if (d_res.d_vfrontl != 0)
                     {
-                        d_res.d_vfrontm = d_res.d_vfrontl * (1 / d_res.d_pixelclk);
+                        d_res.d_vfrontm = d_res.d_vfrontl * (1 / d_res.d_hscanrate);
                         txt_vfrontm.Text = d_res.d_vfrontm.ToString("##0.000");
                     }
                     if (d_res.d_vsyncl != 0)
                     {
-                        d_res.d_vsyncm = d_res.d_vsyncl * (1 / d_res.d_pixelclk);
+                        d_res.d_vsyncm = d_res.d_vsyncl * (1 / d_res.d_hscanrate);
                         txt_vsyncm.Text = d_res.d_vsyncm.ToString("##0.000");
                     }
                     if (d_res.d_vbackl != 0)
                     {
-                        d_res.d_vbackm = d_res.d_vbackl * (1 / d_res.d_pixelclk);
+                        d_res.d_vbackm = d_res.d_vbackl * (1 / d_res.d_hscanrate);
                         txt_vbackm.Text = d_res.d_vbackm.ToString("##0.000");
                     }
                     if (d_res.d_vtotall != 0)
                     {
-                        d_res.d_vtotalm = d_res.d_vtotall / d_res.d_pixelclk;
+                        d_res.d_vtotalm = d_res.d_vtotall / d_res.d_hscanrate;
                         txt_vtotalm.Text = d_res.d_vtotalm.ToString("##0.000");
                     }
                 }
@@ -123,7 +125,7 @@ namespace ResolutionEdit
         /// </summary>
         private void txt_hactivep_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
-            if (txt_hactivep.Text != "" & d_res.d_pixelclk != 0)
+            if (double.TryParse(txt_hactivep.Text, out _) & d_res.d_pixelclk != 0)
             {
                 d_res.d_hactivep = Convert.ToDouble(txt_hactivep.Text);
                 // Same test as in screen_update_on_change: a positive entry with a partner that is
@@ -136,7 +138,7 @@ namespace ResolutionEdit
                 // The total is kept in the model only. Its text box is not refreshed here.
                 d_res.d_htotalp = d_res.d_hactivep + d_res.d_hfrontp + d_res.d_hsyncp + d_res.d_hbackp;
             }
-            else if (txt_hactivep.Text != "")
+            else if (double.TryParse(txt_hactivep.Text, out _))
             {
                 d_res.d_hactivep = Convert.ToDouble(txt_hactivep.Text);
             }
@@ -153,7 +155,7 @@ namespace ResolutionEdit
 
         private void txt_hfrontp_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
-            if (txt_hfrontp.Text != "" & d_res.d_pixelclk != 0)
+            if (double.TryParse(txt_hfrontp.Text, out _) & d_res.d_pixelclk != 0)
             {
                 d_res.d_hfrontp = Convert.ToDouble(txt_hfrontp.Text);
                 if (d_res.d_hfrontp > 0 & d_res.d_hfrontu == 0 | d_res.d_hfrontp > 0 & d_res.d_hfrontu > 0)
@@ -163,7 +165,7 @@ namespace ResolutionEdit
                 }
                 d_res.d_htotalp = d_res.d_hactivep + d_res.d_hfrontp + d_res.d_hsyncp + d_res.d_hbackp;
             }
-            else if (txt_hfrontp.Text != "")
+            else if (double.TryParse(txt_hfrontp.Text, out _))
             {
                 d_res.d_hfrontp = Convert.ToDouble(txt_hfrontp.Text);
             }
@@ -176,7 +178,7 @@ namespace ResolutionEdit
 
         private void txt_hsyncp_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
-            if (txt_hsyncp.Text != "" & d_res.d_pixelclk != 0)
+            if (double.TryParse(txt_hsyncp.Text, out _) & d_res.d_pixelclk != 0)
             {
                 d_res.d_hsyncp = Convert.ToDouble(txt_hsyncp.Text);
                 if (d_res.d_hsyncp > 0 & d_res.d_hsyncu == 0 | d_res.d_hsyncp > 0 & d_res.d_hsyncu > 0)
@@ -186,7 +188,7 @@ namespace ResolutionEdit
                 }
                 d_res.d_htotalp = d_res.d_hactivep + d_res.d_hfrontp + d_res.d_hsyncp + d_res.d_hbackp;
             }
-            else if (txt_hsyncp.Text != "")
+            else if (double.TryParse(txt_hsyncp.Text, out _))
             {
                 d_res.d_hsyncp = Convert.ToDouble(txt_hsyncp.Text);
             }
@@ -233,7 +235,8 @@ namespace ResolutionEdit
         {
             double temp_value;
             if (txt_obj.Text == "") return;
-            temp_value = Convert.ToDouble(txt_obj.Text);
+            // A lone sign or point, or a letter, is not a number yet and is left as typed.
+            if (!double.TryParse(txt_obj.Text, out temp_value)) return;
             if (txt_obj.Text != "" & d_res.d_pixelclk != 0)
             {
                 res_data = temp_value;
@@ -267,7 +270,7 @@ namespace ResolutionEdit
                         // pixel count is whole, and the rounding happens only in the displayed
                         // text.
                         res_data_2 = res_data * d_res.d_pixelclk;
-                        txt_obj_2.Text = Math.Round(res_data_2).ToString();
+                        set_partner(txt_obj_2, Math.Round(res_data_2).ToString());
                     }
                     if (b_total)
                     {
@@ -295,6 +298,18 @@ namespace ResolutionEdit
 
         }
 
+
+        /// <summary>
+        /// Writes the partner of the box being typed in with the totals' TextChanged handlers held
+        /// off, so they do not recompute the partner's value and rewrite the box being typed in.
+        /// </summary>
+        void set_partner(TextBox txt_obj_2, string text)
+        {
+            bool busy = vrefresh_busing;
+            vrefresh_busing = true;
+            txt_obj_2.Text = text;
+            vrefresh_busing = busy;
+        }
 
         private void txt_hactiveu_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
@@ -335,7 +350,8 @@ namespace ResolutionEdit
         {
             double temp_value;
             if (txt_obj.Text == "") return;
-            temp_value = Convert.ToDouble(txt_obj.Text);
+            // A lone sign or point, or a letter, is not a number yet and is left as typed.
+            if (!double.TryParse(txt_obj.Text, out temp_value)) return;
             if (txt_obj.Text != "" & d_res.d_hscanrate != 0)
             {
                 res_data = temp_value;
@@ -344,7 +360,7 @@ namespace ResolutionEdit
                     if (res_data > 0 & res_data_2 == 0 | res_data > 0 & res_data_2 > 0)
                     {
                         res_data_2 = res_data / d_res.d_hscanrate;
-                        txt_obj_2.Text = res_data_2.ToString("##0.000");
+                        set_partner(txt_obj_2, res_data_2.ToString("##0.000"));
                     }
                     if (b_total)
                     {
@@ -363,7 +379,7 @@ namespace ResolutionEdit
                     if (res_data > 0 & res_data_2 == 0 | res_data > 0 & res_data_2 > 0)
                     {
                         res_data_2 = res_data * d_res.d_hscanrate;
-                        txt_obj_2.Text = Math.Round(res_data_2).ToString();
+                        set_partner(txt_obj_2, Math.Round(res_data_2).ToString());
                     }
                     if (b_total)
                     {
@@ -426,7 +442,8 @@ namespace ResolutionEdit
         /// <summary>
         /// TextChanged fires on programmatic updates too, so this also reacts when other handlers
         /// write the total. The vrefresh_busing flag suppresses that while the refresh box is being
-        /// edited, so the total's handler does not rewrite the refresh the user is typing.
+        /// edited, so the total's handler does not rewrite the refresh the user is typing, and
+        /// while set_partner writes the partner of the box being typed in.
         /// </summary>
         private void txt_htotalp_TextChanged(object sender, System.EventArgs e)
         {
@@ -461,7 +478,7 @@ namespace ResolutionEdit
         private void txt_hscanrate_KeyUp(object sender, System.Windows.Forms.KeyEventArgs e)
         {
             // update horizontal paramaters
-            if (txt_hscanrate.Text != "")
+            if (double.TryParse(txt_hscanrate.Text, out _))
             {
                 d_res.d_hscanrate = Convert.ToDouble(txt_hscanrate.Text);
                 // Horizontal times need the pixel clock, and the clock needs htotal, so this block
@@ -531,7 +548,7 @@ namespace ResolutionEdit
                 // in order to calculate pixel clock, horizontal paramater will be calculated latest and divided with pixel clock.
                 if (d_res.d_htotalu == 0)
                 {
-                    d_res.d_htotalu = 1 / d_res.d_hscanrate;
+                    d_res.d_htotalu = 1000 / d_res.d_hscanrate;
                     if (d_res.d_pixelclk != 0)
                     {
                         d_res.d_htotalp = d_res.d_htotalu / (1 / d_res.d_pixelclk);

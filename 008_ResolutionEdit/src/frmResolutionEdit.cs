@@ -828,11 +828,12 @@ namespace ResolutionEdit
                 this.s_res.s_flags = this.s_res.s_flags + "I";
             }
             this.l_res.s_specialflags = this.s_res.s_flags;
-            // Each test uses |, which does not short-circuit, so every box is checked. int.Parse
-            // throws on non-numeric text.
-            if ((this.txtH.Text == "") | (this.txtV.Text == "") | (this.txtF.Text == ""))
+            // Each test uses |, which does not short-circuit, so every box is checked. An empty
+            // box or one that is not a whole number gets the message, so int.Parse below cannot
+            // throw.
+            if (!int.TryParse(this.txtH.Text, out _) | !int.TryParse(this.txtV.Text, out _) | !int.TryParse(this.txtF.Text, out _))
             {
-                MessageBox.Show(this, "Parameter missing you must enter the screen width, height and frame rate", "Parameter missing", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+                MessageBox.Show(this, "Parameter missing you must enter the screen width, height and frame rate as whole numbers", "Parameter missing", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
             }
             else if ((int.Parse(this.txtH.Text) < MIN_H_PIXELS) | (int.Parse(this.txtV.Text) < MIN_V_LINES) | (int.Parse(this.txtH.Text) > MAX_H_PIXELS) | (int.Parse(this.txtV.Text) > MAX_V_LINES))
             {

@@ -120,5 +120,59 @@ namespace WindowTools.Tests.ResolutionEdit
                 Assert.Equal(new[] { "A" }, f.cur_scaler.res_datas.Select(r => r.Name));
             }
         }
+
+        [Fact]
+        public void TextThatIsNoNumberYetIsLeftAsTypedAndCalculateAsksForWholeNumbers()
+        {
+            using (var f = new frmResolutionEdit())
+            {
+                f.Show();
+                // A lone point or sign on the way to a number, or a slip of the finger.
+                foreach (var box in new[] { "txtPixelclock", "txt_hscanrate", "txt_hactivep", "txt_hfrontu", "txt_vfrontl" })
+                    foreach (var text in new[] { ".", "-", "x" })
+                        Type(f, box, text);
+                Units.Control<TextBox>(f, "txtH").Text = "1920";
+                Units.Control<TextBox>(f, "txt_aspa").Text = "16:";
+                Units.Control<TextBox>(f, "txt_aspb").Text = "9";
+                Units.Control<RadioButton>(f, "rad_Custom").Checked = true;
+                Units.Control<TextBox>(f, "txtH").Text = "192o";
+                Units.Control<RadioButton>(f, "rad_16_9").Checked = true;
+                Assert.Equal("", Units.Control<TextBox>(f, "txtV").Text);
+
+                Units.Control<TextBox>(f, "txtH").Text = "1920";
+                Units.Control<TextBox>(f, "txtV").Text = "1080";
+                Units.Control<TextBox>(f, "txtF").Text = "59.94";
+                using (var d = new Dialogs())
+                {
+                    Units.Invoke(f, "btnCalc_Click");
+                    Assert.Contains("whole numbers", Assert.Single(d.Messages));
+                }
+                Assert.Empty(f.cur_scaler.res_datas);
+            }
+        }
+
+        [Fact]
+        public void LineRateRefreshAndTotalTimesFillTheirPartnersAndKeepWhatIsTyped()
+        {
+            using (var f = new frmResolutionEdit())
+            {
+                Type(f, "txtPixelclock", "25.175");
+                Type(f, "txt_hscanrate", "31.469");
+                Assert.Equal("800", Units.Control<TextBox>(f, "txt_htotalp").Text);
+                Type(f, "txt_htotalu", "31.7");
+                Type(f, "txt_vtotalm", "16.7");
+                Assert.Equal(new[] { "31.7", "798", "16.7", "527" }, new[] { "txt_htotalu", "txt_htotalp", "txt_vtotalm", "txt_vtotall" }.Select(b => Units.Control<TextBox>(f, b).Text));
+            }
+            using (var f = new frmResolutionEdit())
+            {
+                // Lines typed before the line rate; the refresh typed last gives them their times.
+                Type(f, "txt_vactivel", "480");
+                Type(f, "txt_vtotall", "525");
+                Type(f, "txt_hscanrate", "31.469");
+                Units.Invoke(f, "txt_vrefresh_KeyDown", new KeyEventArgs(Keys.D6));
+                Type(f, "txt_vrefresh", "60");
+                Assert.Equal(new[] { "15.253", "16.683" }, new[] { "txt_vactivem", "txt_vtotalm" }.Select(b => Units.Control<TextBox>(f, b).Text));
+            }
+        }
     }
 }
