@@ -214,9 +214,9 @@ namespace PelbeTo.Imaging.Encoders
         private unsafe void ReadImageData(byte[] data)
         {
             var totalNumberOfPixels = (long)this._header.BytesPerLine * this._header.NPlanes * (1 + this._header.Window.Ymax - this._header.Window.Ymin);
-            // The bitmap is sized from the max coordinates alone, so a non-zero Xmin or Ymin
-            // changes how many pixels are read.
-            var bitmapPixels = (long)(this._header.Window.Xmax + 1) * (this._header.Window.Ymax + 1);
+            // The window is inclusive, so the bitmap is max minus min plus one each way; a
+            // non-zero Xmin or Ymin only moves the window.
+            var bitmapPixels = (long)(this._header.Window.Xmax - this._header.Window.Xmin + 1) * (this._header.Window.Ymax - this._header.Window.Ymin + 1);
 
             // Each pair of encoded bytes yields at most one full run of pixels.
             var encodedLength = (long)data.Length - 128;
@@ -229,7 +229,7 @@ namespace PelbeTo.Imaging.Encoders
                 throw new FormatException("The PCX image data is too short for the image dimensions.");
             }
 
-            this._image = new Bitmap(this._header.Window.Xmax + 1, this._header.Window.Ymax + 1, PixelFormat.Format8bppIndexed);
+            this._image = new Bitmap(this._header.Window.Xmax - this._header.Window.Xmin + 1, this._header.Window.Ymax - this._header.Window.Ymin + 1, PixelFormat.Format8bppIndexed);
 
             BitmapData outputData = null;
 

@@ -59,7 +59,7 @@ namespace PelbeTo.Imaging.Quantisers
             }
 
             // Add the transparent color
-            original.Entries[this._maxColours] = Color.FromArgb(255, 0, 0, 0);
+            original.Entries[this._maxColours] = Color.FromArgb(0, 0, 0, 0);
 
             return original;
         }

@@ -57,6 +57,7 @@ namespace PelbeTo.Imaging.Quantisers
             {
                 // The finally block also runs when LockBits throws; outputData is then still null.
                 output.UnlockBits(outputData);
+                output.Dispose();
             }
 
             return result;

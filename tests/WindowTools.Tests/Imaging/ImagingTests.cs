@@ -1,3 +1,4 @@
+using System;
 using System.Collections.Generic;
 using System.Drawing;
 using System.IO;
@@ -31,16 +32,46 @@ namespace WindowTools.Tests.Imaging
             var stream = new MemoryStream();
             pcx.Save(stream);
 
-            Bitmap read = PCXBitmap.LoadFromStream(stream).Image;
+            AssertSameImage(pcx.Image, PCXBitmap.LoadFromStream(stream).Image);
+        }
 
-            Assert.Equal(pcx.Image.Size, read.Size);
+        private static void AssertSameImage(Bitmap expected, Bitmap read)
+        {
+            Assert.Equal(expected.Size, read.Size);
             for (int y = 0; y < read.Height; y += 3)
             {
                 for (int x = 0; x < read.Width; x += 3)
                 {
-                    Assert.Equal(pcx.Image.GetPixel(x, y).ToArgb(), read.GetPixel(x, y).ToArgb());
+                    Assert.Equal(expected.GetPixel(x, y).ToArgb(), read.GetPixel(x, y).ToArgb());
                 }
             }
+        }
+
+        [Fact]
+        public void PcxWhoseWindowStartsAwayFromTheOriginLoadsAtTheWindowSize()
+        {
+            var pcx = new PCXBitmap(Gradient(61, 40));
+            byte[] data = pcx.Save();
+            // The window (Xmin, Ymin, Xmax, Ymax) is four words from offset 4: (10,5)-(70,44).
+            ushort[] window = { 10, 5, 70, 44 };
+            for (int i = 0; i < 4; i++)
+            {
+                BitConverter.GetBytes(window[i]).CopyTo(data, 4 + 2 * i);
+            }
+
+            AssertSameImage(pcx.Image, PCXBitmap.LoadFromStream(new MemoryStream(data)).Image);
+        }
+
+        [Fact]
+        public void TransparentPixelsStayTransparentWhenQuantised()
+        {
+            Bitmap source = Gradient(20, 20);
+            source.SetPixel(3, 4, Color.Transparent);
+
+            Bitmap quantised = new PCXBitmap(source).Image;
+
+            Assert.Equal(0, quantised.GetPixel(3, 4).A);
+            Assert.Equal(255, quantised.GetPixel(5, 5).A);
         }
 
         [Fact]
