@@ -351,17 +351,18 @@ namespace FlashTools
         /// <summary>
         /// This parses one row written by Convert_b_Hex. The first byte's digits start at column 8
         /// (a 6-character prefix plus 2 spaces), and each following byte is 4 columns further on. A
-        /// pair that fails to parse leaves 0 in that position. The result is always EDID_LINE_LEN
-        /// long, and only the first last_len entries are filled.
+        /// pair that fails to parse, or is missing because the row is short or the file ended,
+        /// leaves 0 in that position. The result is always EDID_LINE_LEN long, and only the first
+        /// last_len entries are filled.
         /// </summary>
         private byte[] Convert_Hex_Bytes(string strHex, int last_len)
         {
             byte[] bytes = new byte[EDID_LINE_LEN];
             for (int i = 0; i < last_len; i++)
             {
-                string oneByte = strHex.Substring(8 + i * 4, 2);
                 try
                 {
+                    string oneByte = strHex.Substring(8 + i * 4, 2);
                     bytes[i] = byte.Parse(oneByte, System.Globalization.NumberStyles.HexNumber);
                 }
                 catch
@@ -387,7 +388,7 @@ namespace FlashTools
                 if (!clsGlobal.bDemo)
                 {
                     lblStatus.Text = "Read from " + fn + " and write to " + cur_scaler.scaler_display;
-                    OpenedFile = File.Open(fn, FileMode.Open);
+                    OpenedFile = File.Open(fn, FileMode.Open, FileAccess.Read);
 
                     // The format is chosen by whether the name contains ".bin". Any other file is
                     // parsed as hex text.
@@ -400,6 +401,9 @@ namespace FlashTools
                         {
                             BinaryReader binReader = new BinaryReader(OpenedFile);
                             DataBytes = binReader.ReadBytes(MAX_EDID_LEN);
+                            // A file shorter than 256 bytes is padded with zeros, so all eight
+                            // blocks can be sent.
+                            Array.Resize(ref DataBytes, MAX_EDID_LEN);
                             OpenedFile.Close();
                             binReader.Close();
                             flag = true;
@@ -415,7 +419,7 @@ namespace FlashTools
                         int len = EDID_LINE_LEN;
                         StreamReader strReader = new StreamReader(OpenedFile);
                         string strFirstLine = strReader.ReadLine();
-                        if (strFirstLine.Contains("256 BYTES OF EDID CODE:"))
+                        if (strFirstLine != null && strFirstLine.Contains("256 BYTES OF EDID CODE:"))
                         {
                             flag = true;
                             

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Windows.Forms;
 using ScalerDevice;
@@ -41,9 +42,9 @@ namespace WindowTools.Tests.FlashTools
 
         /// <summary>
         /// Presses a button on the given tab, choosing fileName in its file dialog, and waits until
-        /// the transfer has closed its message box.
+        /// the transfer has closed its message box; returns the texts of the message boxes.
         /// </summary>
-        private void Press(string tab, string button, string fileName)
+        private List<string> Press(string tab, string button, string fileName)
         {
             var tabs = Units.Control<TabControl>(form, "ctlFlash");
             tabs.SelectedTab = Units.Control<TabPage>(form, tab);
@@ -51,7 +52,8 @@ namespace WindowTools.Tests.FlashTools
             using (Dialogs dialogs = new Dialogs(fileName, DialogResult.Yes))
             {
                 Units.Control<Button>(form, button).PerformClick();
-                Units.WaitFor(() => dialogs.Messages.Exists(m => m == "File saved" || m == "Write to scaler complete"));
+                Units.WaitFor(() => dialogs.Messages.Exists(m => m == "File saved" || m == "Write to scaler complete" || m == "Not Right EDID File"));
+                return dialogs.Messages;
             }
         }
 
@@ -96,6 +98,28 @@ namespace WindowTools.Tests.FlashTools
             Press("tabEDID", "btnWrite", file);
 
             Assert.Equal(edid, device.Edid[0]);
+
+            // A file of the 128-byte base block alone is written with zeros after it.
+            Array.Resize(ref edid, 128);
+            File.WriteAllBytes(file, edid);
+            Press("tabEDID", "btnWrite", file);
+            Array.Resize(ref edid, 256);
+            Assert.Equal(edid, device.Edid[0]);
+        }
+
+        [Fact]
+        public void WritesATruncatedTextFileWithZerosAndRefusesAnEmptyOne()
+        {
+            string text = FileIn("cut.edid");
+            File.WriteAllText(text, "256 BYTES OF EDID CODE:\n\n\n  0  |  00  FF  FF  FF  FF  FF  FF  00  12  34\n");
+            Press("tabEDID", "btnWrite", text);
+            var expected = new byte[256];
+            new byte[] { 0, 255, 255, 255, 255, 255, 255, 0, 0x12, 0x34 }.CopyTo(expected, 0);
+            Assert.Equal(expected, device.Edid[0]);
+
+            string empty = FileIn("empty.edid");
+            File.WriteAllText(empty, "");
+            Assert.Contains("Not Right EDID File", Press("tabEDID", "btnWrite", empty));
         }
 
         [Fact]
