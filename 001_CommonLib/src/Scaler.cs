@@ -664,6 +664,7 @@ namespace CommonLib
 
             open();
             testOK = false;
+            err_count = 0;
             addtoRead(210, 0, 'A', 0); //Version of firmware
             addtoRead(196, 0, 'A', 0); //product type
             addtoRead(562, 0, 'A', 0); //product type_8000
@@ -1191,7 +1192,8 @@ namespace CommonLib
 
         }
         /// <summary>
-        /// Adds a new entry every time, so reading the same command twice keeps both values.
+        /// Updates the value of a command already held for the audio source, or adds it when the
+        /// command is new.
         /// </summary>
         void Save_Audio(int cmd, byte[] b)
         {
@@ -1203,6 +1205,14 @@ namespace CommonLib
                     dt_arr dt_src = new dt_arr();
                     dt_src.dt_cmd = cmd;
                     dt_src.dt_val = clsGlobal.Get_Msg_val(b);
+                    foreach (dt_arr d in lst_AudioSrc[index].lst_src_dt)
+                    {
+                        if (d.dt_cmd == cmd)
+                        {
+                            d.dt_val = dt_src.dt_val;
+                            return;
+                        }
+                    }
                     lst_AudioSrc[index].lst_src_dt.Add(dt_src);
 
                     return;

@@ -35,14 +35,16 @@ namespace CommonLib
 
             try
             {
-                Mono.Data.Sqlite.SqliteConnection con = new Mono.Data.Sqlite.SqliteConnection(conString);
-                con.Open();
+                using (Mono.Data.Sqlite.SqliteConnection con = new Mono.Data.Sqlite.SqliteConnection(conString))
+                {
+                    con.Open();
 
-                // The adapter is built from the connection string rather than from con, so it
-                // opens and closes its own connection.
-                Mono.Data.Sqlite.SqliteDataAdapter dsAdapter = new Mono.Data.Sqlite.SqliteDataAdapter(strSQL, conString);
-                dsAdapter.Fill(ds);
-                con.Close();
+                    // The adapter is built from the connection string rather than from con, so it
+                    // opens and closes its own connection.
+                    Mono.Data.Sqlite.SqliteDataAdapter dsAdapter = new Mono.Data.Sqlite.SqliteDataAdapter(strSQL, conString);
+                    dsAdapter.Fill(ds);
+                    con.Close();
+                }
             }
             catch (Exception)
             {

@@ -20,10 +20,11 @@ namespace CommonLib
             string folder2 = System.IO.Path.Combine(folder1, Application.ProductName);
             string fileName = System.IO.Path.Combine(folder2, "error_log.xml");
             errorlogfilepath = fileName;
-            // The file is created only when missing; an existing file is read as is, so its first
-            // table must keep the column order below.
+            // The file and its folders are created only when missing; an existing file is read as
+            // is, so its first table must keep the column order below.
             if (!File.Exists(errorlogfilepath))
             {
+                Directory.CreateDirectory(folder2);
                 CreateLogFile(errorlogfilepath);
             }
         }

@@ -81,10 +81,10 @@ namespace CommonLib
             {
                 // Presets are numbered from 1 but stored from 0: preset 3 lands in preset[2].
                 int index = (int)clsGlobal.cur_preset_index - 1;
-                // Byte 2 of the message carries the window id character.
-                int win_idx = Get_win_index((char)b[2]);
                 try
                 {
+                    // Byte 2 of the message carries the window id character.
+                    int win_idx = Get_win_index((char)b[2]);
                     for (int i = 0; i < preset[index].dt_preset_val[op_id].dt_value.Count; i++)
                     {
                         if (preset[index].dt_preset_val[op_id].dt_value[i].dt_cmd == cmd)

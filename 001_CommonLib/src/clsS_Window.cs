@@ -587,9 +587,9 @@ namespace CommonLib
         /// <param name="val"></param>
         private void save_to_dt_arr(int cmd, short val)
         {
-            // Commands at or below 0x80 have no slot and are dropped; a value of cmd - 0x80 beyond
-            // dt_win's size throws.
-            if (cmd > DT_ADJ)
+            // Commands below 0x80 have no slot and are dropped; 0x80 goes to slot 0, and a value
+            // of cmd - 0x80 beyond dt_win's size throws.
+            if (cmd >= DT_ADJ)
             {
                 int idx = (cmd - DT_ADJ);
                 dt_win[idx] = (int)val;
@@ -656,9 +656,6 @@ namespace CommonLib
                     }
                 }
             }
-            // fire event to update UI
-            if(onSync_dt != null) onSync_dt();
-
             if (cmd == (int)dtCommand.win_oscan_current_resolution)
             {
                 // The static value is shared by all windows, so the last window to report sets it
@@ -670,6 +667,8 @@ namespace CommonLib
                     Get_resolution_info(input_res_index, out input_res_H,  out input_res_V);
                 }
             }
+            // fire event to update UI
+            if(onSync_dt != null) onSync_dt();
 
         }
         /// <summary>

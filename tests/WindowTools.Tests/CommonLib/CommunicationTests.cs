@@ -79,6 +79,18 @@ namespace WindowTools.Tests.CommonLibTests
         }
 
         [Fact]
+        public void ATestRunAgainReportsASilentUnitBeforeGivingUp()
+        {
+            int reports = 0;
+            scaler.onTest += delegate { if (scaler.testResult == "Not responding.") reports++; };
+            scaler.test();
+            Units.WaitFor(() => scaler.cur_statue == 20);
+            scaler.test();
+            Units.WaitFor(() => reports == 2 || scaler.cur_statue == 20);
+            Assert.Equal(2, reports);
+        }
+
+        [Fact]
         public void AnAddressThatCannotBeOpenedIsReported()
         {
             listener.Stop();

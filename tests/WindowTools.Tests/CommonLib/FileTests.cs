@@ -50,6 +50,24 @@ namespace WindowTools.Tests.CommonLibTests
         }
 
         [Fact]
+        public void TheErrorLogMakesItsFolderOnFirstUse()
+        {
+            string config = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
+            string before = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME");
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", config);
+            try
+            {
+                new clsErrLog().SaveExceptionToLog("FileTests", "log", new InvalidOperationException("x"));
+                Assert.Single(Directory.GetFiles(config, "error_log.xml", SearchOption.AllDirectories));
+            }
+            finally
+            {
+                Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", before);
+                if (Directory.Exists(config)) Directory.Delete(config, true);
+            }
+        }
+
+        [Fact]
         public void ASecondDmcLoadGivesTheSameUnits()
         {
             string dmc = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "wall2x1.dmc");

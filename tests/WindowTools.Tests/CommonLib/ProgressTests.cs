@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using CommonLib;
 using ScalerDevice;
 using WindowTools.Tests.Support;
@@ -54,6 +55,38 @@ namespace WindowTools.Tests.CommonLibTests
             d.SetValue(0, 'A', 0x83, 5);
             Run(new frmProgress(s, true));
             Assert.Equal(5, s.s_output[0].s_win[0].dt_win[3]);
+        }
+
+        [Fact]
+        public void WindowRepliesAreKeptBeforeTheWindowEvent()
+        {
+            clsS_Window w = s.s_output[0].s_win[0];
+            int indexAtEvent = -1;
+            w.onSync_dt += delegate { indexAtEvent = w.input_res_index; };
+            d.SetValue(0, 'A', 128, 7);
+            d.SetValue(0, 'A', 248, 6);
+            // Basic's state: replies go to the window named in them.
+            s.cur_statue = 8;
+            w.addtoRead(128, 0);
+            w.readInputResolution();
+            Units.WaitFor(() => w.dt_win[0] == 7 && indexAtEvent == 6);
+            Assert.Equal(7, w.dt_win[0]);
+            Assert.Equal(6, indexAtEvent);
+        }
+
+        [Fact]
+        public void AudioSettingsReadAgainReplaceTheOldValues()
+        {
+            Scaler audio = units.Connect(new Dictionary<int, int> { { 196, 109 } });
+            Device a = units.Devices[1];
+            a.SetValue(0, 'A', 517, 10);
+            Run(new frmProgress(audio, false, false, false, false, false, true));
+            a.SetValue(0, 'A', 517, 20);
+            Run(new frmProgress(audio, false, false, false, false, false, true));
+            // Audio source 0 holds one value per command, the last read.
+            var held = audio.lst_AudioSrc[0].lst_src_dt;
+            Assert.Equal(audio.Audio_Dt.Count, held.Count);
+            Assert.Equal(20, held.Find(v => v.dt_cmd == 517).dt_val);
         }
     }
 }

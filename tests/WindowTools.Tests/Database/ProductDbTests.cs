@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Reflection;
@@ -97,6 +98,25 @@ namespace WindowTools.Tests.Database
             // command twice.
             foreach (List<int> l in new[] { s.RGB_Dt, s.Video_Dt, s.SDI_Dt, s.DVI_Dt, s.TC_Dt })
                 Assert.Equal(l.Distinct().Count(), l.Count);
+        }
+
+        [Fact]
+        public void AFailedQueryReleasesItsConnection()
+        {
+            // A file with no tables: each product query fails once its connection is open.
+            string name = Guid.NewGuid() + ".mdb";
+            clsGlobal.dbSource = Path.Combine(Path.GetTempPath(), name);
+            File.WriteAllBytes(clsGlobal.dbSource, new byte[0]);
+            Assert.True(new clsDB().setDB());
+            AnswerProductType(126);
+
+            var find = Process.Start(new ProcessStartInfo("find", "/proc/" + Process.GetCurrentProcess().Id + "/fd -lname *" + name)
+                { RedirectStandardOutput = true, UseShellExecute = false });
+            string open = find.StandardOutput.ReadToEnd();
+            File.Delete(clsGlobal.dbSource);
+            clsGlobal.dbSource = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WTSDB.mdb");
+            new clsDB().setDB();
+            Assert.Equal("", open);
         }
 
         [Fact]
