@@ -340,7 +340,7 @@ namespace Presets
                     // saved name with the unit's name instead.
                     for (int i = 0; i < clsGlobal.prog_preset.assigned_to_preset_scalers; i++)
                     {
-                        for (int j = 0; j < chk_scaler.Length; j++)
+                        for (int j = 0; j < assigned_scaler_number; j++)
                         {
                             scalerIndex = clsGlobal.prog_preset.preset_scalers[i].scaler_index;
                             if (clsGlobal.Get_S_Name(scalerIndex) == chk_scaler[j].Text)
@@ -355,7 +355,7 @@ namespace Presets
                 {
                     for (int i = 0; i < clsGlobal.prog_macro.assigned_to_macro_scalers; i++)
                     {
-                        for (int j = 0; j < chk_scaler.Length; j++)
+                        for (int j = 0; j < assigned_scaler_number; j++)
                         {
                             if (clsGlobal.prog_macro.macro_scalers[i].scaler_name == clsGlobal.Tested_S_List[j].scalerName)
                                 chk_scaler[j].Checked = true;
@@ -627,7 +627,13 @@ namespace Presets
                 {
                     for (int i = 0; i < P_M_button_num; i++)
                     {
-                        chklist_scaler[i].Items.Remove(clsGlobal.Tested_S_List[s_index].scalerName);
+                        // The run flags of the scalers after the removed one move up a row with them.
+                        int s = chklist_scaler[i].Items.IndexOf(clsGlobal.Tested_S_List[s_index].scalerName);
+                        chklist_scaler[i].Items.RemoveAt(s);
+                        for (int r = s; r < Preset_assigned.Count; r++)
+                        {
+                            run_which[r, i] = run_which[r + 1, i];
+                        }
                         chklist_scaler[i].Refresh();
                     }
                 }
@@ -749,6 +755,7 @@ namespace Presets
             {
                 // After any change to the assignment, the first assigned scaler is shown as the
                 // store target.
+                store_which = 0;
                 combScaler_list.Text = combScaler_list.Items[0].ToString();
                 combScaler_list.SelectAll();
             }
@@ -823,7 +830,8 @@ namespace Presets
 
         private void frmPresets_Store_Click(object sender, EventArgs e)
         {
-            if (!clsGlobal.bDemo)
+            // With no scaler assigned there is nothing to store to.
+            if (!clsGlobal.bDemo && Preset_assigned.Count > 0)
             {
                 Button btn = (Button)sender;
                 int btnIndex = (int)btn.Tag;
@@ -1010,10 +1018,10 @@ namespace Presets
             // iterate this many check-list items.
             preset_setting.assigned_to_preset_scalers = preset_assigned_number;
             preset_setting.preset_scalers.Clear();
-            for (int i = 0; i < clsGlobal.Tested_S_List.Count; i++)
+            for (int i = 0; i < assigned_scaler_number && i < clsGlobal.Tested_S_List.Count; i++)
             {
-                // chk_scaler is indexed by position in Tested_S_List, so it must have at least as
-                // many entries as that list.
+                // chk_scaler is indexed by position in Tested_S_List and has a box only for the
+                // scalers tested when the form opened, not for one added in Configure Scalers since.
                 if (chk_scaler[i].Checked)
                 {
                     clsAll_in_file.preset_prog.scaler_info info = default(clsAll_in_file.preset_prog.scaler_info);
@@ -1043,7 +1051,7 @@ namespace Presets
             macro_setting.WindowState = WindowState.ToString();
             macro_setting.assigned_to_macro_scalers = preset_assigned_number;
             macro_setting.macro_scalers.Clear();
-            for (int i = 0; i < clsGlobal.Tested_S_List.Count; i++)
+            for (int i = 0; i < assigned_scaler_number && i < clsGlobal.Tested_S_List.Count; i++)
             {
                 if (chk_scaler[i].Checked)
                 {
@@ -1069,14 +1077,14 @@ namespace Presets
         {
             for (int i = 0; i < preset_assigned_number; i++)
             {
-                // The item positions in each checked list follow Preset_assigned order, and
-                // macro_scalers[i] follows checked-checkbox order in Tested_S_List. Both lists are
-                // read with the same i, so the two orders have to match.
+                // The item positions in each checked list follow Preset_assigned order, which is
+                // the order of assigning, not that of Tested_S_List and macro_scalers, so item i
+                // names Preset_assigned[i].
                 if (chklist_scaler[m_index].GetItemCheckState(i) == CheckState.Checked)
                 {
                     clsAll_in_file.macro_prog.macro_scaler_info info = default(clsAll_in_file.macro_prog.macro_scaler_info);
-                    info.scaler_index = macro_setting.macro_scalers[i].scaler_index;
-                    info.scaler_name = macro_setting.macro_scalers[i].scaler_name;
+                    info.scaler_index = Preset_assigned[i].index;
+                    info.scaler_name = Preset_assigned[i].scalerName;
                     macro_setting.macros[m_index].scaler_info.Add(info);
                 }
             }
@@ -1086,14 +1094,12 @@ namespace Presets
         {
             for (int i = 0; i < preset_assigned_number; i++)
             {
-                // Like the macro version, this pairs check-list item i with preset_scalers[i]. It
-                // relies on Preset_assigned and preset_scalers listing the assigned scalers in the
-                // same order.
+                // Like the macro version, this pairs check-list item i with Preset_assigned[i].
                 if (chklist_scaler[p_index].GetItemCheckState(i) == CheckState.Checked)
                 {
                     clsAll_in_file.preset_prog.scaler_info info = default(clsAll_in_file.preset_prog.scaler_info);
-                    info.scaler_index = preset_setting.preset_scalers[i].scaler_index;
-                    info.scaler_name = preset_setting.preset_scalers[i].scaler_name;
+                    info.scaler_index = Preset_assigned[i].index;
+                    info.scaler_name = Preset_assigned[i].scalerName;
                     preset_setting.presets[p_index].run_scaler_info.Add(info);
                 }
             }

@@ -173,5 +173,48 @@ namespace WindowTools.Tests.Presets
                 Assert.True(Sent(units.Devices[0], 0x226, 60));
             }
         }
+
+        [Fact]
+        public void RunListsAndStoreTargetFollowTheUnitsAfterTheAssignmentChanges()
+        {
+            Scaler s0 = units.Connect(), s1 = units.Connect();
+            using (var f = Open("Preset", false))
+            {
+                Assign(f, 1);
+                Units.Control<CheckBox[]>(f, "chk_scaler")[0].Checked = true;
+                Assert.True(Units.Control<bool[,]>(f, "run_which")[1, 1]);
+                Units.Control<List<CheckedListBox>>(f, "chklist_scaler")[0].SetItemChecked(1, false);
+                units.Connect(); // added in Configure Scalers meanwhile
+                f.Setting_Save();
+                Assert.Equal(new[] { s1.index }, f.preset_setting.presets[0].run_scaler_info.Select(r => r.scaler_index));
+                Units.Control<ComboBox>(f, "combScaler_list").SelectedIndex = 1;
+                Units.Control<CheckBox[]>(f, "chk_scaler")[1].Checked = false;
+                Assert.False(Units.Control<bool[,]>(f, "run_which")[0, 0]);
+                using (new Dialogs(DialogResult.Yes))
+                    Press(f, "frmPresets_Store_Click", "btnPresets_Store", 2);
+                Assert.True(Sent(units.Devices[0], 0x227, 3));
+                Units.Control<CheckBox[]>(f, "chk_scaler")[0].Checked = false;
+                using (new Dialogs(DialogResult.Yes))
+                    Press(f, "frmPresets_Store_Click", "btnPresets_Store", 2);
+            }
+        }
+
+        [Fact]
+        public void MacroFormRestoresWhenNoUnitOfTheFileAnswers()
+        {
+            Scaler s0 = units.Connect();
+            using (var f = Open("Macro", false))
+            {
+                Assign(f, 0);
+                f.Macro_Setting_Save();
+                clsGlobal.prog_macro = f.macro_setting;
+            }
+            // A load closes the units it replaces; the file's unit then fails its test.
+            s0.close();
+            clsGlobal.Tested_S_List.Clear();
+            using (new Dialogs())
+            using (var f = Open("Macro", true))
+                Assert.Equal("Macro1", Units.Control<List<Button>>(f, "btnPresets")[0].Text);
+        }
     }
 }
