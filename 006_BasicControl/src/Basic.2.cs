@@ -496,8 +496,10 @@ namespace BasicControl
                 // The delay is clamped to AUDIO_DELAY_MIN..1000 before it is sent. For example,
                 // 5000 is sent as 1000.
                 iVal = Good_val(iVal, AUDIO_DELAY_MIN, 1000);
+                trkDelay.Value = iVal;
                 int dt_cmd = 516;   // Audio_Delay_Src
                 cur_scaler.sendWriteMessage(dt_cmd, cur_src_audio, cur_win, cur_op_idx, iVal);
+                tmrCheckDt.Start();
             }
         }
         #endregion
@@ -527,7 +529,7 @@ namespace BasicControl
             {
               if(combAudioBar.Items.Count > 0)
               {
-                combAudioBar.SelectedIndex = cur_scaler.s_output[0].s_win[win_idx].dt_win[466];
+                combAudioBar.SelectedIndex = Good_val(cur_scaler.s_output[0].s_win[win_idx].dt_win[466], 0, combAudioBar.Items.Count - 1);
               }
             }
         }
@@ -540,7 +542,7 @@ namespace BasicControl
         {
             if (combAudioSrc.Items.Count > 0)
             {
-                cur_src_audio = cur_scaler.s_output[0].s_win[0].dt_win[387];
+                cur_src_audio = Good_val(cur_scaler.s_output[0].s_win[0].dt_win[387], 0, combAudioSrc.Items.Count - 1);
                 combAudioSrc.SelectedIndex = cur_src_audio;
             }
 

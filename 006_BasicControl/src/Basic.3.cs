@@ -712,8 +712,10 @@ namespace BasicControl
             }            
             cur_scaler.cur_statue = 8;
 
-            // All window selections go back to window A for the new unit.
+            // All window selections go back to window A for the new unit, as its button shows.
             win_idx = win_idx_blend = win_idx_Borders = win_idx_Keyer = 0;
+            cur_win = Get_win_char(win_idx);
+            pnl_size.Enabled = cur_win != 'Z';
             Get_Layer_info();
             combMode.SelectedIndex = cur_scaler.mode;
             UpdateScreen(true,true);

@@ -334,14 +334,14 @@ namespace BasicControl
             {
                 cmd = 129;
                 int iValue = new_res;
-                // cur_win - 65 converts a window letter to a list index, so 'A' gives 0 and 'C'
-                // gives 2.
-                cur_scaler.s_output[cur_op_idx].s_win[(cur_win - 65)].addtoWrite(cmd, iValue);
+                // win_idx is the chosen window's position in the list, so 'A' gives 0 and a 'Z'
+                // after 'D' gives 4.
+                cur_scaler.s_output[cur_op_idx].s_win[win_idx].addtoWrite(cmd, iValue);
             }
             cmd = 226;
             int iVal = combOutputType.SelectedIndex;
-            cur_scaler.s_output[cur_op_idx].s_win[(cur_win - 65)].addtoWrite(cmd, iVal);
-            cur_scaler.s_output[cur_op_idx].s_win[(cur_win - 65)].sendNextMsg();
+            cur_scaler.s_output[cur_op_idx].s_win[win_idx].addtoWrite(cmd, iVal);
+            cur_scaler.s_output[cur_op_idx].s_win[win_idx].sendNextMsg();
         }
 
         /// <summary>

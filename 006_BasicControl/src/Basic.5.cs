@@ -589,7 +589,7 @@ namespace BasicControl
 					this.cur_source = tsrc;
 					for (int i = 0; i < this.cboSources.Items.Count; i++)
 					{
-						if ((tsrc.src == this.cboSources.Text))
+						if ((tsrc.src == this.cboSources.Items[i].ToString()))
 						{
 							this.cur_src_idx = i;
 							if (bAudio)
@@ -825,7 +825,7 @@ namespace BasicControl
 					this.cur_scaler.sendWriteMessage(Constants.LBLCHRPTR, this.cur_src_chip, this.cur_win, this.cur_op_idx, i);
 					wait(Constants.LBLCHRPTR);
 
-					this.cur_scaler.sendWriteMessage(Constants.LBLCHRDT, this.cur_src_chip, this.cur_win, this.cur_op_idx, (int)Convert.ToByte(charArray[i]));
+					this.cur_scaler.sendWriteMessage(Constants.LBLCHRDT, this.cur_src_chip, this.cur_win, this.cur_op_idx, (int)Convert.ToByte(i < charArray.Length ? charArray[i] : ' '));
 
 					wait(Constants.LBLCHRDT);
 				}
@@ -967,6 +967,7 @@ namespace BasicControl
 		private void Write_LBL()
 		{
 			bool bBlink = true;
+			int cnt1 = 0;
 			this.progWrite.Visible = true;
 			this.progWrite.Minimum = 0;
 			this.progWrite.Maximum = 23;
@@ -987,7 +988,15 @@ namespace BasicControl
 
 					bBlink = false;
 				}
-
+				// A unit that does not answer leaves the queue standing, so the wait gives up after
+				// about 10 s and the label is not taken as written.
+				else if (++cnt1 > 1000)
+				{
+					cur_scaler.writing = false;
+					Cursor.Current = Cursors.Default;
+					bBlink = false;
+				}
+				Thread.Sleep(10);
 			}
 
 		}

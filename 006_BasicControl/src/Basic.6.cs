@@ -21,6 +21,7 @@ namespace BasicControl
             // The background colour slider writes pass 'A' as the window argument, while the
             // typed-entry writes below pass cur_win.
             cur_scaler.sendWriteMessage(iAdrss, 0, 'A', cur_op_idx, trk_U_bColor.Value);
+            tmrCheckDt.Start();
         }
 
         private void trk_V_bColor_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e)
@@ -30,6 +31,7 @@ namespace BasicControl
 
             int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_V1;
             cur_scaler.sendWriteMessage(iAdrss, 0, 'A', cur_op_idx, trk_V_bColor.Value);
+            tmrCheckDt.Start();
         }
 
         /// <summary>
@@ -86,6 +88,7 @@ namespace BasicControl
                     this.trk_Y_bColor.Value = idt;
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_Y;
                     cur_scaler.sendWriteMessage(iAdrss, 0, cur_win, cur_op_idx, trk_Y_bColor.Value);
+                    tmrCheckDt.Start();
                 }
             }
         }
@@ -102,15 +105,16 @@ namespace BasicControl
                 this.trk_U_bColor.Value = idt;
                 int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_U1;
                 cur_scaler.sendWriteMessage(iAdrss, 0, cur_win, cur_op_idx, trk_U_bColor.Value);
+                tmrCheckDt.Start();
             }
         }
 
         private void txt_V_bColor_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_V_bColor.Text != "")
+            if (short.TryParse(this.txt_V_bColor.Text, out _))
             {
-                // A blank box is skipped. The value must fall in 16..255 before the slider is
-                // moved and the write is sent.
+                // A box that holds no number is skipped. The value must fall in 16..255 before the
+                // slider is moved and the write is sent.
                 if (System.Convert.ToInt16(this.txt_V_bColor.Text) >= 16 & System.Convert.ToInt16(this.txt_V_bColor.Text) <= 255)
                 {
                     this.trk_V_bColor.Value = System.Convert.ToInt16(this.txt_V_bColor.Text);
@@ -497,7 +501,7 @@ namespace BasicControl
         private void txt_Y_Min_KeyUp(object sender, KeyEventArgs e)
         {
 
-            if (this.txt_Y_Min.Text != "")
+            if (short.TryParse(this.txt_Y_Min.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_Y_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Min.Text) <= 255)
                 {
@@ -510,7 +514,7 @@ namespace BasicControl
 
         private void txt_U_Min_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_U_Min.Text != "")
+            if (short.TryParse(this.txt_U_Min.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_U_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Min.Text) <= 255)
                 {
@@ -523,7 +527,7 @@ namespace BasicControl
 
         private void txt_V_Min_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_V_Min.Text != "")
+            if (short.TryParse(this.txt_V_Min.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_V_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Min.Text) <= 255)
                 {
@@ -536,7 +540,7 @@ namespace BasicControl
 
         private void txt_Y_Max_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_Y_Max.Text != "")
+            if (short.TryParse(this.txt_Y_Max.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_Y_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Max.Text) <= 255)
                 {
@@ -549,7 +553,7 @@ namespace BasicControl
 
         private void txt_U_Max_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_U_Max.Text != "")
+            if (short.TryParse(this.txt_U_Max.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_U_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Max.Text) <= 255)
                 {
@@ -562,7 +566,7 @@ namespace BasicControl
 
         private void txt_V_Max_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_V_Max.Text != "")
+            if (short.TryParse(this.txt_V_Max.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_V_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Max.Text) <= 255)
                 {
@@ -575,7 +579,7 @@ namespace BasicControl
 
         private void txt_Y_Soft_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_Y_Soft.Text != "")
+            if (short.TryParse(this.txt_Y_Soft.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_Y_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Soft.Text) <= KEYER_SOFT_MAX)
                 {
@@ -588,7 +592,7 @@ namespace BasicControl
 
         private void txt_U_Soft_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_U_Soft.Text != "")
+            if (short.TryParse(this.txt_U_Soft.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_U_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Soft.Text) <= KEYER_SOFT_MAX)
                 {
@@ -601,7 +605,7 @@ namespace BasicControl
 
         private void txt_V_Soft_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_V_Soft.Text != "")
+            if (short.TryParse(this.txt_V_Soft.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_V_Soft.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Soft.Text) <= KEYER_SOFT_MAX)
                 {
@@ -722,7 +726,7 @@ namespace BasicControl
 
         private void txt_Y_Border_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_Y_Border.Text != "")
+            if (short.TryParse(this.txt_Y_Border.Text, out _))
             {
                 // Border colour keeps the same 16..255 lower bound as the background colour.
                 if (System.Convert.ToInt16(this.txt_Y_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_Y_Border.Text) <= 255)
@@ -736,7 +740,7 @@ namespace BasicControl
 
         private void txt_U_Border_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_U_Border.Text != "")
+            if (short.TryParse(this.txt_U_Border.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_U_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_U_Border.Text) <= 255)
                 {
@@ -749,7 +753,7 @@ namespace BasicControl
 
         private void txt_V_Border_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_V_Border.Text != "")
+            if (short.TryParse(this.txt_V_Border.Text, out _))
             {
                 if (System.Convert.ToInt16(this.txt_V_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_V_Border.Text) <= 255)
                 {
@@ -842,7 +846,7 @@ namespace BasicControl
 
         private void txt_H_Size_KeyUp(object sender, KeyEventArgs e)
         {
-            if (this.txt_H_Size.Text != "")
+            if (short.TryParse(this.txt_H_Size.Text, out _))
             {
                 // Size and offset are limited to 0..99, matching the clamp in UpdateBorder.
                 if (System.Convert.ToInt16(this.txt_H_Size.Text) >= 0 & System.Convert.ToInt16(this.txt_H_Size.Text) <= 99)

@@ -473,6 +473,86 @@ namespace WindowTools.Tests.Basic
             Delegate refresh = (Delegate)typeof(Scaler).GetField("DTChangedEvent", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(u.S);
             Assert.Single(refresh.GetInvocationList());
         }
+
+        [Fact]
+        public void OutputTypeWithWindowZChosen()
+        {
+            Tab("tabWindow");
+            Window("pnl_win_Size", 'Z');
+            Pick("combOutputType", 4);
+            Sent(226, 4, 'Z');
+        }
+
+        [Fact]
+        public void TypedKeyerColourAndBorderBoxesWithNoNumberSendNothing()
+        {
+            Tab("tabKeyer");
+            Window("pnl_win_Keyer", 'A');
+            Type("txt_Y_Min", "-");
+            Type("txt_V_Soft", "-");
+            Type("txt_Y_Min", "40");
+            Sent(175, 40);
+            Tab("tabLockBG");
+            Type("txt_V_bColor", "-");
+            Tab("tabBorder");
+            Type("txt_U_Border", "-");
+            Type("txt_H_Size", "-");
+        }
+
+        [Fact]
+        public void BackgroundColourWritesRestartTheRefreshTimer()
+        {
+            Tab("tabLockBG");
+            Timer check = C<Timer>("tmrCheckDt");
+            Slide("trk_V_bColor", 90);
+            Sent(317, 90);
+            Assert.True(check.Enabled, "after the V slider");
+            Type("txt_U_bColor", "120");
+            Sent(316, 120);
+            Assert.True(check.Enabled, "after the typed U");
+        }
+
+        [Fact]
+        public void ChoosingTheUnitAgainShowsItsInputAndWritesToTheWindowShown()
+        {
+            Window("pnl_win_Size", 'Z');
+            Tab("tabSource");
+            ComboBox sources = C<ComboBox>("combSource_Source");
+            Raise(sources, "Click", EventArgs.Empty);
+            sources.SelectedItem = Dvi();
+            Sent(278, Chip(Dvi()));
+            // The Labels tab shows an RGB input until the unit is chosen again.
+            C<ComboBox>("cboSources").SelectedItem = "RGB 2";
+            C<ComboBox>("cboSources").SelectedItem = "RGB 1";
+            Units.Invoke(u.Form, "combScaler_list_SelectedIndexChanged");
+            Assert.Equal(Dvi(), C<ComboBox>("cboSources").SelectedItem);
+            // Window A is shown chosen, and the size controls write to it.
+            Tab("tabWindow");
+            Assert.True(C<Panel>("pnl_size").Enabled);
+            Slide("trkBHZoom", 400);
+            Sent(259, 400);
+        }
+
+        [Fact]
+        public void ALabelWriteToAUnitThatDoesNotAnswerGivesUp()
+        {
+            Tab("tabLabels");
+            C<ComboBox>("cboSources").SelectedItem = "RGB 2";
+            clsSource src = u.S.lst_Src.Single(s => s.src == "RGB 2");
+            string before = src.strDisplay_Label;
+            C<TextBox>("txtLabel").Text = "CAM 2";
+            u.S.close();
+            // Should the form wait on, the queue is emptied after 30 s, so the test fails rather than hangs.
+            using (new System.Threading.Timer(_ => src.MsgWrite.Clear(), null, 30000, System.Threading.Timeout.Infinite))
+            {
+                DateTime start = DateTime.Now;
+                C<Button>("btnWrite").PerformClick();
+                Assert.True(DateTime.Now - start < TimeSpan.FromSeconds(20), "still waiting");
+            }
+            src.MsgWrite.Clear();
+            u.S.open();
+            Assert.Equal(before, src.strDisplay_Label);
+        }
     }
 
     public class BasicAudioTests : BasicTestsBase, IClassFixture<Unit7300>
@@ -501,6 +581,22 @@ namespace WindowTools.Tests.Basic
             Check("chkAudio");
             Sent(519, 1);
         }
+
+        [Fact]
+        public void TypedDelayMovesTheBarAndAStoredSourceBeyondTheListIsClamped()
+        {
+            Tab("tabAudio");
+            Type("txtDelay", "5000");
+            Assert.Equal(1000, C<TrackBar>("trkDelay").Value);
+            Assert.True(Logged("cmd=516 val=1000"));
+            Assert.True(C<Timer>("tmrCheckDt").Enabled);
+            Tab("tabSystem");
+            u.D.SetValue(0, 'A', 515, 40);
+            C<Button>("btnRefresh").PerformClick();
+            Units.Invoke(u.Form, "combScaler_list_SelectedIndexChanged");
+            ComboBox src = C<ComboBox>("combAudioSrc");
+            Assert.Equal(src.Items.Count - 1, src.SelectedIndex);
+        }
     }
 
     public class BasicTallyTests : BasicTestsBase, IClassFixture<Unit6204>
@@ -524,6 +620,10 @@ namespace WindowTools.Tests.Basic
             Assert.True(C<Panel>("pnl_AudioBar").Visible);
             Pick("combAudioBar", 1);
             Sent(594, 1);
+            // A stored value beyond the list shows its last item.
+            u.D.SetValue(0, 'A', 594, 5);
+            C<Button>("btnRefresh").PerformClick();
+            Assert.Equal(1, C<ComboBox>("combAudioBar").SelectedIndex);
         }
     }
 
