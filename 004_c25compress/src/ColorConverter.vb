@@ -255,7 +255,7 @@ Public Class ColorConverter
             Next
 
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels2, 0, pData, iOffset)
-            pData = pData.ToInt32 + iOffset
+            pData = pData.ToInt64 + iOffset
 
             iFilterWidth -= 1
 
@@ -306,7 +306,7 @@ Public Class ColorConverter
             Next
 
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels, 0, pData, iOffset)
-            pData = pData.ToInt32 + iOffset
+            pData = pData.ToInt64 + iOffset
 
             iFilterWidth -= 1
 
@@ -354,11 +354,11 @@ Public Class ColorConverter
                     aryAntiAlias.Clear()
                     ' Color.FromArgb takes alpha, red, green, blue. Here the byte offsets give red
                     ' = i - 2, green = i - 3, blue = i - 4 and alpha = i - 1.
-                    If i > 3 Then aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i - 2)), (cpnBitMapPixels3(i - 3)), (cpnBitMapPixels3(i - 4)), (cpnBitMapPixels3(i - 1))))
+                    If i > 3 Then aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i - 1)), (cpnBitMapPixels3(i - 2)), (cpnBitMapPixels3(i - 3)), (cpnBitMapPixels3(i - 4))))
                     ' Add the pixel currently being changed 
-                    aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i + 2)), (cpnBitMapPixels3(i + 1)), (cpnBitMapPixels3(i + 0)), (cpnBitMapPixels3(i + 3))))
+                    aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i + 3)), (cpnBitMapPixels3(i + 2)), (cpnBitMapPixels3(i + 1)), (cpnBitMapPixels3(i + 0))))
                     ' Add the pixel to the right
-                    If i < (iOffset - 4) Then aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i + 6)), (cpnBitMapPixels3(i + 5)), (cpnBitMapPixels3(i + 4)), (cpnBitMapPixels3(i + 7))))
+                    If i < (iOffset - 4) Then aryAntiAlias.Add(System.Drawing.Color.FromArgb((cpnBitMapPixels3(i + 7)), (cpnBitMapPixels3(i + 6)), (cpnBitMapPixels3(i + 5)), (cpnBitMapPixels3(i + 4))))
 
                     ' Average the values
                     cpbAlpha = 0
@@ -429,9 +429,9 @@ Public Class ColorConverter
         End If
         Dim bmp2 As Bitmap = DirectCast(Image.Clone(), Bitmap)
         Me.m_BitmapData = _
-           Me.Image.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
+           Me.Image.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
         Me.m_BitmapData2 = _
-           Me.Image.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format24bppRgb)
+           bmp2.LockBits(rect, ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
         Me.pBase = Me.m_BitmapData.Scan0
         Me.pBase2 = Me.m_BitmapData2.Scan0
         iFilterWidth = pbPixelSize.X
@@ -441,7 +441,7 @@ Public Class ColorConverter
 
             System.Runtime.InteropServices.Marshal.Copy(pData, cpnBitMapPixels, 0, iOffset)
             System.Runtime.InteropServices.Marshal.Copy(pData2, cpnBitMapPixels2, 0, iOffset)
-            For i As Integer = 0 To iOffset - 1 Step 3
+            For i As Integer = 0 To iOffset - 1 Step 4
                 ' CShort widens the sum before division. Three bytes can add up to 765, which is
                 ' more than a Byte holds.
                 iColor = (CShort(cpnBitMapPixels(i)) + cpnBitMapPixels(i + 1) + cpnBitMapPixels(i + 2)) \ 3
@@ -453,8 +453,8 @@ Public Class ColorConverter
 
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels, 0, pData, iOffset)
             System.Runtime.InteropServices.Marshal.Copy(cpnBitMapPixels2, 0, pData2, iOffset)
-            pData = pData.ToInt32 + iOffset
-            pData2 = pData2.ToInt32 + iOffset
+            pData = pData.ToInt64 + iOffset
+            pData2 = pData2.ToInt64 + iOffset
             iFilterWidth -= 1
 
         Loop

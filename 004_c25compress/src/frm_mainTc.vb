@@ -211,7 +211,6 @@ Public Class frm_mainTc
             If e.X < BackGround.Width And e.Y < BackGround.Height Then
                 pointX = e.X
                 pointY = e.Y
-                KeyColor2 = BackGround.GetPixel(pointX, pointY)
 
                 ' The right button picks the second key colour and the left button the first. Each
                 ' pick rebuilds the preview and IMAGE444bytes.
@@ -261,7 +260,7 @@ Public Class frm_mainTc
         Dim g1 As Graphics = Graphics.FromImage(destinationPic)
         g1.DrawImage(BackGround, 0, 0, destinationPic.Width, destinationPic.Height)
         If chkkeyer.Checked = True Then
-            If Not IsNothing(KeyColor) Then
+            If Not KeyColor.IsEmpty Then
                 Dim clsCConvert As New ColorConverter(destinationPic)
                 If chkunalias.Checked Then
                     clsCConvert.AntiAlias = True
@@ -276,7 +275,7 @@ Public Class frm_mainTc
                     EnhancedProcess(destinationPic)
                 End If
             End If
-            If Not IsNothing(KeyColor2) Then
+            If Not KeyColor2.IsEmpty Then
                 Dim clsCConvert As New ColorConverter(destinationPic)
                 If chkunalias.Checked Then
                     clsCConvert.AntiAlias = True
@@ -1046,7 +1045,7 @@ endfound:
         ylast.CSYb = 255
         For ly = 0 To BackGround.Height - 1
             For lx = 1 To BackGround.Width / 2   'step two left-right
-                pointread = ly * (BackGround.Width / 2) + lx
+                pointread = ly * (BackGround.Width / 2) + lx - 1
 
                 'stretch to fix algorithm bug of c25 encode routine
                 If IMAGE422bytes(pointread).CSUab = ylast.CSUab And IMAGE422bytes(pointread).CSVab = ylast.CSVab And _
@@ -1107,7 +1106,7 @@ endfound:
 
         ' Mirrors the sender: a full pair costs 4 bytes, a run header costs 2, and zeroed pairs
         ' cost nothing.
-        For az = 1 To length
+        For az = 0 To length
             If (IMAGE422bytes(az).CSUab <> 0 And IMAGE422bytes(az).CSVab <> 0 _
             And IMAGE422bytes(az).CSYa <> 0 And IMAGE422bytes(az).CSYb <> 0) Then
 
@@ -1348,7 +1347,7 @@ abort_scale:
                     ' as we go.  If we have run out of bits, then we just put in the
                     ' rest of the average (this will always be at the end of the file.)
                     image_location = (idx_seg * 8) + (idx_YLen)
-                    If image_location > oe_point Then
+                    If image_location >= oe_point Then
                         datab.Add(CByte(0))
                     Else
                         image_value = compressed(image_location)
@@ -1599,7 +1598,7 @@ abort_scale:
                 'each scan line consists of alternative YA YB(this case pixel format 4:2:2 doubles the
                 'width only low res (2:4:2) will this draw)
                 'anyway final figure would be width * 2 bytes for 4:2:2
-                For idx_vineread = 0 To CInt(CCIR_PARAMETER.l_Hwidth / 2)
+                For idx_vineread = 0 To CInt(CCIR_PARAMETER.l_Hwidth / 2) - 1
                     'X and Y loop to cover everypixel(depends on format)
                     lbl_tc_status.Text = "Programming : Line : " & idx_line & " of " & CCIR_PARAMETER.l_Vheight
                     idx_read = ((idx_line * (CCIR_PARAMETER.l_Hwidth / 2)) + idx_vineread)
@@ -1729,9 +1728,10 @@ abort_scale:
             Next
         End If
 
-        ' A failed transmit is tried once more with the same data.
+        ' A failed transmit is tried once more. d is already queued, so the retry adds nothing
+        ' and sends the unacknowledged packet again.
         If Not Image_ProtocolTransmit(d, bmode, b_Complete) Then
-            If Not Image_ProtocolTransmit(d, bmode, b_Complete) Then
+            If Not Image_ProtocolTransmit(New Byte() {}, bmode, b_Complete) Then
                 Return False
             End If
         End If
@@ -1739,7 +1739,8 @@ abort_scale:
     End Function
     ''' <summary>
     ''' Adds d to databuffer and sends at most one 32 byte packet per call. Anything beyond that
-    ''' stays queued for later calls or for the b_Complete flush.
+    ''' stays queued for later calls or for the b_Complete flush. Returns False when the unit does
+    ''' not acknowledge a packet.
     ''' </summary>
     Private Function Image_ProtocolTransmit(ByVal d() As Byte, ByVal bmode As Boolean, Optional ByVal b_Complete As Boolean = False) As Boolean
         Dim StringBuilder() As Byte = {0}
@@ -1795,9 +1796,15 @@ abort_scale:
             'Wait Loop for SIS to return before packet re-check
             If cur_scaler.sis_back = False Then
                 ' One 300 ms wait is allowed for sis_back. The flag ends false on every path, so
-                ' the next packet waits afresh.
+                ' the next packet waits afresh. Unacknowledged, the packet's bytes go back to the
+                ' front of the queue and the segment stays, so the caller's retry sends it again.
                 System.Threading.Thread.Sleep(300)
-                If cur_scaler.sis_back = True Then cur_scaler.sis_back = False
+                If cur_scaler.sis_back = True Then
+                    cur_scaler.sis_back = False
+                Else
+                    databuffer.InsertRange(0, databuff3.GetRange(0, 32))
+                    Return False
+                End If
             Else
                 cur_scaler.sis_back = False
             End If
@@ -1838,7 +1845,7 @@ abort_scale:
                 'check for image fix check
                 If cur_scaler.sis_back = False Then
                     System.Threading.Thread.Sleep(300)
-                    If cur_scaler.sis_back = True Then cur_scaler.sis_back = False
+                    If cur_scaler.sis_back = True Then cur_scaler.sis_back = False Else Return False
                 Else
                     cur_scaler.sis_back = False
                 End If
@@ -1927,6 +1934,9 @@ abort_scale:
         btn_load_tc.Enabled = False
         btn_Program_logo.Enabled = False
         btn_program_tc.Enabled = False
+        ' Packets are acknowledged only in this state, and another tool on the unit may have left
+        ' it in its own.
+        cur_scaler.cur_statue = UART_STATE.TESTCARD
         If TabPage_testcard.Visible = True Then
             testcard_program()
             progress_testcard.Value = 0
@@ -1961,8 +1971,9 @@ abort_scale:
     End Sub
 
     Private Sub PicKeyColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PicKeyColor.Click
-        ' A Dim'd Color is Color.Empty. This sets the key to Color.Empty, and the swatch shows its
-        ' ambient back colour. The preview is rebuilt only on the next ProcessLogo.
+        ' A Dim'd Color is Color.Empty. This sets the key to Color.Empty, which ProcessLogo skips,
+        ' and the swatch shows its ambient back colour. The preview is rebuilt only on the next
+        ' ProcessLogo.
         Dim tempcolor As Color
         KeyColor = tempcolor
         PicKeyColor.BackColor = tempcolor

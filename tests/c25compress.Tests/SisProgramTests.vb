@@ -10,6 +10,7 @@ Public Class SisProgramTests
     Private ReadOnly device As New ScalerDevice.Device(Net & "201")
     Private ReadOnly form As c25compress.frm_mainTc
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "sis" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly shown As New List(Of String)
 
     Shared Sub New()
         ' Scaler traces every frame to the console, which the test host captures slowly.
@@ -65,13 +66,14 @@ Public Class SisProgramTests
         Return True
     End Function
 
-    ' Presses a button while a timer answers each modal dialog with its default button. The click
-    ' is posted, so that the timer runs again inside a dialog it opens.
+    ' Presses a button while a timer answers each modal dialog with its default button and notes
+    ' its title in shown. The click is posted, so that the timer runs again inside a dialog it opens.
     Private Sub Press(button As String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each modal As Form In New ArrayList(Application.OpenForms)
                                        Dim accept As IButtonControl = modal.AcceptButton
+                                       If modal.Modal Then shown.Add(modal.Text)
                                        If modal.Modal AndAlso accept IsNot Nothing Then
                                            modal.BeginInvoke(New Action(AddressOf accept.PerformClick))
                                        ElseIf modal.Modal Then
@@ -99,6 +101,11 @@ Public Class SisProgramTests
         Assert.Empty(slotless.Blocks)
     End Sub
 
+    ' The bytes the packets carry, in order, without each packet's 8 byte head and its 3F.
+    Private Function Payload() As Byte()
+        Return device.Blocks.SelectMany(Function(packet) packet.Skip(8).Take(packet.Length - 9)).ToArray()
+    End Function
+
     <Fact>
     Public Sub ATestCardLoadedAndProgrammedReachesItsSlot()
         Dim file As String = Path.Combine(folder, "card.png")
@@ -120,17 +127,41 @@ Public Class SisProgramTests
 
         AssertCompletePackets(0, 3, "card")
         Assert.True(System.IO.File.Exists(Path.Combine(folder, "card.c2l")))
+        ' Each of the 4 image lines, from its FF 00 00 80 to its FF 00 00 90, holds the 4 pairs of
+        ' its row, 4 bytes each.
+        Dim lines() As String = BitConverter.ToString(Payload()).Split({"FF-00-00-80-"}, StringSplitOptions.None)
+        For Each line As String In lines.Skip(lines.Length - 4)
+            Assert.Equal(16 * 3, line.IndexOf("FF-00-00-90"))
+        Next
     End Sub
 
     <Fact>
     Public Sub AKeyedLogoProgrammedReachesItsSlot()
         CType(SisTests.Member(form, "TabControl1"), TabControl).SelectedIndex = 1
-        SisTests.SetField(form, "BackGround", SisTests.RedAndBlue())
+        ' Row 1 is blue then red, so the first field's runs are 0 1 0 1 and the second's 1 2 1.
+        Dim image As Bitmap = SisTests.RedAndBlue()
+        For x As Integer = 0 To 15
+            image.SetPixel(x, 1, If(x < 8, Color.Blue, Color.Red))
+        Next
+        SisTests.SetField(form, "BackGround", image)
         CType(SisTests.Member(form, "chkkeyer"), CheckBox).Checked = True
         CType(SisTests.Member(form, "txtlogoname"), TextBox).Text = "logo"
         CType(SisTests.Member(form, "numlogonumber"), NumericUpDown).Value = 2
         Press("btn_Program_logo")
 
         AssertCompletePackets(3, 2, "logo")
+        ' After the 32 byte header, the second field's group (9 bytes) and the group count (2), the
+        ' first field's group is padded with zeros, not the second field's first index.
+        Assert.Equal(New Byte() {0, 1, 0, 1, 0, 0, 0, 0}, Payload().Skip(43).Take(8).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ALogoTheUnitDoesNotAcknowledgeReportsACommunicationsError()
+        CType(SisTests.Member(form, "TabControl1"), TabControl).SelectedIndex = 1
+        SisTests.SetField(form, "BackGround", SisTests.RedAndBlue())
+        device.Dispose()
+        Press("btn_Program_logo")
+
+        Assert.Contains("Communications", shown)
     End Sub
 End Class

@@ -80,6 +80,71 @@ Public Class SisTests
     End Sub
 
     <Fact>
+    Public Sub ALeftClickKeepsTheSecondKeyColour()
+        Using form As New c25compress.frm_mainTc()
+            SetImage(form, RedAndBlue())
+            CType(Member(form, "chkkeyer"), CheckBox).Checked = True
+            Dim picture As Control = CType(Member(form, "PictureBox"), Control)
+            Dim press As MethodInfo = GetType(Control).GetMethod("OnMouseDown", Hidden)
+            press.Invoke(picture, {New MouseEventArgs(MouseButtons.Right, 1, 12, 0, 0)})
+            press.Invoke(picture, {New MouseEventArgs(MouseButtons.Left, 1, 2, 0, 0)})
+
+            Assert.Equal(Color.Red.ToArgb(), CType(Member(form, "KeyColor"), Color).ToArgb())
+            Assert.Equal(Color.Blue.ToArgb(), CType(Member(form, "KeyColor2"), Color).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AKeyColourNotPickedKeysNothing()
+        Using form As New c25compress.frm_mainTc()
+            Dim image As Bitmap = RedAndBlue()
+            Graphics.FromImage(image).FillRectangle(Brushes.Black, 8, 0, 8, 4)
+            SetImage(form, image)
+            SetField(form, "KeyColor", Color.Red)
+            CType(Member(form, "chkkeyer"), CheckBox).Checked = True
+            form.ProcessLogo(Nothing, EventArgs.Empty)
+
+            Dim preview As Bitmap = CType(CType(Member(form, "PictureBox"), PictureBox).Image, Bitmap)
+            Assert.Equal(0, CInt(preview.GetPixel(2, 0).A))
+            Assert.Equal(255, CInt(preview.GetPixel(12, 0).A))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheEdgeFilterKeepsTheColourOfPartlyKeyedPixels()
+        Using form As New c25compress.frm_mainTc()
+            Dim image As New Bitmap(8, 2)
+            Graphics.FromImage(image).Clear(Color.FromArgb(0, 0, 205))
+            SetImage(form, image)
+            SetField(form, "KeyColor", Color.Blue)
+            CType(Member(form, "NumericUpDown1"), NumericUpDown).Value = 100
+            CType(Member(form, "chkkeyer"), CheckBox).Checked = True
+            ' Checking the edge filter rebuilds the preview. Each pixel is 50 from the key, so half
+            ' transparent, and its neighbours are alike.
+            CType(Member(form, "chkenhance"), CheckBox).Checked = True
+
+            Dim pixel As Color = CType(CType(Member(form, "PictureBox"), PictureBox).Image, Bitmap).GetPixel(3, 0)
+            Assert.Equal(0, CInt(pixel.R))
+            Assert.Equal(0, CInt(pixel.G))
+            Assert.InRange(CInt(pixel.B), 200, 210)
+            Assert.InRange(CInt(pixel.A), 1, 254)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EdgeDetectTurnsEachPixelToTheMeanOfItsColours()
+        Dim image As New Bitmap(3, 1)
+        image.SetPixel(0, 0, Color.FromArgb(30, 60, 90))
+        image.SetPixel(1, 0, Color.FromArgb(255, 0, 0))
+        image.SetPixel(2, 0, Color.FromArgb(0, 0, 3))
+        Call New c25compress.ColorConverter(image).EdgeDetect()
+
+        Assert.Equal(Color.FromArgb(60, 60, 60).ToArgb(), image.GetPixel(0, 0).ToArgb())
+        Assert.Equal(Color.FromArgb(85, 85, 85).ToArgb(), image.GetPixel(1, 0).ToArgb())
+        Assert.Equal(Color.FromArgb(1, 1, 1).ToArgb(), image.GetPixel(2, 0).ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub KeyedLogoCompressesToAPaletteOfRunsPerField()
         Using form As New c25compress.frm_mainTc()
             SetImage(form, RedAndBlue())
