@@ -297,7 +297,7 @@ namespace MultiView
             {
                 // 1.1644*(y-16) maps Y 235 to about 255. The results are then clamped to 0 to 255
                 // because out-of-gamut YUV can go past either end.
-                R = (int)(1.1644 * (y - 16) + 1.596 * (v - DT_ADJ));
+                R = (int)(1.1644 * (y - 16) + 1.7927 * (v - DT_ADJ));
                 G = (int)(1.1644 * (y - 16) - 0.2132 * (u - DT_ADJ) - 0.5329 * (v - DT_ADJ));
                 B = (int)(1.1644 * (y - 16) + 2.1124 * (u - DT_ADJ));
             }
@@ -870,10 +870,9 @@ namespace MultiView
             int val = 0;
             if (int.TryParse(strPanH, out val))
             {
-                // This start is scaled from output_res_W, not from the window's input_res_H as in
-                // PanHChange. Example: output_res_W 1920, pan 50, zoom 200 gives 1920*50*0.5/100 =
-                // 480.
-                int cur_H_Start = (int)(output_res_W * val * (1.0 - (100d / (double)zoomVal)) / 100);
+                // The start is scaled from the window's input width, as in PanHChange. Example:
+                // input_res_H 1920, pan 50, zoom 200 gives 1920*50*0.5/100 = 480.
+                int cur_H_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_H * val * (1.0 - (100d / (double)zoomVal)) / 100);
                 cur_H_Start = Good_val(cur_H_Start, 0, PIXELMAX);
                 int addr = 539;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_H_Start);
@@ -884,8 +883,8 @@ namespace MultiView
             int val = 0;
             if (int.TryParse(strPanV, out val))
             {
-                // Vertical twin of PanHUpdate, scaled from output_res_H.
-                int cur_V_Start = (int)(output_res_H * val * (1.0 - (100d / (double)zoomVal)) / 100);
+                // Vertical twin of PanHUpdate, scaled from the window's input height.
+                int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_V * val * (1.0 - (100d / (double)zoomVal)) / 100);
                 cur_V_Start = Good_val(cur_V_Start, 0, PIXELMAX);
                 int addr = 541;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_V_Start);
@@ -980,10 +979,10 @@ namespace MultiView
                       ZoomUpdate(txtZoom.Text, txtPanH.Text, txtPanV.Text);
 			           break;
 			     case "txtPanH":
-                     PanHUpdate(txtPanH.Text, zoom_pcent);
+                     PanHUpdate(txtPanH.Text, trkZoom.Value);
 			         break;
                case "txtPanV":
-                     PanVUpdate(txtPanV.Text, zoom_pcent);
+                     PanVUpdate(txtPanV.Text, trkZoom.Value);
 			         break;
 
             case "txtIN_X":
@@ -1032,7 +1031,8 @@ namespace MultiView
         {
             int val;
             int.TryParse(txtZoom.Text, out val);
-            if (val >= 100)
+            // Values the track bar cannot show leave it unchanged, as in Get_Zoom.
+            if (val >= 100 & val <= trkZoom.Maximum)
             {
                 trkZoom.Value = val;
                 grp_Zoom.Invalidate(); 
@@ -1043,7 +1043,7 @@ namespace MultiView
         {
             if (bEditing)
             {
-                PanHUpdate(txtPanH.Text, zoom_pcent);
+                PanHUpdate(txtPanH.Text, trkZoom.Value);
                 bEditing = false;
             }
         }
@@ -1052,7 +1052,7 @@ namespace MultiView
             if (bEditing)
             {
                 bEditing = false;
-                PanVUpdate(txtPanV.Text, zoom_pcent);
+                PanVUpdate(txtPanV.Text, trkZoom.Value);
             }
         }
 
@@ -1130,9 +1130,10 @@ namespace MultiView
             //-- to save the scalers information for next initial refresh call.
             M_View_setting.assigned_scalers = MultiView_assigned.Count;
             M_View_setting.AssignedScalers.Clear();
-            for (int i = 0; i < clsGlobal.Tested_S_List.Count; i++)
+            for (int i = 0; i < clsGlobal.Tested_S_List.Count && i < chk_scaler.Length; i++)
             {
-                // chk_scaler is indexed in step with Tested_S_List.
+                // chk_scaler is indexed in step with Tested_S_List as it was when the form opened;
+                // units added since have no box.
                 if (chk_scaler[i].Checked)
                 {//--Assign checkbox to be enable.
                     clsAll_in_file.Multiviewer_prog.MV_scaler_info new_scaler;

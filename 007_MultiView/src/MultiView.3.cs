@@ -141,7 +141,10 @@ namespace MultiView
             else
             {
                 Get_lstWin();
-                Set_Pixel();
+                if (!Set_Pixel())
+                {
+                    return;
+                }
                 Create_InputList();
                 Display_Source();
                 Get_Display_Area();

@@ -831,10 +831,10 @@ namespace MultiView
         }
         private void SendChar()
         {
-            string LblIn = txtLabel.Text;
+            // An empty text is padded to one space, so it writes a blank label.
+            string LblIn = txtLabel.Text.PadRight(1);
             char[] cLabel = LblIn.ToCharArray(0, LblIn.Length);
-            // The character count is clamped to 1..LBL_CHR_ADJ_MAX, so longer text is cut off. An
-            // empty text gives 1, and indexing cLabel[0] would then fail.
+            // The character count is clamped to 1..LBL_CHR_ADJ_MAX, so longer text is cut off.
             int chr_cnt = Good_val(LblIn.Length, 1, LBL_CHR_ADJ_MAX);
             if (chr_cnt > 0)
             {

@@ -207,6 +207,7 @@ namespace MultiView
         }
         private void Get_window_nums()
         {
+            window_nums = 0;
             foreach (Scaler s in MultiView_assigned)
             {
                 window_nums += s.win_numbers;

@@ -254,15 +254,14 @@ namespace MultiView
                 // ForeColor is the border colour chosen in setBorder.
                 border2 = new Pen(ForeColor, border_width);
 
-                g.DrawRectangle(border2, r);
-
-
-
                 // On bools, | evaluates both sides and acts as a logical OR.
                 if (BackColor != Color.Transparent|drag)
                 {
                     g.FillRectangle(outer, r);
                 }
+
+                // The border goes over the fill, which would otherwise cover its inner half.
+                g.DrawRectangle(border2, r);
 
 
                 if (!enab)

@@ -327,7 +327,7 @@ namespace MultiView
             display_color[7] = Color.LightSeaGreen;
         }
 
-        private System.Windows.Forms.CheckBox[] chk_scaler = new System.Windows.Forms.CheckBox[20];
+        private System.Windows.Forms.CheckBox[] chk_scaler = new System.Windows.Forms.CheckBox[0];
         private void init_assign()
         {
             if (!clsGlobal.bDemo)

@@ -283,7 +283,10 @@ namespace MultiView
 
             Get_lstWin();
 
-            Set_Pixel();
+            if (!Set_Pixel())
+            {
+                return;
+            }
 
             Create_InputList();// setting to every scaler
             Display_Source();
@@ -296,8 +299,8 @@ namespace MultiView
             //------- layer
             Update_Layer_Display();
             
-            // Wins_box is a single object, so handlers are added once per control and each drag
-            // event fires that many times.
+            // Wins_box keeps each handler once, however often it is added, so each drag event
+            // fires once.
             foreach (Control ctl in pnl_display.Controls)
             {
                 Wins_box.WireControl(ctl);
@@ -393,9 +396,8 @@ namespace MultiView
             }
             foreach (Scaler scaler in MultiView_assigned)
             {
-                // The strict greater-than skips the unit whose list ends exactly at the selected
-                // 1-based index.
-                if (scaler.res_datas.Count > cur_output_res_idx)
+                // The selected index is 1-based, so a list that ends exactly at it holds it.
+                if (scaler.res_datas.Count >= cur_output_res_idx)
                 {
                     scaler.output_res_index = scaler.s_output[0].s_win[0].dt_win[3];
                     {
@@ -423,7 +425,7 @@ namespace MultiView
             }
         }
 
-        private void Set_Pixel()
+        private bool Set_Pixel()
         {
             bool asked = false;
 
@@ -439,8 +441,7 @@ namespace MultiView
                     if (unit.s_output[0].s_win[i].SourceMode < 2)
                     {
                         // The user is asked once for all units. Answering No closes the form and
-                        // stops conversion midway, so windows already converted stay in pixel
-                        // mode.
+                        // stops conversion and the caller, before any window is converted.
                         if (!asked)
                         {
                             if (MessageBox.Show(this, "For the Multiviewer application to function correctly, CORIOtools suite will convert the current Aspect settings to ‘Pixel’ mode. This conversion process may cause slight value variations to window size and position. It may be necessary to reposition the window after initiating the Multiviewer application\n\nPlease be aware, Presets will need to be resaved with the new settings if previously configured in ‘Simple’ or ‘Advanced’ Aspect modes.\n\nTo continue press ‘Yes’ or press ‘No’ to return to the previous menu.", "Caution!", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
@@ -451,7 +452,7 @@ namespace MultiView
                             else
                             {
                                 Close();
-                                return;
+                                return false;
                             }
                         }
 
@@ -468,6 +469,7 @@ namespace MultiView
                     }
                 }
             }
+            return true;
         }
 
         private void INPixmode(Scaler s, int win_idx)
@@ -1033,7 +1035,7 @@ namespace MultiView
                 int.TryParse(dimension[0], out output_res_W);
                 Last_unit.output_res_W = output_res_W;
                 dimension = dimension[1].Split('i');
-                string fliker = dimension[0].Trim().Substring(0, 4).Trim();
+                string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
                 int.TryParse(fliker, out output_res_H);
                 Last_unit.output_res_H = output_res_H;
             }

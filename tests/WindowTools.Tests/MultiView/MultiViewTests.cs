@@ -133,14 +133,20 @@ namespace WindowTools.Tests.MultiView
         [Fact]
         public void AThreeDigitOutputHeightIsRead()
         {
-            clsS_Window w = Get<System.Collections.Generic.List<Scaler>>("MultiView_assigned")[0].s_output[0].s_win[0];
-            int was = w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES];
-            w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = 4;
+            Scaler[] units = { c.A, c.B };
+            int was = c.A.s_output[0].s_win[0].dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES];
+            foreach (Scaler s in units) s.s_output[0].s_win[0].dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = 4;
             f.GetOutputResolution();
             Assert.Equal(1280, Get<int>("output_res_W"));
             Assert.Equal(720, Get<int>("output_res_H"));
-            w.dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = was;
+            f.GetOutputResolution_old();
+            Assert.Equal(720, Get<int>("output_res_H"));
+            foreach (Scaler s in units) s.s_output[0].s_win[0].dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES] = was;
             f.GetOutputResolution();
+            // Each unit takes the selected entry, the last of its list, as it is configured.
+            foreach (Scaler s in units) s.output_res_W = 0;
+            Units.Call(f, "Get_Scaler_res");
+            Assert.All(units, s => Assert.Equal(1920, s.output_res_W));
         }
 
         [Fact]
@@ -251,6 +257,15 @@ namespace WindowTools.Tests.MultiView
             Units.Call(f, "btnPanHPlus_Click", plus, EventArgs.Empty);
             Units.Call(f, "PanHChange", plus, new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0));
             Wait(d, 'B', 539, 1280 * 52 / 200);
+            // A zoom past the bar's end leaves the bar; a typed zoom, then typed pans, crop from the input.
+            Get<TextBox>("txtZoom").Text = "1500";
+            Assert.Equal(200, Get<TrackBar>("trkZoom").Value);
+            Type(Get<TextBox>("txtZoom"), "200");
+            c.Idle();
+            Type(Get<TextBox>("txtPanH"), "25");
+            Wait(d, 'B', 539, 1280 * 25 / 200);
+            Type(Get<TextBox>("txtPanV"), "25");
+            Wait(d, 'B', 541, 1024 * 25 / 200);
         }
 
         [Fact]
@@ -289,6 +304,18 @@ namespace WindowTools.Tests.MultiView
             Wait(d, 'B', 341, 235);
             Wait(d, 'B', 342, 128);
             Wait(d, 'B', 343, 128);
+            // HD red comes back red from the unit, and its border is drawn over the window's fill.
+            c.Idle();
+            Get<TrackBar>("trk_Y_Border").Value = 255;
+            Get<TrackBar>("trk_U_Border").Value = Get<TrackBar>("trk_V_Border").Value = 0;
+            Units.Call(f, "trk_Y_Border_MouseUp", f, null);
+            Wait(d, 'B', 343, 240);
+            Assert.True(Units.WaitFor(() => Get<TrackBar>("trk_Y_Border").Value == 254));
+            using (System.Drawing.Bitmap bmp = new System.Drawing.Bitmap(w.Width, w.Height))
+            {
+                Units.Call(w, "OnPaint", new PaintEventArgs(System.Drawing.Graphics.FromImage(bmp), w.ClientRectangle));
+                Assert.Equal(System.Drawing.Color.FromArgb(254, 0, 0).ToArgb(), bmp.GetPixel(1, w.Height / 2).ToArgb());
+            }
             Get<TrackBar>("trk_Opacity").Value = 40;
             Units.Call(f, "trk_Opacity_MouseUp", f, null);
             Wait(d, 'B', 344, 40);
@@ -329,6 +356,9 @@ namespace WindowTools.Tests.MultiView
             Units.Invoke(f, "btnWrite_Click");
             Assert.Equal("CAM 1", d.Label(chip).TrimEnd());
             Assert.StartsWith("CAM 1", src.Text.Split('\n')[1]);
+            Get<TextBox>("txtLabel").Text = "";
+            Units.Invoke(f, "btnWrite_Click");
+            Assert.Equal("", d.Label(chip).Trim());
             Units.Call(f, "btnPos_Click", Get<RadioButton>("btnPos_5"), EventArgs.Empty);
             Assert.True(Units.WaitFor(() => d.SourceValue(chip, 589) == 2 && d.SourceValue(chip, 590) == 3));
             c.Idle();
@@ -411,6 +441,33 @@ namespace WindowTools.Tests.MultiView
                 Units.Invoke(f, "btnNext_Click");
                 Assert.Equal("tabAssign", Units.Control<TabControl>(f, "ctlMultiViewer").SelectedTab.Name);
                 f.Close();
+            }
+        }
+
+        [Fact]
+        public void OpenedWithItsUnitsMissingThenLeftAtTheQuestion()
+        {
+            clsGlobal.prog_MultiViewer = new clsAll_in_file.Multiviewer_prog { size_W = 800, size_H = 600 };
+            clsGlobal.prog_MultiViewer.AssignedScalers.Add(new clsAll_in_file.Multiviewer_prog.MV_scaler_info { scaler_name = "unit1" });
+            using (Units units = new Units())
+            {
+                // The file's unit is not among the tested ones, of which there are none.
+                global::MultiView.MultiView f = new global::MultiView.MultiView(true);
+                f.Show();
+                clsGlobal.prog_MultiViewer = null;
+                // A unit added since is not saved as assigned.
+                units.Connect();
+                f.Setting_Save();
+                Assert.Empty(f.M_View_setting.AssignedScalers);
+                f.Close();
+                // No to the pixel mode question closes the form before the canvas is built.
+                f = new global::MultiView.MultiView(false);
+                f.Show();
+                Units.Invoke(f, "btnNext_Click");
+                using (new Dialogs(DialogResult.No))
+                    Units.Invoke(f, "btnConfig_Click");
+                Assert.True(f.IsDisposed);
+                Assert.Empty(Units.Control<Panel>(f, "pnl_display").Controls);
             }
         }
 
