@@ -873,6 +873,7 @@ namespace MultiView
         private void Write_LBL()
         {
             bool loop = true;
+            int cnt1 = 0;
             progWrite.Visible = true;
             progWrite.Minimum = 0;
             // The maximum of 23 must cover the highest slot index written in SendChar, or setting
@@ -885,8 +886,9 @@ namespace MultiView
             {
                 // This spins on the UI thread, pumping messages with DoEvents until both the read
                 // queue and the write queue are empty. The local strings are only committed after
-                // the unit has consumed every queued message. If the queues never empty, it never
-                // returns.
+                // the unit has consumed every queued message. A unit that does not answer leaves
+                // the queue standing, so the wait gives up after about 10 s and the label is not
+                // taken as written.
                 if (cur_input.cur_source.MsgRead.Count == 0 & cur_input.cur_source.MsgWrite.Count == 0)
                 {
                     cur_input.cur_source.strDisplay_Label = cur_input.strLabel = txtLabel.Text.Trim();
@@ -896,7 +898,14 @@ namespace MultiView
                     Cursor.Current = Cursors.Default;
                     loop = false;
                 }
+                else if (++cnt1 > 1000)
+                {
+                    cur_input.cur_scaler.writing = false;
+                    Cursor.Current = Cursors.Default;
+                    loop = false;
+                }
                 Application.DoEvents();
+                System.Threading.Thread.Sleep(10);
             }
         }
         private void Update_Label()

@@ -364,6 +364,21 @@ namespace WindowTools.Tests.MultiView
             c.Idle();
             Get<ComboBox>("comb_ForeColor").SelectedIndex = 4;
             Assert.True(Units.WaitFor(() => d.SourceValue(chip, 584) == 4));
+
+            // To a unit that does not answer, the write gives up and the label is not taken as written.
+            clsSource s = Units.Control<clsInput>(f, "cur_input").cur_source;
+            Get<TextBox>("txtLabel").Text = "CAM 2";
+            c.B.close();
+            // Should the form wait on, the queue is emptied after 30 s, so the test fails rather than hangs.
+            using (new System.Threading.Timer(_ => s.MsgWrite.Clear(), null, 30000, System.Threading.Timeout.Infinite))
+            {
+                DateTime start = DateTime.Now;
+                Units.Invoke(f, "btnWrite_Click");
+                Assert.True(DateTime.Now - start < TimeSpan.FromSeconds(20), "still waiting");
+            }
+            s.MsgWrite.Clear();
+            c.B.open();
+            Assert.Equal("", s.strDisplay_Label);
         }
 
         [Fact]
