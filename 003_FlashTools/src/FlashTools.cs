@@ -202,10 +202,10 @@ namespace FlashTools
                         TWriter = new StreamWriter(fn);
                     }
 
-                    cur_scaler.ReadEDID(cur_Mem_num, 0);
-
+                    // Subscribed before the request goes out, so a quick reply is not missed.
                     EDID_Progress.Maximum = PACKET_LEN;
                     cur_scaler.onEDID += new userEvent(scaler_onEDID);
+                    cur_scaler.ReadEDID(cur_Mem_num, 0);
 
                 }
 
@@ -458,10 +458,9 @@ namespace FlashTools
                     // Only block 0 is sent here. The remaining blocks are sent one at a time from
                     // onEDID as each write is acknowledged.
                     Array.Copy(DataBytes, 0, writeBytes, 0, BLOCKLENGTH);
-                    cur_scaler.WriteEDID(cur_Mem_num, 0, writeBytes);
-
                     EDID_Progress.Maximum = PACKET_LEN;
                     cur_scaler.onEDID += new userEvent(scaler_onEDID);
+                    cur_scaler.WriteEDID(cur_Mem_num, 0, writeBytes);
                 }
 
             }
@@ -620,10 +619,9 @@ namespace FlashTools
                         TWriter = new StreamWriter(fn);
                     }
 
-                    cur_scaler.ReadGamma(0);
-
                     EDID_Progress.Maximum = PACKET_LEN;
                     cur_scaler.onEDID += new userEvent(scaler_onEDID);
+                    cur_scaler.ReadGamma(0);
 
                 }
 

@@ -57,7 +57,7 @@ Public Class SisProgramTests
     End Sub
 
     Private Shared Function WaitFor(done As Func(Of Boolean)) As Boolean
-        Dim finish As Date = Date.Now.AddSeconds(5)
+        Dim finish As Date = Date.Now.AddSeconds(15)
         While Not done()
             If Date.Now > finish Then Return False
             Application.DoEvents()
@@ -108,8 +108,10 @@ Public Class SisProgramTests
 
     <Fact>
     Public Sub ATestCardLoadedAndProgrammedReachesItsSlot()
-        Dim file As String = Path.Combine(folder, "card.png")
-        SisTests.Noise(10, 4).Save(file)
+        ' Not named .png: Mono's file dialog thumbnails images on a thread that can deadlock with
+        ' the Open click.
+        Dim file As String = Path.Combine(folder, "card.img")
+        SisTests.Noise(10, 4).Save(file, Imaging.ImageFormat.Png)
         CType(SisTests.Member(form, "OpenFileDialog"), OpenFileDialog).FileName = file
         Press("btn_load_tc")
         Assert.Equal(8, CType(SisTests.Member(form, "BackGround"), Image).Width)

@@ -378,7 +378,8 @@ namespace WindowTools.Tests.MultiView
             }
             s.MsgWrite.Clear();
             c.B.open();
-            Assert.Equal("", s.strDisplay_Label);
+            // The last padding character's echo may come after the write ends and add a space.
+            Assert.Equal("", s.strDisplay_Label.Trim());
         }
 
         [Fact]

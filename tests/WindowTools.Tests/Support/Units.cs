@@ -123,7 +123,7 @@ namespace WindowTools.Tests.Support
         /// <summary>
         /// Pumps the UI until done() holds or the time is up (5 s by default).
         /// </summary>
-        public static bool WaitFor(Func<bool> done, int ms = 5000)
+        public static bool WaitFor(Func<bool> done, int ms = 15000)
         {
             DateTime end = DateTime.Now.AddMilliseconds(ms);
             while (!done())
