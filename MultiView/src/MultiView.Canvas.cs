@@ -95,7 +95,7 @@ namespace MultiView
             int out_win_index = 0;
             ToolTip layer_toolTip = new ToolTip();
             layer_toolTip.AutoPopDelay = 5000;
-            layer_toolTip.InitialDelay = ZOOMMAX;
+            layer_toolTip.InitialDelay = 1000;
             layer_toolTip.ReshowDelay = 500;
             layer_toolTip.ShowAlways = true;
 
@@ -316,7 +316,7 @@ namespace MultiView
                     input_res_c = win;
                     input_res_c.link_scaler = cur_scaler;
                     input_res_c.lbl_win = cur_win;
-                    InputRes_timer.Interval = ZOOMMAX;
+                    InputRes_timer.Interval = 1000;
                     // The handler is added on every drop and removed in the tick. That keeps one
                     // subscription per pending read, but only while drops do not overlap.
                     InputRes_timer.Tick += new EventHandler(InputRes_timer_Tick);
@@ -524,7 +524,7 @@ namespace MultiView
             pnl_src.Controls.Clear();
             ToolTip src_toolTip = new ToolTip();
             src_toolTip.AutoPopDelay = 5000;
-            src_toolTip.InitialDelay = ZOOMMAX;
+            src_toolTip.InitialDelay = 1000;
             src_toolTip.ReshowDelay = 500;
             src_toolTip.ShowAlways = true;
             foreach (clsInput input in Lst_input)
@@ -947,9 +947,9 @@ namespace MultiView
         private string Get_strColor_extra(int color_idx)
         {
             string extra = "";
-            // Colour indexes from SHRINKMIN up get a suffix. Those above 11 are flashing, and the
+            // Colour indexes from 10 up get a suffix. Those above 11 are flashing, and the
             // others are opaque.
-            if (color_idx >= SHRINKMIN)
+            if (color_idx >= 10)
             {
                 if (color_idx > 11)
                 {

@@ -297,15 +297,15 @@ namespace MultiView
             {
                 // 1.1644*(y-16) maps Y 235 to about 255. The results are then clamped to 0 to 255
                 // because out-of-gamut YUV can go past either end.
-                R = (int)(1.1644 * (y - 16) + 1.7927 * (v - DT_ADJ));
-                G = (int)(1.1644 * (y - 16) - 0.2132 * (u - DT_ADJ) - 0.5329 * (v - DT_ADJ));
-                B = (int)(1.1644 * (y - 16) + 2.1124 * (u - DT_ADJ));
+                R = (int)(1.1644 * (y - 16) + 1.7927 * (v - 128));
+                G = (int)(1.1644 * (y - 16) - 0.2132 * (u - 128) - 0.5329 * (v - 128));
+                B = (int)(1.1644 * (y - 16) + 2.1124 * (u - 128));
             }
             else
             {
-                R = (int)(1.1644 * (y - 16) + 1.596 * (v - DT_ADJ));
-                G = (int)(1.1644 * (y - 16) - 0.3918 * (u - DT_ADJ) - 0.813 * (v - DT_ADJ));
-                B = (int)(1.1644 * (y - 16) + 2.0172 * (u - DT_ADJ));
+                R = (int)(1.1644 * (y - 16) + 1.596 * (v - 128));
+                G = (int)(1.1644 * (y - 16) - 0.3918 * (u - 128) - 0.813 * (v - 128));
+                B = (int)(1.1644 * (y - 16) + 2.0172 * (u - 128));
             }
 
             // check overflow

@@ -322,7 +322,7 @@ namespace MultiView
             display_color[2] = Color.FromArgb(192, 192, 255);
             display_color[3] = Color.FromArgb(192, 255, 192);
             display_color[4] = Color.FromArgb(255, 192, 192);
-            display_color[5] = Color.FromArgb(DT_ADJ, DT_ADJ, 255);
+            display_color[5] = Color.FromArgb(128, 128, 255);
             display_color[6] = Color.LightSalmon;
             display_color[7] = Color.LightSeaGreen;
         }
@@ -693,7 +693,7 @@ namespace MultiView
                 }
                 else
                 {
-                    lbl.Location = new Point(Lst_unit[0].Location.X + Lst_unit[0].Size.Width + SHRINKMIN, Lst_unit[0].Location.Y + 23);
+                    lbl.Location = new Point(Lst_unit[0].Location.X + Lst_unit[0].Size.Width + 10, Lst_unit[0].Location.Y + 23);
                     OutputRes.Location = new Point(lbl.Location.X, lbl.Location.Y + lbl.Size.Height);
                     
                     grpMsg.Visible = false;

@@ -43,15 +43,15 @@ namespace MultiView
             }
             else
             {
-                // For the 750 family, index 0 selects 16; any other selection uses the BTN_H value
-                // as the source.
+                // For the 750 family, index 0 selects DVI1 (16); any other selection selects DVI2
+                // (17).
                 if (BG_750_index == 0)
                 {
-                    BG_src_idx = 16;
+                    BG_src_idx = DVI1;
                 }
                 else
                 {
-                    BG_src_idx = BTN_H;
+                    BG_src_idx = 17;
                 }
             }
             
@@ -779,13 +779,13 @@ namespace MultiView
                 // Draw the rectangle
                 graphics.FillRectangle(newBrush, rectangle.X, rectangle.Y, rectangle.Width, rectangle.Height);
 
-                // These labels come from the list order in Load_Color: the SHRINKMIN and BG
-                // positions get OPAQUE appended, and every entry after BG gets FLASHING.
-                if (e.Index == SHRINKMIN | e.Index == BG)
+                // These labels come from the list order in Load_Color: positions 10 and 11 get
+                // OPAQUE appended, and every entry after 11 gets FLASHING.
+                if (e.Index == 10 | e.Index == 11)
                 {
                     n += OPAQUE;
                 }
-                if( e.Index > BG)
+                if( e.Index > 11)
                 {
                     n += FLASHING;
                 }
@@ -914,11 +914,11 @@ namespace MultiView
                 Brush newBrush = new SolidBrush(Color.FromName(n));
                 // Draw the rectangle
                 graphics.FillRectangle(newBrush, rectangle.X, rectangle.Y, rectangle.Width, rectangle.Height);
-                if (e.Index == SHRINKMIN | e.Index == BG)
+                if (e.Index == 10 | e.Index == 11)
                 {
                     n += OPAQUE;
                 }
-                if (e.Index > BG)
+                if (e.Index > 11)
                 {
                     n += FLASHING;
                 }

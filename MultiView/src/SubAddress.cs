@@ -71,8 +71,6 @@ namespace MultiView
         const char SCRNCHAR = 'A';
         // Smallest window width or height in output pixels.
         const int WINDOWMARGIN = 32;
-        // Colour entries from SHRINKMIN (10) to BG are opaque, the ones after BG flash.
-        const int BG = 11;
         // Source address of DVI1, the first background source of a 750 cascade.
         const int DVI1 = 16;
     }
