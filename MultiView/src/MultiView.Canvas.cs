@@ -20,10 +20,10 @@ namespace MultiView
                     Output_Pixel Out_win = new Output_Pixel();
                     Out_win.scaler_index = scaler.index;
                     Out_win.window_index = win_idx;
-                    Out_win.OUT_H_Start = scaler.s_output[0].s_win[win_idx].dt_win[415];
-                    Out_win.OUT_V_Start = scaler.s_output[0].s_win[win_idx].dt_win[417];
-                    Out_win.OUT_H_Size = scaler.s_output[0].s_win[win_idx].dt_win[416];
-                    Out_win.OUT_V_Size = scaler.s_output[0].s_win[win_idx].dt_win[418];
+                    Out_win.OUT_H_Start = scaler.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_SW_OUTHSTART];
+                    Out_win.OUT_V_Start = scaler.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_SW_OUTVSTART];
+                    Out_win.OUT_H_Size = scaler.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_SW_OUTHSIZE];
+                    Out_win.OUT_V_Size = scaler.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_SW_OUTVSIZE];
                     out_win.Add(Out_win);
                 }
             }
@@ -39,10 +39,10 @@ namespace MultiView
                 {
                     if (item.scaler_index == scaler.index)
                     {
-                        item.OUT_H_Start = scaler.s_output[0].s_win[item.window_index].dt_win[415];
-                        item.OUT_V_Start = scaler.s_output[0].s_win[item.window_index].dt_win[417];
-                        item.OUT_H_Size = scaler.s_output[0].s_win[item.window_index].dt_win[416];
-                        item.OUT_V_Size = scaler.s_output[0].s_win[item.window_index].dt_win[418];
+                        item.OUT_H_Start = scaler.s_output[0].s_win[item.window_index].dt_win[SubAddress.ADDR_SW_OUTHSTART];
+                        item.OUT_V_Start = scaler.s_output[0].s_win[item.window_index].dt_win[SubAddress.ADDR_SW_OUTVSTART];
+                        item.OUT_H_Size = scaler.s_output[0].s_win[item.window_index].dt_win[SubAddress.ADDR_SW_OUTHSIZE];
+                        item.OUT_V_Size = scaler.s_output[0].s_win[item.window_index].dt_win[SubAddress.ADDR_SW_OUTVSIZE];
                         break;
                     }
                 }
@@ -136,7 +136,7 @@ namespace MultiView
                     win_Aspect_ratio = ((double)s.s_output[0].s_win[win_idx].input_res_H / (double)s.s_output[0].s_win[win_idx].input_res_V);
                     win.Aspect_ratio_def = win.cur_Aspect_ratio = win_Aspect_ratio;
                     win.Set_Update_Size(ratio_width, ratio_height, IsShrink);
-                    if (s.s_output[0].s_win[win_idx].dt_win[171] == 0)
+                    if (s.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_ENABLE] == 0)
                     {
                         win.bEnable = false;
                     }
@@ -334,7 +334,7 @@ namespace MultiView
             {
                 // An input_res_index of 0 means no resolution is known, and the aspect ratio is
                 // then left unchanged.
-                cur_src_scaler.s_output[0].s_win[input_res_win_idx].input_res_index = cur_src_scaler.s_output[0].s_win[input_res_win_idx].dt_win[120];
+                cur_src_scaler.s_output[0].s_win[input_res_win_idx].input_res_index = cur_src_scaler.s_output[0].s_win[input_res_win_idx].dt_win[SubAddress.ADDR_IN_SELECTED_RESOLUTION];
                 if (cur_src_scaler.s_output[0].s_win[input_res_win_idx].input_res_index > 0)
                 {
                     Get_resolution_info(cur_src_scaler, cur_src_scaler.s_output[0].s_win[input_res_win_idx].input_res_index, out input_res_H, out input_res_V);
@@ -991,14 +991,14 @@ namespace MultiView
                         case 582:                            
                             txtFont.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, 1, 9).ToString();
                             break;
-                        case 584:
+                        case SubAddress.ADDR_WIN_FORE_COLOR:
                             // Clamped to the combo range. SelectedItem would be null if the combo
                             // has fewer items than LBL_COLOR_MAX + 1.
                             color = Good_val(input_src.lst_src_dt[i].dt_val, 0, LBL_COLOR_MAX);
                             comb_ForeColor.SelectedIndex = color;
                             comb_ForeColor.Text = comb_ForeColor.SelectedItem.ToString() + Get_strColor_extra(color);
                             break;
-                        case 583:
+                        case SubAddress.ADDR_WIN_BACK_COLOR:
                             color = Good_val(input_src.lst_src_dt[i].dt_val, 0, LBL_COLOR_MAX);
                             comb_BackColor.SelectedIndex = color;
                             comb_BackColor.Text = comb_BackColor.SelectedItem.ToString() + Get_strColor_extra(color);

@@ -272,10 +272,10 @@ namespace MultiView
             {
                 for (int i = 0; i < s.win_numbers; i++)
                 {
-                    Update_Display_Window(s, i, Good_val(s.s_output[0].s_win[i].dt_win[0x19F], 0, PIXELMAX),
-                                                Good_val(s.s_output[0].s_win[i].dt_win[0x1A1], 0, PIXELMAX),
-                                                Good_val(s.s_output[0].s_win[i].dt_win[0x1A0], 0, PIXELMAX),
-                                                Good_val(s.s_output[0].s_win[i].dt_win[0x1A2], 0, PIXELMAX));
+                    Update_Display_Window(s, i, Good_val(s.s_output[0].s_win[i].dt_win[SubAddress.ADDR_SW_OUTHSTART], 0, PIXELMAX),
+                                                Good_val(s.s_output[0].s_win[i].dt_win[SubAddress.ADDR_SW_OUTVSTART], 0, PIXELMAX),
+                                                Good_val(s.s_output[0].s_win[i].dt_win[SubAddress.ADDR_SW_OUTHSIZE], 0, PIXELMAX),
+                                                Good_val(s.s_output[0].s_win[i].dt_win[SubAddress.ADDR_SW_OUTVSIZE], 0, PIXELMAX));
                 }
             }
         }
@@ -463,10 +463,10 @@ namespace MultiView
 
         public void SendDt_OUT(Scaler s, int out_idx, int window_idx)
         {
-            s.s_output[0].s_win[window_idx].addtoWrite(0x21F, out_win[out_idx].OUT_H_Start);
-            s.s_output[0].s_win[window_idx].addtoWrite(0x221, out_win[out_idx].OUT_V_Start);
-            s.s_output[0].s_win[window_idx].addtoWrite(0x220, out_win[out_idx].OUT_H_Size);
-            s.s_output[0].s_win[window_idx].addtoWrite(0x222, out_win[out_idx].OUT_V_Size);
+            s.s_output[0].s_win[window_idx].addtoWrite(SubAddress.ADDR_BASIC_OUTHSTART, out_win[out_idx].OUT_H_Start);
+            s.s_output[0].s_win[window_idx].addtoWrite(SubAddress.ADDR_BASIC_OUTVSTART, out_win[out_idx].OUT_V_Start);
+            s.s_output[0].s_win[window_idx].addtoWrite(SubAddress.ADDR_BASIC_OUTHSIZE, out_win[out_idx].OUT_H_Size);
+            s.s_output[0].s_win[window_idx].addtoWrite(SubAddress.ADDR_BASIC_OUTVSIZE, out_win[out_idx].OUT_V_Size);
             if (window_idx == 0)
             {
                 // sendNextMsg is called only for window 0, the first window each layout loop

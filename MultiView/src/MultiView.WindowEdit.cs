@@ -498,7 +498,7 @@ namespace MultiView
             if (int.TryParse(strOUT_X, out val))
             {
                 val = Good_val(val, 0, PIXELMAX);
-                int addr = 543;
+                int addr = SubAddress.ADDR_BASIC_OUTHSTART;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 // The flag makes onDTChanged move the selection box to the moved window once the
                 // device data comes back.
@@ -511,7 +511,7 @@ namespace MultiView
             if (int.TryParse(strOUT_Y, out val))
             {
                 val = Good_val(val, 0, PIXELMAX);
-                int addr = 545;
+                int addr = SubAddress.ADDR_BASIC_OUTVSTART;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 _update_winbox = true; //--Mark the flag for refresh the window focus
             }
@@ -523,7 +523,7 @@ namespace MultiView
             {
                 // Width is clamped to at least 32 pixels and at most PIXELMAX.
                 val = Good_val(val, 32, PIXELMAX);
-                int addr = 544;
+                int addr = SubAddress.ADDR_BASIC_OUTHSIZE;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 _update_winbox = true; //--Mark the flag for refresh the window focus
             }
@@ -534,7 +534,7 @@ namespace MultiView
             if (int.TryParse(txtOUT_V.Text, out val))
             {
                 val = Good_val(val, 32, PIXELMAX);
-                int addr = 546;
+                int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 _update_winbox = true; //--Mark the flag for refresh the window focus
 
@@ -546,7 +546,7 @@ namespace MultiView
             if (int.TryParse(txtOUT_X.Text, out val))
             {
                 val = Good_val(val, 0, PIXELMAX);
-                int addr = 543;
+                int addr = SubAddress.ADDR_BASIC_OUTHSTART;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
             }
         }
@@ -556,7 +556,7 @@ namespace MultiView
             if (int.TryParse(txtOUT_Y.Text, out val))
             {
                 val = Good_val(val, 0, PIXELMAX);
-                int addr = 545;
+                int addr = SubAddress.ADDR_BASIC_OUTVSTART;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
             }
         }
@@ -571,7 +571,7 @@ namespace MultiView
                 if (val > 32)
                 {
                     val = Good_val(val, 32, PIXELMAX);
-                    int addr = 544;
+                    int addr = SubAddress.ADDR_BASIC_OUTHSIZE;
                     cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 }
             }
@@ -585,7 +585,7 @@ namespace MultiView
                 if (val > 32) //--Don't allow below 32.
                 {
                     val = Good_val(val, 32, PIXELMAX);
-                    int addr = 546;
+                    int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                     cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 }
             }
@@ -707,7 +707,7 @@ namespace MultiView
                 // 1280*1080/1920 = 720.
                 v_size = (int)((double)(v_size * s.s_output[0].s_win[win_index].input_res_V) / (double)s.s_output[0].s_win[win_index].input_res_H);
                 v_size = Good_val(v_size, 32, PIXELMAX);
-                int addr = 546;
+                int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                 s.sendWriteMessage(addr, 0, win, 0, v_size);
             }
         }

@@ -729,7 +729,7 @@ namespace MultiView
             {
                 if (bInputBG)
                 {
-                    int dt_add = (int)eFun13.MULTIWIN_OSD;
+                    int dt_add = SubAddress.ADDR_SRC_INPUT_SELECT;
                     foreach (CommonLib.Scaler s in MultiView_assigned)
                     {
                         if (s.bLast_Multiviewer)
@@ -825,14 +825,14 @@ namespace MultiView
                 int layer_idx = pnl_Temp.Controls.IndexOf(ctl_drop);
                 pnl_Temp.Controls.SetChildIndex(ctl_Layer, layer_idx);
 
-                int win_idx = ctl_Layer.linked_scaler.s_output[0].s_win[ctl_Layer.window_index].dt_win[(int)eFun12.Idx];
-                int win_idx2 = ctl_drop.linked_scaler.s_output[0].s_win[ctl_drop.window_index].dt_win[(int)eFun12.Idx];
-                int dt_add = (int)eFun14.MULTIWIN;    //change layer
+                int drag_layer = ctl_Layer.linked_scaler.s_output[0].s_win[ctl_Layer.window_index].dt_win[SubAddress.ADDR_LAYERS - DT_ADJ];
+                int drop_layer = ctl_drop.linked_scaler.s_output[0].s_win[ctl_drop.window_index].dt_win[SubAddress.ADDR_LAYERS - DT_ADJ];
+                int dt_add = SubAddress.ADDR_LAYERS;    //change layer
                 
 
                 char win_chr = Get_chrWindow(ctl_Layer.window_index, ctl_Layer.linked_scaler.win_numbers);
                 
-                ctl_Layer.linked_scaler.sendWriteMessage(dt_add, 0, win_chr, 0, win_idx2);
+                ctl_Layer.linked_scaler.sendWriteMessage(dt_add, 0, win_chr, 0, drop_layer);
             }
             else
             {

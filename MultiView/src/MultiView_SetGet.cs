@@ -60,7 +60,7 @@ namespace MultiView
 
         private void SendBGInputDt()
         {
-            int subaddress = 266;
+            int subaddress = SubAddress.ADDR_VIEWER_MIX_MODE;
             // Mode 2 when the background input is on, 0 otherwise. Only the last unit of the wall
             // is written.
             int id_hid = bInputBG ? 2 : 0;
@@ -399,7 +399,7 @@ namespace MultiView
                 // The selected index is 1-based, so a list that ends exactly at it holds it.
                 if (scaler.res_datas.Count >= cur_output_res_idx)
                 {
-                    scaler.output_res_index = scaler.s_output[0].s_win[0].dt_win[3];
+                    scaler.output_res_index = scaler.s_output[0].s_win[0].dt_win[SubAddress.ADDR_BASIC_OUTPUT_RES];
                     {
                         string res = scaler.res_datas[cur_output_res_idx - 1].Name;
                         string[] dimension = res.Split('x');

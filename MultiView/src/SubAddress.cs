@@ -43,24 +43,6 @@ namespace MultiView
         public const int ADDR_VIEWER_SOURCE = ADDR_SRC_INPUT_SELECT - DT_ADJ;
     }
 
-    /// <summary>dt_win index of a window's layer.</summary>
-    enum eFun12
-    {
-        Idx = SubAddress.ADDR_LAYERS - 128
-    }
-
-    /// <summary>The background source of the last unit.</summary>
-    enum eFun13
-    {
-        MULTIWIN_OSD = SubAddress.ADDR_SRC_INPUT_SELECT
-    }
-
-    /// <summary>A window's layer.</summary>
-    enum eFun14
-    {
-        MULTIWIN = SubAddress.ADDR_LAYERS
-    }
-
     public partial class MultiView
     {
         // Window indexes A, B, C; D is the last of the four.
