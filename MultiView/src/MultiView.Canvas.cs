@@ -310,9 +310,9 @@ namespace MultiView
                     int cmd1 = 248;
                     // Window letters map to indexes by subtracting 65 ('A'), so 'A' is 0 and 'C'
                     // is 2.
-                    cur_src_scaler.s_output[0].s_win[win.lbl_win - 65].addtoRead(cmd1, 0);
+                    cur_src_scaler.s_output[0].s_win[win.lbl_win - SCRNCHAR].addtoRead(cmd1, 0);
                     cur_src_scaler.sendNextMessage();
-                    input_res_win_idx = win.lbl_win - 65;
+                    input_res_win_idx = win.lbl_win - SCRNCHAR;
                     input_res_c = win;
                     input_res_c.link_scaler = cur_scaler;
                     input_res_c.lbl_win = cur_win;
@@ -502,7 +502,7 @@ namespace MultiView
         {
             int reg_src;
             reg_src = 130;
-            cur_src_scaler.s_output[0].s_win[window - 65].addtoWrite(reg_src, Get_iChip_fromName(source_name));
+            cur_src_scaler.s_output[0].s_win[window - SCRNCHAR].addtoWrite(reg_src, Get_iChip_fromName(source_name));
             cur_src_scaler.sendNextMessage();
         }
         private void pnl_win_DragOver(object sender, DragEventArgs e)
@@ -983,10 +983,10 @@ namespace MultiView
                         case 585:
                             // The unit stores size and font 0-based, but they are shown 1-based
                             // and clamped to 1..9.
-                            txtHSize.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, 1, 9).ToString();
+                            txtHSize.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
                             break;
                         case 586:
-                            txtVSize.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, 1, 9).ToString();
+                            txtVSize.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
                             break;
                         case 582:                            
                             txtFont.Text = Good_val(input_src.lst_src_dt[i].dt_val + 1, 1, 9).ToString();

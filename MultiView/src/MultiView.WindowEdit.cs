@@ -166,7 +166,7 @@ namespace MultiView
                 {
                     // Pan is a percent, kept to 0 to 100. The box is then rewritten with the
                     // clamped value.
-                    pan_percent = Good_val(pan_percent, 0, 100);
+                    pan_percent = Good_val(pan_percent, PANMIN, PANMAX);
                     int addr = 160;
                     cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, pan_percent);
                     txtPanV.Text = pan_percent.ToString();
@@ -191,17 +191,17 @@ namespace MultiView
                 {
                     int R, G, B;
                     //--UpDate YUV value
-                    int Y = Good_val(local_s0.dt_win[213], 16, 255);
-                    int U = Good_val(local_s0.dt_win[214], 16, 255);
-                    int V = Good_val(local_s0.dt_win[215], 16, 255);
+                    int Y = Good_val(local_s0.dt_win[213], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    int U = Good_val(local_s0.dt_win[214], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    int V = Good_val(local_s0.dt_win[215], BOARD_YUV_MIN, BOARD_YUV_MAX);
                     YUVtoRGB(Y, U, V, out R, out G, out B);
                     trk_Y_Border.Value = R;
                     trk_U_Border.Value = G;
                     trk_V_Border.Value = B;
                     //--update border horizontal size
-                    trk_H_Size.Value = Good_val(local_s0.dt_win[209], 0, 99);
+                    trk_H_Size.Value = Good_val(local_s0.dt_win[209], BOARD_SIZE_MIN, BOARD_SIZE_MAX);
                     //-- Get output window opacity state
-                    trk_Opacity.Value = Good_val(local_s0.dt_win[216], 0, 100);
+                    trk_Opacity.Value = Good_val(local_s0.dt_win[216], BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
 
                     if (bUpdateAll)
                     {
@@ -341,7 +341,7 @@ namespace MultiView
                 {
                     // Range matches the trackbar, so the Value setter cannot get an out-of-range
                     // number.
-                    V = Good_val(V, 0, 99);
+                    V = Good_val(V, BOARD_SIZE_MIN, BOARD_SIZE_MAX);
                     trk_H_Size.Value = V;
 
                     int addr = 337;
@@ -371,7 +371,7 @@ namespace MultiView
             {
                 // Kept to 0 to 100 before it goes to the trackbar, whose Value setter does not
                 // accept values outside its range.
-                V = Good_val(V, 0, 100);
+                V = Good_val(V, BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
                 trk_Opacity.Value = V;
                 int addr = 344;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, trk_Opacity.Value);
@@ -522,7 +522,7 @@ namespace MultiView
             if (int.TryParse(strOUT_H, out val))
             {
                 // Width is clamped to at least 32 pixels and at most PIXELMAX.
-                val = Good_val(val, 32, PIXELMAX);
+                val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                 int addr = SubAddress.ADDR_BASIC_OUTHSIZE;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 _update_winbox = true; //--Mark the flag for refresh the window focus
@@ -533,7 +533,7 @@ namespace MultiView
             int val = PIXELMAX;
             if (int.TryParse(txtOUT_V.Text, out val))
             {
-                val = Good_val(val, 32, PIXELMAX);
+                val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                 int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 _update_winbox = true; //--Mark the flag for refresh the window focus
@@ -568,9 +568,9 @@ namespace MultiView
                 // Only values above 32 are sent while typing, so the first digits of a longer
                 // number such as "1280" do not push a tiny width. The Leave handler sends the
                 // clamped final value.
-                if (val > 32)
+                if (val > PIXEL_HV_MIN)
                 {
-                    val = Good_val(val, 32, PIXELMAX);
+                    val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                     int addr = SubAddress.ADDR_BASIC_OUTHSIZE;
                     cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 }
@@ -582,9 +582,9 @@ namespace MultiView
             if (int.TryParse(txtOUT_V.Text, out val))
             {
                 // Same guard as the horizontal size. The final value is sent on Leave.
-                if (val > 32) //--Don't allow below 32.
+                if (val > PIXEL_HV_MIN) //--Don't allow below 32.
                 {
-                    val = Good_val(val, 32, PIXELMAX);
+                    val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                     int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                     cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
                 }
@@ -634,7 +634,7 @@ namespace MultiView
             int val = PIXELMAX;
             if (int.TryParse(strIN_H, out val))
             {
-                val = Good_val(val, 32, PIXELMAX);
+                val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                 int addr = 540;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
             }
@@ -644,7 +644,7 @@ namespace MultiView
             int val = PIXELMAX;
             if (int.TryParse(txtIN_V.Text, out val))
             {
-                val = Good_val(val, 32, PIXELMAX);
+                val = Good_val(val, PIXEL_HV_MIN, PIXELMAX);
                 int addr = 542;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, val);
             }
@@ -706,7 +706,7 @@ namespace MultiView
                 // The height follows the input aspect: width 1280 with 1920x1080 input gives
                 // 1280*1080/1920 = 720.
                 v_size = (int)((double)(v_size * s.s_output[0].s_win[win_index].input_res_V) / (double)s.s_output[0].s_win[win_index].input_res_H);
-                v_size = Good_val(v_size, 32, PIXELMAX);
+                v_size = Good_val(v_size, PIXEL_HV_MIN, PIXELMAX);
                 int addr = SubAddress.ADDR_BASIC_OUTVSIZE;
                 s.sendWriteMessage(addr, 0, win, 0, v_size);
             }
@@ -769,7 +769,7 @@ namespace MultiView
             if (trkZoom.Value == 100) return; //--pan bar no functional.
             int iPanH = 0;
             // Window letters start at 'A' (65), so this gives index 0 for 'A'.
-            int win_idx = cur_win - 65;
+            int win_idx = cur_win - SCRNCHAR;
             if (int.TryParse(txtPanH.Text, out iPanH))
             {
                 // Pan is a percent of the slack left by the zoom: 1920 wide, zoom 200, pan 25
@@ -785,7 +785,7 @@ namespace MultiView
             int iPanH = 0;
             if (int.TryParse(txtPanH.Text, out iPanH))
             {
-                txtPanH.Text = Good_val(iPanH - 1, 0, 100).ToString();
+                txtPanH.Text = Good_val(iPanH - 1, PANMIN, PANMAX).ToString();
             }
         }
         private void btnPanHPlus_Click(object sender, EventArgs e)
@@ -793,7 +793,7 @@ namespace MultiView
             int iPanH = 0;
             if (int.TryParse(txtPanH.Text, out iPanH))
             {
-                txtPanH.Text = Good_val(iPanH + 2, 0, 100).ToString(); //--Concern confliction.
+                txtPanH.Text = Good_val(iPanH + 2, PANMIN, PANMAX).ToString(); //--Concern confliction.
             }
         }
         private void btnPanVMinus_Click(object sender, EventArgs e)
@@ -801,7 +801,7 @@ namespace MultiView
             int iPanV = 0;
             if (int.TryParse(txtPanV.Text, out iPanV))
             {
-                txtPanV.Text = Good_val(iPanV - 1, 0, 100).ToString();
+                txtPanV.Text = Good_val(iPanV - 1, PANMIN, PANMAX).ToString();
             }
         }
 
@@ -810,14 +810,14 @@ namespace MultiView
             int iPanV = 0;
             if (int.TryParse(txtPanV.Text, out iPanV))
             {
-                txtPanV.Text = Good_val(iPanV + 2, 0, 100).ToString(); //--Concern confliction.
+                txtPanV.Text = Good_val(iPanV + 2, PANMIN, PANMAX).ToString(); //--Concern confliction.
             }
         }
         private void btnPanVMinus_MouseUp(object sender, MouseEventArgs e)
         {
             if (trkZoom.Value == 100) return; //--pan bar no functional.
             int iPanV = 0;
-            int win_idx = cur_win - 65;
+            int win_idx = cur_win - SCRNCHAR;
             if (int.TryParse(txtPanV.Text, out iPanV))
             {
                 int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * iPanV * (1.0 - (100d / (double)trkZoom.Value)) / 100);
@@ -910,7 +910,7 @@ namespace MultiView
             int cur_V_Start = 0;
 
 
-            int win_idx = cur_win - 65;
+            int win_idx = cur_win - SCRNCHAR;
             // Same math as trkZoom_MouseUp: 1920 wide at zoom 150 gives 1280 wide and zoom_factor
             // 1/3, so pan 50 starts at 320.
             int cur_H_Size_act = cur_scaler.s_output[0].s_win[win_idx].input_res_H * 100 / zoomVal;

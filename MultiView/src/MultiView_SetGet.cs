@@ -1162,8 +1162,8 @@ namespace MultiView
             {
                 txtOUT_X.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTHSTART], 0, PIXELMAX).ToString();
                 txtOUT_Y.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTVSTART], 0, PIXELMAX).ToString();
-                txtOUT_H.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTHSIZE], WINDOWMARGIN, PIXELMAX).ToString();
-                txtOUT_V.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTVSIZE], WINDOWMARGIN, PIXELMAX).ToString();
+                txtOUT_H.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTHSIZE], PIXEL_HV_MIN, PIXELMAX).ToString();
+                txtOUT_V.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_OUTVSIZE], PIXEL_HV_MIN, PIXELMAX).ToString();
 
                 int pan_h = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSTART], 0, PIXELMAX);
                 int pan_v = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSTART], 0, PIXELMAX);
@@ -1171,11 +1171,11 @@ namespace MultiView
                 txtIN_X.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSTART], 0, PIXELMAX).ToString();
                 txtIN_Y.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSTART], 0, PIXELMAX).ToString();
 
-                int in_hsize = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSIZE], WINDOWMARGIN, PIXELMAX);
-                int in_vsize = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSIZE], WINDOWMARGIN, PIXELMAX);
+                int in_hsize = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSIZE], PIXEL_HV_MIN, PIXELMAX);
+                int in_vsize = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSIZE], PIXEL_HV_MIN, PIXELMAX);
 
-                txtIN_H.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSIZE], WINDOWMARGIN, PIXELMAX).ToString();
-                txtIN_V.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSIZE], WINDOWMARGIN, PIXELMAX).ToString();
+                txtIN_H.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INHSIZE], PIXEL_HV_MIN, PIXELMAX).ToString();
+                txtIN_V.Text = Good_val(win.dt_win[SubAddress.ADDR_SW_INVSIZE], PIXEL_HV_MIN, PIXELMAX).ToString();
                 if (bUpdateAll) Get_Zoom(pan_h, pan_v, in_hsize, in_vsize);
 
                 if (win.dt_win[SubAddress.ADDR_ENABLE] == 0)
@@ -1189,7 +1189,7 @@ namespace MultiView
                 }
             }
 
-            // The preview uses a lower bound of 0 for the sizes, not WINDOWMARGIN as the text
+            // The preview uses a lower bound of 0 for the sizes, not PIXEL_HV_MIN as the text
             // boxes do.
             Update_Display_Window(cur_scaler, win_idx, Good_val(win.dt_win[SubAddress.ADDR_SW_OUTHSTART],0,PIXELMAX), Good_val(win.dt_win[SubAddress.ADDR_SW_OUTVSTART],0,PIXELMAX),
                                   Good_val(win.dt_win[SubAddress.ADDR_SW_OUTHSIZE], 0, PIXELMAX), Good_val(win.dt_win[SubAddress.ADDR_SW_OUTVSIZE], 0, PIXELMAX));
@@ -1213,7 +1213,7 @@ namespace MultiView
             {
                 // Zoom is input width over visible width as a percentage: 1920 * 100 / 960 = 200.
                 // This branch is reached only when In_H is smaller than the input width, and
-                // callers clamp it to at least WINDOWMARGIN.
+                // callers clamp it to at least PIXEL_HV_MIN.
                 int zoom_factor = cur_scaler.s_output[0].s_win[win_idx1].input_res_H * 100 / In_H;
                 // Values the track bar cannot show leave it unchanged, since setting Value out of
                 // range would throw.

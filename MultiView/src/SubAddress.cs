@@ -51,8 +51,6 @@ namespace MultiView
         const int SUBSCREEN_C = 2;
         const int SUBSCREEN_MAX = 3;
         const char SCRNCHAR = 'A';
-        // Smallest window width or height in output pixels.
-        const int WINDOWMARGIN = 32;
         // Source address of DVI1, the first background source of a 750 cascade.
         const int DVI1 = 16;
     }
