@@ -230,13 +230,13 @@ namespace MultiView
                 layer_index = item.linked_scaler.s_output[0].s_win[item.window_index].dt_win[196];
                 if (item.linked_scaler.MultiViewer_index < MultiView_assigned.Count - 1)
                 {
-                    int ss = 0;
+                    int wins_behind = 0;
                     for (int s_idx = 0; s_idx < MultiView_assigned.Count; s_idx++)
                     {
                         if (MultiView_assigned[s_idx].MultiViewer_index > item.linked_scaler.MultiViewer_index)
-                            ss = ss + MultiView_assigned[s_idx].win_numbers;
+                            wins_behind = wins_behind + MultiView_assigned[s_idx].win_numbers;
                     }
-                    layer_index = layer_index + ss;
+                    layer_index = layer_index + wins_behind;
                 }
                 item.layer_index = layer_index;
             }
@@ -873,7 +873,7 @@ namespace MultiView
         private void Write_LBL()
         {
             bool loop = true;
-            int cnt1 = 0;
+            int tries = 0;
             progWrite.Visible = true;
             progWrite.Minimum = 0;
             // The maximum of 23 must cover the highest slot index written in SendChar, or setting
@@ -898,7 +898,7 @@ namespace MultiView
                     Cursor.Current = Cursors.Default;
                     loop = false;
                 }
-                else if (++cnt1 > 1000)
+                else if (++tries > 1000)
                 {
                     cur_input.cur_scaler.writing = false;
                     Cursor.Current = Cursors.Default;

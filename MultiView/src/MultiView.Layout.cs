@@ -445,13 +445,13 @@ namespace MultiView
             {
                 if (C.GetType().ToString() == "MultiView.TranspControl")
                 {
-                    TranspControl tmp = (TranspControl)C;
-                    if (tmp.link_scaler.index == s.index)
+                    TranspControl win = (TranspControl)C;
+                    if (win.link_scaler.index == s.index)
                     {
-                        if (tmp.lbl_win == Get_cur_win(window_index.ToString()))
+                        if (win.lbl_win == Get_cur_win(window_index.ToString()))
                         {
-                            tmp.out_win_pixel = out_win[out_index];
-                            tmp.Update_Aspect_ratio(bARatio);
+                            win.out_win_pixel = out_win[out_index];
+                            win.Update_Aspect_ratio(bARatio);
                             break;
                         }
                     }

@@ -180,28 +180,28 @@ namespace MultiView
             {
                 cur_win = Get_win_char(win_idx);
 
-                clsS_Window local_s0 = new clsS_Window();
+                clsS_Window win = new clsS_Window();
                 // Nothing to show before the scaler has reported an output, or when win_idx is
                 // past its window list.
                 if (cur_scaler.s_output.Count == 0) return;
                 if (win_idx >= cur_scaler.s_output[0].s_win.Count) return;
-                local_s0 = cur_scaler.s_output[0].s_win[win_idx];
+                win = cur_scaler.s_output[0].s_win[win_idx];
 
                 if (cur_scaler.s_output[0].s_win != null)
                 {
                     int R, G, B;
                     //--UpDate YUV value
-                    int Y = Good_val(local_s0.dt_win[213], BOARD_YUV_MIN, BOARD_YUV_MAX);
-                    int U = Good_val(local_s0.dt_win[214], BOARD_YUV_MIN, BOARD_YUV_MAX);
-                    int V = Good_val(local_s0.dt_win[215], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    int Y = Good_val(win.dt_win[213], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    int U = Good_val(win.dt_win[214], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    int V = Good_val(win.dt_win[215], BOARD_YUV_MIN, BOARD_YUV_MAX);
                     YUVtoRGB(Y, U, V, out R, out G, out B);
                     trk_Y_Border.Value = R;
                     trk_U_Border.Value = G;
                     trk_V_Border.Value = B;
                     //--update border horizontal size
-                    trk_H_Size.Value = Good_val(local_s0.dt_win[209], BOARD_SIZE_MIN, BOARD_SIZE_MAX);
+                    trk_H_Size.Value = Good_val(win.dt_win[209], BOARD_SIZE_MIN, BOARD_SIZE_MAX);
                     //-- Get output window opacity state
-                    trk_Opacity.Value = Good_val(local_s0.dt_win[216], BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
+                    trk_Opacity.Value = Good_val(win.dt_win[216], BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
 
                     if (bUpdateAll)
                     {
@@ -212,7 +212,7 @@ namespace MultiView
                         txt_Opacity.Text = Convert.ToString(trk_Opacity.Value);
                     }
                     //--update border enable setting
-                    if (local_s0.dt_win[208] == 0x0)
+                    if (win.dt_win[208] == 0x0)
                     {
                         chkBorber.Checked = false;
                     }

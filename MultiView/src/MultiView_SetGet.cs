@@ -63,12 +63,12 @@ namespace MultiView
             int subaddress = SubAddress.ADDR_VIEWER_MIX_MODE;
             // Mode 2 when the background input is on, 0 otherwise. Only the last unit of the wall
             // is written.
-            int id_hid = bInputBG ? 2 : 0;
+            int mix_mode = bInputBG ? 2 : 0;
             foreach (Scaler unit in MultiView_assigned)
             {
                 if (unit.bLast_Multiviewer)
                 {
-                    unit.addtoWrite(subaddress, id_hid);
+                    unit.addtoWrite(subaddress, mix_mode);
 
                     if (bInputBG)
                     {
@@ -407,8 +407,8 @@ namespace MultiView
                         // and the digits after it (cut at any 'i') parse into output_res_H.
                         int.TryParse(dimension[0], out scaler.output_res_W);
                         dimension = dimension[1].Split('i');
-                        string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
-                        int.TryParse(fliker, out scaler.output_res_H);
+                        string height_text = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
+                        int.TryParse(height_text, out scaler.output_res_H);
 
                     }
                 }
@@ -489,8 +489,8 @@ namespace MultiView
             // box pins the span to the left or top edge.
             int.TryParse(txtPanH.Text, out pan_h);
 
-            int ph = 50;
-            int.TryParse(txtPanV.Text, out ph);
+            int pan_v = 50;
+            int.TryParse(txtPanV.Text, out pan_v);
 
             int in_res_x = 0;
             int in_res_y = 0;
@@ -503,7 +503,7 @@ namespace MultiView
                 // Pan percentage places the span inside that spare share: width 1920, dPan 0.5,
                 // pan 50 gives 1920 * 0.5 * 50 / 100 = 480.
                 in_res_x = (int)(s.s_output[0].s_win[win_idx].input_res_H * dPan * pan_h / 100);
-                in_res_y = (int)(s.s_output[0].s_win[win_idx].input_res_V * dPan * ph / 100);
+                in_res_y = (int)(s.s_output[0].s_win[win_idx].input_res_V * dPan * pan_v / 100);
             }
                 //width
             s.s_output[0].s_win[win_idx].dt_win[SubAddress.ADDR_SW_INHSIZE] = in_res_h;
@@ -529,14 +529,14 @@ namespace MultiView
         {
             // The shrink percentages are read before the s_output count check, so this method
             // needs at least one output to be present.
-            int local_hs = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].H_Shrink;
-            int local_ys = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].V_Shrink;
+            int h_shrink = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].H_Shrink;
+            int v_shrink = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].V_Shrink;
             if (s.s_output.Count < 1)
                 return;
             
-            // Shrink is a percentage of the output: with shrink off, local_hs is 100 and the
+            // Shrink is a percentage of the output: with shrink off, h_shrink is 100 and the
             // window spans the full output_res_W.
-            int new_x = s.output_res_W * local_hs / 100;
+            int new_x = s.output_res_W * h_shrink / 100;
             int new_y = s.s_output[0].s_win[win_idx].outVSize;
             if (s.s_output[0].s_win[win_idx].SourceMode == 0)//INPUT
             {
@@ -560,7 +560,7 @@ namespace MultiView
 
             else if (s.s_output[0].s_win[win_idx].SourceMode == 1)//OUTPUT
             {
-                new_y = s.output_res_H * local_ys / 100;
+                new_y = s.output_res_H * v_shrink / 100;
             }
 
                 //width
@@ -579,15 +579,15 @@ namespace MultiView
 
         private void LocationToPixmode(Scaler s, int win_idx, int bShrink)
         {
-            int local_hs = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].H_Shrink;
-            int local_ys = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].V_Shrink;
+            int h_shrink = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].H_Shrink;
+            int v_shrink = bShrink == 0 ? 100 : s.s_output[0].s_win[win_idx].V_Shrink;
             int out_x = s.s_output[0].s_win[win_idx].outHSize;
             int out_y = s.s_output[0].s_win[win_idx].outVSize;
             int center_x = s.s_output[0].s_win[win_idx].CENTER_H;
             int center_y = s.s_output[0].s_win[win_idx].CENTER_V;
             // Start equals centre minus half the shrink, as a percentage of the output: centre 50,
             // shrink 100 gives 0. Negative results are clamped to 0.
-            int newSx = (int)(s.output_res_W * (center_x - (double)local_hs / 2)) / 100;
+            int newSx = (int)(s.output_res_W * (center_x - (double)h_shrink / 2)) / 100;
             if (newSx < 0)
                 newSx = 0;
             // This default is kept only when there is no input resolution, or when SourceMode is
@@ -609,8 +609,8 @@ namespace MultiView
                     }
                     else
                     {
-                        int y_src = (int)(s.output_res_H * (center_y - (local_hs / 2.0)) / 100);
-                        int y_src2 = s.output_res_H * local_hs / 100;
+                        int y_src = (int)(s.output_res_H * (center_y - (h_shrink / 2.0)) / 100);
+                        int y_src2 = s.output_res_H * h_shrink / 100;
                         int y_src3 = out_x * s.output_res_H / s.output_res_W;
                         newSy = (y_src2 - y_src3) / 2 + y_src;
                     }
@@ -618,7 +618,7 @@ namespace MultiView
 
                 else if (s.s_output[0].s_win[win_idx].SourceMode == 1)//OUTPUT
                 {
-                    newSy = (int)(s.output_res_H * (center_y - (local_ys / 2.0)) / 100);
+                    newSy = (int)(s.output_res_H * (center_y - (v_shrink / 2.0)) / 100);
 
                 }
             }
@@ -997,8 +997,8 @@ namespace MultiView
                 // result.
                 int.TryParse(dimension[0], out output_res_W);
                 dimension = dimension[1].Split('i');
-                string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
-                int.TryParse(fliker, out output_res_H);
+                string height_text = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
+                int.TryParse(height_text, out output_res_H);
                 // Both dimensions must reach 720 and 576 for the HD flag to be set.
                 if (output_res_W >= 720 & output_res_H >= 576)
                 {
@@ -1035,8 +1035,8 @@ namespace MultiView
                 int.TryParse(dimension[0], out output_res_W);
                 Last_unit.output_res_W = output_res_W;
                 dimension = dimension[1].Split('i');
-                string fliker = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
-                int.TryParse(fliker, out output_res_H);
+                string height_text = new string(dimension[0].Trim().TakeWhile(char.IsDigit).ToArray());
+                int.TryParse(height_text, out output_res_H);
                 Last_unit.output_res_H = output_res_H;
             }
         }
