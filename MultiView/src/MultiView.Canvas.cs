@@ -30,11 +30,8 @@ namespace MultiView
         }
         public void Update_Window_Size()
         {
-            Output_Pixel item;
-            foreach (Output_Pixel Item in out_win)
+            foreach (Output_Pixel item in out_win)
             {
-                item = Item as Output_Pixel;
-
                 foreach (Scaler scaler in MultiView_assigned)
                 {
                     if (item.scaler_index == scaler.index)
@@ -101,7 +98,7 @@ namespace MultiView
 
             for (int s_idx = 0; s_idx < MultiView_assigned.Count; s_idx++)
             {
-                Scaler s = MultiView_assigned[s_idx] as Scaler;
+                Scaler s = MultiView_assigned[s_idx];
 
                 s.MultiViewer_index = s_idx;
                 for (int win_idx = 0; win_idx < s.win_numbers; win_idx++)
@@ -275,9 +272,7 @@ namespace MultiView
         }
         private int Get_active_src(Scaler s, int win_index)
         {
-            int active_src = 0;
-            active_src = s.s_output[0].s_win[win_index].dt_win[2];
-            return active_src;
+            return s.s_output[0].s_win[win_index].dt_win[2];
         }
         private void GetInputBG()
         {
@@ -964,7 +959,7 @@ namespace MultiView
         }
         private void UpdateLable()
         {
-            if ((object)cur_input.cur_scaler == null)
+            if (cur_input.cur_scaler == null)
             {
                 return;
             }

@@ -14,10 +14,10 @@ namespace MultiView
             // Indexes below win_numbers map to letters from 'A' (0 to 'A', 1 to 'B'). Past that
             // range the window is 'Z' when b_winZ is set.
             if (win_idx < cur_scaler.win_numbers)
-                return (Convert.ToChar((int)('A') + win_idx));
+                return (Convert.ToChar('A' + win_idx));
             if (cur_scaler.b_winZ)
                 return ('Z');
-            return (Convert.ToChar((int)('A') + win_idx));
+            return (Convert.ToChar('A' + win_idx));
         }
         private void Update_resolution()//refresh scaler input and output resolution
         {
@@ -739,12 +739,12 @@ namespace MultiView
                 int win_idx = cur_win - 'A';
                 int cur_H_Size_act = cur_scaler.s_output[0].s_win[win_idx].input_res_H * 100 / cur_H_Size;
                 int cur_V_Size_act = cur_scaler.s_output[0].s_win[win_idx].input_res_V * 100 / cur_H_Size;
-                double zoom_factor = 1 - (100d / (double)cur_H_Size);
+                double zoom_factor = 1 - (100d / cur_H_Size);
                 // At zoom 100 zoom_factor is 0, so the start stays 0 and the whole input is shown.
                 if (zoom_factor > 0)
                 {
-                    cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * zoom_factor * (double)(iPanH) / 100d);
-                    cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * zoom_factor * (double)(iPanV) / 100d);
+                    cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * zoom_factor * iPanH / 100d);
+                    cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * zoom_factor * iPanV / 100d);
                 }
 
                 //-- inside input source place.
@@ -774,7 +774,7 @@ namespace MultiView
             {
                 // Pan is a percent of the slack left by the zoom: 1920 wide, zoom 200, pan 25
                 // gives 1920*25*0.5/100 = 240.
-                int cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * iPanH * (1.0 - (100d / (double)trkZoom.Value)) / 100);
+                int cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * iPanH * (1.0 - (100d / trkZoom.Value)) / 100);
                 cur_H_Start = Good_val(cur_H_Start, 0, PIXELMAX);
                 int addr = 539;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_H_Start);
@@ -820,7 +820,7 @@ namespace MultiView
             int win_idx = cur_win - SCRNCHAR;
             if (int.TryParse(txtPanV.Text, out iPanV))
             {
-                int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * iPanV * (1.0 - (100d / (double)trkZoom.Value)) / 100);
+                int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * iPanV * (1.0 - (100d / trkZoom.Value)) / 100);
                 cur_V_Start = Good_val(cur_V_Start, 0, PIXELMAX);
                 int addr = 541;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_V_Start);
@@ -872,7 +872,7 @@ namespace MultiView
             {
                 // The start is scaled from the window's input width, as in PanHChange. Example:
                 // input_res_H 1920, pan 50, zoom 200 gives 1920*50*0.5/100 = 480.
-                int cur_H_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_H * val * (1.0 - (100d / (double)zoomVal)) / 100);
+                int cur_H_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_H * val * (1.0 - (100d / zoomVal)) / 100);
                 cur_H_Start = Good_val(cur_H_Start, 0, PIXELMAX);
                 int addr = 539;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_H_Start);
@@ -884,7 +884,7 @@ namespace MultiView
             if (int.TryParse(strPanV, out val))
             {
                 // Vertical twin of PanHUpdate, scaled from the window's input height.
-                int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_V * val * (1.0 - (100d / (double)zoomVal)) / 100);
+                int cur_V_Start = (int)(cur_scaler.s_output[0].s_win[cur_win - 'A'].input_res_V * val * (1.0 - (100d / zoomVal)) / 100);
                 cur_V_Start = Good_val(cur_V_Start, 0, PIXELMAX);
                 int addr = 541;
                 cur_scaler.sendWriteMessage(addr, 0, cur_win, 0, cur_V_Start);
@@ -915,11 +915,11 @@ namespace MultiView
             // 1/3, so pan 50 starts at 320.
             int cur_H_Size_act = cur_scaler.s_output[0].s_win[win_idx].input_res_H * 100 / zoomVal;
             int cur_V_Size_act = cur_scaler.s_output[0].s_win[win_idx].input_res_V * 100 / zoomVal;
-            double zoom_factor = 1 - (100d / (double)zoomVal);
+            double zoom_factor = 1 - (100d / zoomVal);
             if (zoom_factor > 0)
             {
-                cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * zoom_factor * (double)(iPanH) / 100d);
-                cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * zoom_factor * (double)(iPanV) / 100d);
+                cur_H_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_H * zoom_factor * iPanH / 100d);
+                cur_V_Start = (int)(cur_scaler.s_output[0].s_win[win_idx].input_res_V * zoom_factor * iPanV / 100d);
             }
 
             //-- inside input source place.

@@ -369,7 +369,7 @@ namespace MultiView
             }
         }
 
-        #region CODE30
+        #region Component Designer generated code
 
         protected override void Dispose(bool disposing)
         {
