@@ -828,7 +828,7 @@ namespace MultiView
             }
         }
 
-        private void Get_Color(int color_idx, bool bForeColor)
+        private void Send_Color(int color_idx, bool bForeColor)
         {
             bSetMode = true;
             int subaddress;
@@ -863,7 +863,7 @@ namespace MultiView
                     comb_ForeColor.ForeColor = Color.Black;
                 }
 
-                Get_Color(comb_ForeColor.SelectedIndex, true);
+                Send_Color(comb_ForeColor.SelectedIndex, true);
             }
             catch
             { }
@@ -885,7 +885,7 @@ namespace MultiView
                     comb_BackColor.ForeColor = Color.Black;
                 }
 
-                Get_Color(comb_BackColor.SelectedIndex, false);
+                Send_Color(comb_BackColor.SelectedIndex, false);
             }
             catch
             { }
