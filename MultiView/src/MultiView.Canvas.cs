@@ -302,10 +302,10 @@ namespace MultiView
                     Set_Selected_Src(win.lbl_win, scaler_name, src_name);
                     // get input resolution.
                     Thread.Sleep(300);
-                    int cmd1 = 248;
+                    int cmd = 248;
                     // Window letters map to indexes by subtracting 65 ('A'), so 'A' is 0 and 'C'
                     // is 2.
-                    cur_src_scaler.s_output[0].s_win[win.lbl_win - SCRNCHAR].addtoRead(cmd1, 0);
+                    cur_src_scaler.s_output[0].s_win[win.lbl_win - SCRNCHAR].addtoRead(cmd, 0);
                     cur_src_scaler.sendNextMessage();
                     input_res_win_idx = win.lbl_win - SCRNCHAR;
                     input_res_c = win;

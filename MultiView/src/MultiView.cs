@@ -784,8 +784,8 @@ namespace MultiView
             FlowLayoutPanel pnl_Temp = (FlowLayoutPanel)sender;
             Point mouse_location = pnl_Temp.PointToClient(new Point(e.X, e.Y));
             Layer_ctl ctl_Layer = ((Layer_ctl)(pnl_Temp.GetChildAtPoint(mouse_location)));
-            Color drop_color2 = ctl_Layer != null ? ctl_Layer.BackColor : Color.Empty;
-            if (get_s_color != drop_color2)
+            Color target_color = ctl_Layer != null ? ctl_Layer.BackColor : Color.Empty;
+            if (get_s_color != target_color)
             {
                 e.Effect = DragDropEffects.None;
                 // cancel drop

@@ -599,20 +599,19 @@ namespace MultiView
                 {
                     if (s.bLast_Multiviewer && MultiView_assigned.Count > 1)
                     {
-                        int y_src = (int)(s.output_res_H * (center_y - (s.s_output[0].s_win[win_idx].H_Shrink / 2.0)) / 100);
-                        int y_src2 = s.output_res_H * s.s_output[0].s_win[win_idx].H_Shrink / 100;
-                        int y_src3 = out_x * s.s_output[0].s_win[win_idx].input_res_V / s.s_output[0].s_win[win_idx].input_res_H;
+                        int band_top = (int)(s.output_res_H * (center_y - (s.s_output[0].s_win[win_idx].H_Shrink / 2.0)) / 100);
+                        int band_height = s.output_res_H * s.s_output[0].s_win[win_idx].H_Shrink / 100;
+                        int win_height = out_x * s.s_output[0].s_win[win_idx].input_res_V / s.s_output[0].s_win[win_idx].input_res_H;
                         // The window is centred vertically inside its shrink band. The band height
-                        // y_src2 minus the aspect-correct height y_src3, halved, is added to the
-                        // band top y_src.
-                        newSy = (y_src2 - y_src3) / 2 + y_src;
+                        // minus the aspect-correct height, halved, is added to the band top.
+                        newSy = (band_height - win_height) / 2 + band_top;
                     }
                     else
                     {
-                        int y_src = (int)(s.output_res_H * (center_y - (h_shrink / 2.0)) / 100);
-                        int y_src2 = s.output_res_H * h_shrink / 100;
-                        int y_src3 = out_x * s.output_res_H / s.output_res_W;
-                        newSy = (y_src2 - y_src3) / 2 + y_src;
+                        int band_top = (int)(s.output_res_H * (center_y - (h_shrink / 2.0)) / 100);
+                        int band_height = s.output_res_H * h_shrink / 100;
+                        int win_height = out_x * s.output_res_H / s.output_res_W;
+                        newSy = (band_height - win_height) / 2 + band_top;
                     }
                 }
 
@@ -1203,8 +1202,8 @@ namespace MultiView
             }
             // Window letters map to indices by subtracting SCRNCHAR; 'Z' is excluded above because
             // it is used as the all-window layer target in Set_WinZ_last.
-            int win_idx1 = cur_win - SCRNCHAR;
-            if (In_H >= cur_scaler.s_output[0].s_win[win_idx1].input_res_H)
+            int cur_win_idx = cur_win - SCRNCHAR;
+            if (In_H >= cur_scaler.s_output[0].s_win[cur_win_idx].input_res_H)
             {
                 trkZoom.Value = 100;
                 txtZoom.Text = trkZoom.Value.ToString();
@@ -1214,7 +1213,7 @@ namespace MultiView
                 // Zoom is input width over visible width as a percentage: 1920 * 100 / 960 = 200.
                 // This branch is reached only when In_H is smaller than the input width, and
                 // callers clamp it to at least PIXEL_HV_MIN.
-                int zoom_factor = cur_scaler.s_output[0].s_win[win_idx1].input_res_H * 100 / In_H;
+                int zoom_factor = cur_scaler.s_output[0].s_win[cur_win_idx].input_res_H * 100 / In_H;
                 // Values the track bar cannot show leave it unchanged, since setting Value out of
                 // range would throw.
                 if (zoom_factor >= trkZoom.Minimum & zoom_factor <= trkZoom.Maximum)
@@ -1227,7 +1226,7 @@ namespace MultiView
                 // Inverse of the INPixmode pan formula: start 480, width 1920, zoom 200 gives 480
                 // * 100 / 1920 / 0.5 = 50. It only runs when zoom is above 100, so the divisor is
                 // never zero.
-                int panH = (int)(In_X * 100.0 / cur_scaler.s_output[0].s_win[win_idx1].input_res_H / (1 - (100.00 / trkZoom.Value)));
+                int panH = (int)(In_X * 100.0 / cur_scaler.s_output[0].s_win[cur_win_idx].input_res_H / (1 - (100.00 / trkZoom.Value)));
                 // Values outside 0..100 show the centred default of 50 instead.
                 if (panH < 0 | panH > 100)
                 {
@@ -1238,7 +1237,7 @@ namespace MultiView
                 {
                     txtPanH.Text = panH.ToString();
                 }
-                int panV = (int)(In_Y * 100.0 / cur_scaler.s_output[0].s_win[win_idx1].input_res_V / (1 - (100.00 / trkZoom.Value)));
+                int panV = (int)(In_Y * 100.0 / cur_scaler.s_output[0].s_win[cur_win_idx].input_res_V / (1 - (100.00 / trkZoom.Value)));
                 if (panV < 0 | panV > 100)
                 {
                     txtPanV.Text = "50";
