@@ -3,8 +3,8 @@ using Cmd = CommonLib.clsDataType.UserCommands;
 namespace BasicControl
 {
     /// <summary>
-    /// Keyer, background and border command numbers by the names Basic.6.cs uses, taken from
-    /// clsDataType.UserCommands.
+    /// Keyer, background and border command numbers by the names Basic.ColourKeyerBorderTrans.cs
+    /// uses, taken from clsDataType.UserCommands.
     /// </summary>
     public static class clsUpdateApp
     {
