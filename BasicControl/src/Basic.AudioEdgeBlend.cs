@@ -511,10 +511,10 @@ namespace BasicControl
         /// </summary>
         private void Get_Active_Ch()
         {
-            int ghost_chip = cur_scaler.s_output[0].s_win[0].dt_win[BLEND_GAMMA_MAX];
+            int chip_ID = cur_scaler.s_output[0].s_win[0].dt_win[150];
             foreach (clsSource src in cur_scaler.lst_Src)
             {
-                if (src.iChip == ghost_chip)
+                if (src.iChip == chip_ID)
                 {
                     combSrcAudio.Text = src.src;
                 }
@@ -627,7 +627,7 @@ namespace BasicControl
         private void SetAudio()
         {
             int dt_cmd = 278;   // Audio
-            cur_scaler.sendWriteMessage(dt_cmd, 0, 'A', 0, (int)cur_src_chip);
+            cur_scaler.sendWriteMessage(dt_cmd, 0, 'A', 0, cur_src_chip);
         }
 
         #region Get Audio
@@ -758,8 +758,8 @@ namespace BasicControl
                 {
                     // The clamp keeps the index inside str_Blend. Setting Text to that entry
                     // raises combBlendEdge_SelectedIndexChanged, which writes the same index back.
-                    int C1 = Good_val(win.dt_win[256], 0, str_Blend.Length - 1);
-                    combBlendEdge.Text = str_Blend[C1];
+                    int edge_idx = Good_val(win.dt_win[256], 0, str_Blend.Length - 1);
+                    combBlendEdge.Text = str_Blend[edge_idx];
 
                     // 0 = off, 1 = auto, 2 = on. This is the same mapping that GetGuideLine uses
                     // when sending.

@@ -143,8 +143,7 @@ namespace BasicControl
 
                 // 196 is the on/off byte's position in the window data array, not an address from
                 // the ROM map.
-                int iAdress123 = 196;
-                int iDT_ONOFF = cur_scaler.s_output[0].s_win[0].dt_win[iAdress123];
+                int iDT_ONOFF = cur_scaler.s_output[0].s_win[0].dt_win[196];
                 // Any nonzero on/off byte selects index 1, so the combo box only ever shows index
                 // 0 or 1. The byte is read from the first window of the first output, not from
                 // cur_op_idx.
@@ -948,26 +947,26 @@ namespace BasicControl
             {
                 GetOutputIndex();
 
-                CommonLib.clsS_Window Scale = new CommonLib.clsS_Window();
-                Scale = cur_scaler.s_output[cur_op_idx].s_win[0];
+                CommonLib.clsS_Window Trans = new CommonLib.clsS_Window();
+                Trans = cur_scaler.s_output[cur_op_idx].s_win[0];
 
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {
-                    this.trk_Trans_Time.Value = this.Good_val(Scale.dt_win[117], 0, TRANS_TIME_MAX);
+                    this.trk_Trans_Time.Value = this.Good_val(Trans.dt_win[117], 0, TRANS_TIME_MAX);
                     // The wipe size slider's lower bound here is 10, not 0, so a stored value
                     // below 10 shows as 10.
-                    this.trk_Wipe_Size.Value = this.Good_val(Scale.dt_win[198], 10, WIPE_SIZE_MAX);
+                    this.trk_Wipe_Size.Value = this.Good_val(Trans.dt_win[198], 10, WIPE_SIZE_MAX);
 
                     // Byte 146 holds the transition type and byte 197 the move direction.
                     // TransChanged runs after UpdateTrans_Type so the group boxes match the type
                     // just read.
-                    int ktranType = Scale.dt_win[146];
-                    UpdateTrans_Type(ktranType);
-                    TransChanged(ktranType);
+                    int transType = Trans.dt_win[146];
+                    UpdateTrans_Type(transType);
+                    TransChanged(transType);
 
                     // An unknown move type leaves the current radio button as it is, because
                     // UpdateMoveType has no default case.
-                    int iMoveType = Scale.dt_win[197];
+                    int iMoveType = Trans.dt_win[197];
                     UpdateMoveType(iMoveType);
 
                     if (bUpdateAll)

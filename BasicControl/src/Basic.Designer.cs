@@ -158,7 +158,7 @@ namespace BasicControl
         }
         private void Send_TallyMode()
         {
-            int code = (int)0x0260;
+            int code = 0x0260;
             cur_scaler.sendWriteMessage(code, 0, 'A', 0, cur_TallyMode);
         }
         private void radBorders_CheckedChanged(object sender, EventArgs e)
@@ -177,10 +177,10 @@ namespace BasicControl
         {
             if (bSetMode)
             {
-                int code = (int)0x0261;
+                int code = 0x0261;
                 cur_scaler.sendWriteMessage(code, 0, 'A', 0, input_num);
                 Thread.Sleep(200);
-                code = (int)0x0262;
+                code = 0x0262;
                 cur_scaler.sendWriteMessage(code, 0, 'A', 0, preset_num + 1);
                 bSetMode = false;
             }
@@ -256,7 +256,7 @@ namespace BasicControl
 					int dt_num = cur_scaler.lst_Src[i].lst_src_dt.Count;
 					for (int ii = 0; ii < dt_num; ii++)
 					{
-						if (cur_scaler.lst_Src[i].lst_src_dt[ii].dt_cmd == (int)0x0263) // UMD names
+						if (cur_scaler.lst_Src[i].lst_src_dt[ii].dt_cmd == 0x0263) // UMD names
 						{
 							foreach (Control ctrl in pnl_UMD_lbl.Controls)
 							{
@@ -275,7 +275,7 @@ namespace BasicControl
         {
             int src_pos = 0;
             int UMD_Addr = 0;
-            int iCode = (int)0x0263;
+            int iCode = 0x0263;
 
             Int32.TryParse(((TextBox)sender).Tag.ToString(), out src_pos);
             Int32.TryParse(((TextBox)sender).Text, out UMD_Addr);

@@ -79,12 +79,12 @@ namespace BasicControl
 
         private void combLogoNum_SelectedIndexChanged(object sender, EventArgs e)
         {
-            int num = 1;
+            int logo_num = 1;
             // If the selected text is not numeric, no message is sent.
-            if (int.TryParse(combLogoNum.Text, out num))
+            if (int.TryParse(combLogoNum.Text, out logo_num))
             {
                 int msg_id = 323;
-                cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, num);
+                cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, logo_num);
             }
         }
 

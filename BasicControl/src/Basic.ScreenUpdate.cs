@@ -116,7 +116,7 @@ namespace BasicControl
             int win_idx = Get_win_index(this.cur_win);
             // The source chip ID is stored in this window's dt_win slot, and it is matched against
             // the iChip of each known source.
-            int chip_ID = cur_scaler.s_output[0].s_win[win_idx].dt_win[BLEND_GAMMA_MAX];
+            int chip_ID = cur_scaler.s_output[0].s_win[win_idx].dt_win[150];
             foreach (CommonLib.clsSource s_src in cur_scaler.lst_Src)
             {
                 // The first source with a matching chip wins. If none matches, the combo text is
@@ -144,8 +144,7 @@ namespace BasicControl
         /// </summary>
         private int Get_win_index(char win_ID)
         {
-            CommonLib.clsS_Window ss = System.Linq.Enumerable.Single(cur_scaler.s_output[0].s_win, w => w.winID == win_ID);
-            return ss.index;
+            return cur_scaler.s_output[0].s_win.Single(w => w.winID == win_ID).index;
         }
 
         /// <summary>
@@ -474,7 +473,7 @@ namespace BasicControl
             // The main source combos are set from window 0 of output 0 only while bStart is set.
             if (bStart)
             {
-                int chip_ID = cur_scaler.s_output[0].s_win[0].dt_win[BLEND_GAMMA_MAX];
+                int chip_ID = cur_scaler.s_output[0].s_win[0].dt_win[150];
                 foreach (CommonLib.clsSource s_src in cur_scaler.lst_Src)
                 {
                     if (s_src.iChip == chip_ID)

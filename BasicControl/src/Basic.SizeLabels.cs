@@ -610,7 +610,7 @@ namespace BasicControl
 		}
 		private void UpdateSource(bool bAudio)
 		{
-			int val = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[BLEND_GAMMA_MAX];
+			int val = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[150];
 
 			if (cur_src_chip != val)
 			{

@@ -296,8 +296,8 @@ namespace BasicControl
                 char win_char = (char)('a' + i);
                 combLogoWin.Items.Add(win_char.ToString());
             }
-            int num = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[207];
-            for (int i = 0; i < num; i++)
+            int logo_count = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[207];
+            for (int i = 0; i < logo_count; i++)
             {
                 combLogoNum.Items.Add((i+1).ToString());
             }
@@ -992,7 +992,7 @@ namespace BasicControl
                     if ((int)(newValue * 100) < 1) { return; }
                     // Gamma is kept as hundredths. For example, "1.5" becomes 150, which is then
                     // clamped to 1..BLEND_GAMMA_MAX before it sets the slider and is sent.
-                    newValue = (float)newValue * 100;
+                    newValue = newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaH.Value = (int)newValue;
                     // 635 is used in four-way mode and 392 otherwise. The right-hand gamma (636)
@@ -1014,7 +1014,7 @@ namespace BasicControl
                 {
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
-                    newValue = (float)newValue * 100;
+                    newValue = newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaV.Value = (int)newValue;
                     if (b4Way_Blend) command = 637;
@@ -1033,7 +1033,7 @@ namespace BasicControl
                 {
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
-                    newValue = (float)newValue * 100;
+                    newValue = newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaH_Right.Value = (int)newValue;
 
@@ -1052,7 +1052,7 @@ namespace BasicControl
                 {
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
-                    newValue = (float)newValue * 100;
+                    newValue = newValue * 100;
                     newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
                     trk_B_GammaV_Bottom.Value = (int)newValue;
 
@@ -1069,7 +1069,7 @@ namespace BasicControl
             // so leaving the box always sends a value.
             Single.TryParse(txt_B_GammaH.Text, out newValue);
             if (newValue < (float)0.0) { return; }
-            newValue = (float)newValue * 100;
+            newValue = newValue * 100;
             newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
             trk_B_GammaH.Value = (int)newValue;
             int command;
@@ -1083,7 +1083,7 @@ namespace BasicControl
             float newValue = 0;
             Single.TryParse(txt_B_GammaV.Text, out newValue);
             if (newValue < (float)0.0) { return; }
-            newValue = (float)newValue * 100;
+            newValue = newValue * 100;
             newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
             trk_B_GammaV.Value = (int)newValue;
             int command;
