@@ -400,13 +400,13 @@ namespace BasicControl
                                 // A TrackBar throws if Value is outside its Minimum..Maximum, so
                                 // device values are clamped first. For example, a stored 200 shows
                                 // as 127.
-                                trkVolume.Value = Good_val(aud.lst_src_dt[i].dt_val, AUDIO_VOLUME_MIN, 127);
+                                trkVolume.Value = Good_val(aud.lst_src_dt[i].dt_val, AUDIO_VOLUME_MIN, AUDIO_VOLUME_MAX);
                                 txtVolume.Text = trkVolume.Value.ToString();
                                 break;
 
 
                             case 516:
-                                trkDelay.Value = Good_val(aud.lst_src_dt[i].dt_val, AUDIO_DELAY_MIN, 1000);
+                                trkDelay.Value = Good_val(aud.lst_src_dt[i].dt_val, AUDIO_DELAY_MIN, AUDIO_DELAY_MAX);
                                 txtDelay.Text = trkDelay.Value.ToString();
                                 break;
                         }
@@ -468,7 +468,7 @@ namespace BasicControl
             {
                 // An out-of-range entry is clamped before it is sent and shown on the bar. For
                 // example, 300 is sent as 127.
-                iVal = Good_val(iVal, AUDIO_VOLUME_MIN, 127);
+                iVal = Good_val(iVal, AUDIO_VOLUME_MIN, AUDIO_VOLUME_MAX);
                 trkVolume.Value = iVal;
                 int dt_cmd = 517;   // Audio_Volume_Src
                 cur_scaler.sendWriteMessage(dt_cmd, cur_src_audio, cur_win, cur_op_idx, iVal);
@@ -495,7 +495,7 @@ namespace BasicControl
             {
                 // The delay is clamped to AUDIO_DELAY_MIN..1000 before it is sent. For example,
                 // 5000 is sent as 1000.
-                iVal = Good_val(iVal, AUDIO_DELAY_MIN, 1000);
+                iVal = Good_val(iVal, AUDIO_DELAY_MIN, AUDIO_DELAY_MAX);
                 trkDelay.Value = iVal;
                 int dt_cmd = 516;   // Audio_Delay_Src
                 cur_scaler.sendWriteMessage(dt_cmd, cur_src_audio, cur_win, cur_op_idx, iVal);
@@ -610,14 +610,14 @@ namespace BasicControl
             win = cur_scaler.s_output[0].s_win[0];
             if (cur_scaler.s_output[0].s_win != null)
             {
-                combSDIAESCh1.SelectedIndex = Good_val(win.dt_win[395], 0, 32);
-                combSDIAESCh2.SelectedIndex = Good_val(win.dt_win[396], 0, 32);
-                combSDIAESCh3.SelectedIndex = Good_val(win.dt_win[397], 0, 32);
-                combSDIAESCh4.SelectedIndex = Good_val(win.dt_win[398], 0, 32);
-                combSDIAESCh5.SelectedIndex = Good_val(win.dt_win[399], 0, 32);
-                combSDIAESCh6.SelectedIndex = Good_val(win.dt_win[400], 0, 32);
-                combSDIAESCh7.SelectedIndex = Good_val(win.dt_win[401], 0, 32);
-                combSDIAESCh8.SelectedIndex = Good_val(win.dt_win[402], 0, 32);
+                combSDIAESCh1.SelectedIndex = Good_val(win.dt_win[395], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh2.SelectedIndex = Good_val(win.dt_win[396], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh3.SelectedIndex = Good_val(win.dt_win[397], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh4.SelectedIndex = Good_val(win.dt_win[398], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh5.SelectedIndex = Good_val(win.dt_win[399], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh6.SelectedIndex = Good_val(win.dt_win[400], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh7.SelectedIndex = Good_val(win.dt_win[401], AUDIO_CH_MIN, AUDIO_CH_MAX);
+                combSDIAESCh8.SelectedIndex = Good_val(win.dt_win[402], AUDIO_CH_MIN, AUDIO_CH_MAX);
             }
         }
         /// <summary>
@@ -783,15 +783,15 @@ namespace BasicControl
                     // 267/268 and 264/269, and the right and bottom bars are left untouched.
                     if (b4Way_Blend)
                     {
-                        H = Good_val(win.dt_win[503], 0, BLEND_SIZE_MAX);
-                        H_Right = Good_val(win.dt_win[504], 0, BLEND_SIZE_MAX);
-                        V_Top = Good_val(win.dt_win[505], 0, BLEND_SIZE_MAX);
-                        V_Bottom = Good_val(win.dt_win[506], 0, BLEND_SIZE_MAX);
+                        H = Good_val(win.dt_win[503], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
+                        H_Right = Good_val(win.dt_win[504], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
+                        V_Top = Good_val(win.dt_win[505], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
+                        V_Bottom = Good_val(win.dt_win[506], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                         // Gamma is clamped to at least 1, never 0. It is kept in hundredths.
-                        SheetH = Good_val(win.dt_win[507], 1, BLEND_GAMMA_MAX);
-                        SheetH_Right = Good_val(win.dt_win[508], 1, BLEND_GAMMA_MAX);
-                        SheetV_Top = Good_val(win.dt_win[509], 1, BLEND_GAMMA_MAX);
-                        SheetV_Bottom = Good_val(win.dt_win[510], 1, BLEND_GAMMA_MAX);
+                        SheetH = Good_val(win.dt_win[507], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        SheetH_Right = Good_val(win.dt_win[508], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        SheetV_Top = Good_val(win.dt_win[509], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        SheetV_Bottom = Good_val(win.dt_win[510], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                         trk_B_SizeH_Right.Value = H_Right;
                         trk_B_SizeV_Bottom.Value = V_Bottom;
                         trk_B_GammaH_Right.Value = SheetH_Right;
@@ -799,13 +799,13 @@ namespace BasicControl
                     }
                     else
                     {
-                        H = Good_val(win.dt_win[267], 0, BLEND_SIZE_MAX);
-                        V_Top = Good_val(win.dt_win[268], 0, BLEND_SIZE_MAX);
-                        SheetH = Good_val(win.dt_win[264], 1, BLEND_GAMMA_MAX);
-                        SheetV_Top = Good_val(win.dt_win[269], 1, BLEND_GAMMA_MAX);
+                        H = Good_val(win.dt_win[267], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
+                        V_Top = Good_val(win.dt_win[268], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
+                        SheetH = Good_val(win.dt_win[264], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        SheetV_Top = Good_val(win.dt_win[269], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     }
-                    int Comp_C = Good_val(win.dt_win[280], 0, 99);
-                    int Comp_S = Good_val(win.dt_win[285], 0, 99);
+                    int Comp_C = Good_val(win.dt_win[280], BLEND_COMP_MIN, BLEND_COMP_MAX);
+                    int Comp_S = Good_val(win.dt_win[285], BLEND_COMP_MIN, BLEND_COMP_MAX);
                     trk_B_SizeH.Value = H;
                     trk_B_SizeV.Value = V_Top;
                     txt_B_SizeH.Text = H.ToString();
@@ -1132,7 +1132,7 @@ namespace BasicControl
             if (int.TryParse(txt_B_SizeH_Right.Text, out iVal))
             {
                 if (iVal < 0) return;
-                iVal = Good_val(iVal, 0, BLEND_SIZE_MAX);
+                iVal = Good_val(iVal, BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                 trk_B_SizeH_Right.Value = iVal;
                 int dt_cmd = 632;
 
@@ -1147,7 +1147,7 @@ namespace BasicControl
             if (int.TryParse(txt_B_SizeV_Bottom.Text, out iVal))
             {
                 if (iVal < 0) return;
-                iVal = Good_val(iVal, 0, BLEND_SIZE_MAX);
+                iVal = Good_val(iVal, BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                 trk_B_SizeV_Bottom.Value = iVal;
                 int dt_cmd = 634;
 
@@ -1162,7 +1162,7 @@ namespace BasicControl
             if (int.TryParse(txt_B_SizeH.Text, out iVal))
             {
                 if (iVal < 0) return;
-                iVal = Good_val(iVal, 0, BLEND_SIZE_MAX);
+                iVal = Good_val(iVal, BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                 trk_B_SizeH.Value = iVal;
                 int dt_cmd;
                 // Uses the same command choice as trk_B_SizeH_MouseUp, so typing and dragging

@@ -83,7 +83,7 @@ namespace BasicControl
             {
                 // Y accepts only 16..255, and anything outside is dropped. The U handler below
                 // clamps instead, so typing 300 there sends 255.
-                if (IsGoodVal(idt, 16, 255))
+                if (IsGoodVal(idt, BKCOLOR_YUV_MIN, BKCOLOR_YUV_MAX))
                 {
                     this.trk_Y_bColor.Value = idt;
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_Y;
@@ -101,7 +101,7 @@ namespace BasicControl
             {
                 // Clamping means a partly typed value is sent as it stands. Typing "1" on the way
                 // to "128" first sends 16.
-                idt = Good_val(idt, 16, 255);
+                idt = Good_val(idt, BKCOLOR_YUV_MIN, BKCOLOR_YUV_MAX);
                 this.trk_U_bColor.Value = idt;
                 int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_U1;
                 cur_scaler.sendWriteMessage(iAdrss, 0, cur_win, cur_op_idx, trk_U_bColor.Value);
@@ -158,18 +158,18 @@ namespace BasicControl
                     // Each stored byte is clamped to its slider's range before it is assigned. A
                     // TrackBar throws if Value falls outside Minimum..Maximum, so an out-of-range
                     // byte in dt_win would otherwise abort the refresh.
-                    this.trk_Y_Min.Value = Good_val(Keyer.dt_win[47], 0, 255);
-                    this.trk_U_Min.Value = Good_val(Keyer.dt_win[48], 0, 255);
-                    this.trk_V_Min.Value = Good_val(Keyer.dt_win[49], 0, 255);
-                    this.trk_Y_Max.Value = Good_val(Keyer.dt_win[50], 0, 255);
-                    this.trk_U_Max.Value = Good_val(Keyer.dt_win[51], 0, 255);
-                    this.trk_V_Max.Value = Good_val(Keyer.dt_win[52], 0, 255);
+                    this.trk_Y_Min.Value = Good_val(Keyer.dt_win[47], KEYER_MIN, KEYER_MAX);
+                    this.trk_U_Min.Value = Good_val(Keyer.dt_win[48], KEYER_MIN, KEYER_MAX);
+                    this.trk_V_Min.Value = Good_val(Keyer.dt_win[49], KEYER_MIN, KEYER_MAX);
+                    this.trk_Y_Max.Value = Good_val(Keyer.dt_win[50], KEYER_MIN, KEYER_MAX);
+                    this.trk_U_Max.Value = Good_val(Keyer.dt_win[51], KEYER_MIN, KEYER_MAX);
+                    this.trk_V_Max.Value = Good_val(Keyer.dt_win[52], KEYER_MIN, KEYER_MAX);
 
                     // Softness is clamped to 0..50 here, and the soft bytes sit at 161, 163 and
                     // 165. The invert flags use the even bytes between them.
-                    this.trk_Y_Soft.Value = Good_val(Keyer.dt_win[161], 0, 50);
-                    this.trk_U_Soft.Value = Good_val(Keyer.dt_win[163], 0, 50);
-                    this.trk_V_Soft.Value = Good_val(Keyer.dt_win[165], 0, 50);
+                    this.trk_Y_Soft.Value = Good_val(Keyer.dt_win[161], KEYER_SOFT_MIN, KEYER_SOFT_MAX);
+                    this.trk_U_Soft.Value = Good_val(Keyer.dt_win[163], KEYER_SOFT_MIN, KEYER_SOFT_MAX);
+                    this.trk_V_Soft.Value = Good_val(Keyer.dt_win[165], KEYER_SOFT_MIN, KEYER_SOFT_MAX);
                     // The sliders are always refreshed, but the text boxes only when bUpdateAll is
                     // set. A partial refresh leaves a value the user is typing untouched.
                     if (bUpdateAll == true)
@@ -640,14 +640,14 @@ namespace BasicControl
                 {
                     // Border Y/U/V sit at bytes 213..215, H/V size at 209..210, H/V offset at
                     // 211..212, opacity at 216 and on/off at 208.
-                    this.trk_Y_Border.Value = Good_val(Borders.dt_win[213], 16, 255);
-                    this.trk_U_Border.Value = Good_val(Borders.dt_win[214], 16, 255);
-                    this.trk_V_Border.Value = Good_val(Borders.dt_win[215], 16, 255);
-                    this.trk_H_Size.Value = Good_val(Borders.dt_win[209], 0, 99);
-                    this.trk_V_Size.Value = Good_val(Borders.dt_win[210], 0, 99);
-                    this.trk_H_Offset.Value = Good_val(Borders.dt_win[211], 0, 99);
-                    this.trk_V_Offset.Value = Good_val(Borders.dt_win[212], 0, 99);
-                    this.trk_Opacity.Value = Good_val(Borders.dt_win[216], 0, 100);
+                    this.trk_Y_Border.Value = Good_val(Borders.dt_win[213], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    this.trk_U_Border.Value = Good_val(Borders.dt_win[214], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    this.trk_V_Border.Value = Good_val(Borders.dt_win[215], BOARD_YUV_MIN, BOARD_YUV_MAX);
+                    this.trk_H_Size.Value = Good_val(Borders.dt_win[209], BOARD_SIZE_MIN, BOARD_SIZE_MAX);
+                    this.trk_V_Size.Value = Good_val(Borders.dt_win[210], BOARD_SIZE_MIN, BOARD_SIZE_MAX);
+                    this.trk_H_Offset.Value = Good_val(Borders.dt_win[211], BOARD_OFFSET_MIN, BOARD_OFFSET_MAX);
+                    this.trk_V_Offset.Value = Good_val(Borders.dt_win[212], BOARD_OFFSET_MIN, BOARD_OFFSET_MAX);
+                    this.trk_Opacity.Value = Good_val(Borders.dt_win[216], BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
 
                     if (bUpdateAll == true)
                     {
@@ -864,7 +864,7 @@ namespace BasicControl
             // them.
             if (int.TryParse(this.txt_V_Size.Text, out idt))
             {
-                idt = Good_val(idt, 0, 99);
+                idt = Good_val(idt, BOARD_SIZE_MIN, BOARD_SIZE_MAX);
                 this.trk_V_Size.Value = idt;
                 int iAdrss = (int)clsUpdateApp.ROM.Main.Border_V_Size;
                 cur_scaler.sendWriteMessage(iAdrss, 0, cur_border_win, cur_op_idx, trk_V_Size.Value);
@@ -876,7 +876,7 @@ namespace BasicControl
             int idt = this.trk_H_Offset.Value;
             if (int.TryParse(this.txt_H_Offset.Text, out idt))
             {
-                idt = Good_val(idt, 0, 99);
+                idt = Good_val(idt, BOARD_OFFSET_MIN, BOARD_OFFSET_MAX);
                 this.trk_H_Offset.Value = idt;
                 int iAdrss = (int)clsUpdateApp.ROM.Main.Border_H_Offset;
                 cur_scaler.sendWriteMessage(iAdrss, 0, cur_border_win, cur_op_idx, trk_H_Offset.Value);
@@ -952,10 +952,10 @@ namespace BasicControl
 
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {
-                    this.trk_Trans_Time.Value = this.Good_val(Trans.dt_win[117], 0, TRANS_TIME_MAX);
+                    this.trk_Trans_Time.Value = this.Good_val(Trans.dt_win[117], TRANS_TIME_MIN, TRANS_TIME_MAX);
                     // The wipe size slider's lower bound here is 10, not 0, so a stored value
                     // below 10 shows as 10.
-                    this.trk_Wipe_Size.Value = this.Good_val(Trans.dt_win[198], 10, WIPE_SIZE_MAX);
+                    this.trk_Wipe_Size.Value = this.Good_val(Trans.dt_win[198], WIPE_SIZE_MIN, WIPE_SIZE_MAX);
 
                     // Byte 146 holds the transition type and byte 197 the move direction.
                     // TransChanged runs after UpdateTrans_Type so the group boxes match the type

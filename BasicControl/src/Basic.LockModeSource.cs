@@ -49,7 +49,7 @@ namespace BasicControl
                 // The text holds seconds and the slider holds tenths. Example: "1.5" becomes 15,
                 // clamped to [0, TRANS_TIME_MAX].
                 int item = (int)(time * 10);
-                item = Good_val(item, 0, TRANS_TIME_MAX);
+                item = Good_val(item, TRANS_TIME_MIN, TRANS_TIME_MAX);
                 trk_Trans_Time.Value = item;
                 int cmd = 245;
                 cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Trans_Time.Value);
@@ -82,11 +82,11 @@ namespace BasicControl
                 // Values below 10 are ignored while typing, so an entry like "15" is not cut short
                 // at "1". The Leave handler clamps and sends whatever is left when focus moves
                 // away.
-                if (item < 10)
+                if (item < WIPE_SIZE_MIN)
                 {
                     return;
                 }
-                item = Good_val(item, 10, WIPE_SIZE_MAX);
+                item = Good_val(item, WIPE_SIZE_MIN, WIPE_SIZE_MAX);
                 trk_Wipe_Size.Value = item;
                 int cmd = 326;
                 cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Wipe_Size.Value);
@@ -206,9 +206,9 @@ namespace BasicControl
             {
                 // Clamped to 0–99 before assigning, since a slider throws on a value outside its
                 // range.
-                item = Good_val(item, 0, 99);
+                item = Good_val(item, BOARD_OFFSET_MIN, BOARD_OFFSET_MAX);
                 trk_V_Offset.Value = item;
-                int cmd = 340;
+                int cmd = (int)clsUpdateApp.ROM.Main.Border_V_Offset;
                 cur_scaler.sendWriteMessage(cmd, 0, cur_border_win, cur_op_idx, trk_V_Offset.Value);
             }
         }
@@ -219,9 +219,9 @@ namespace BasicControl
 
             if (int.TryParse(txt_Opacity.Text, out item))
             {
-                item = Good_val(item, 0, 100);
+                item = Good_val(item, BOARD_OPACITY_MIN, BOARD_OPACITY_MAX);
                 trk_Opacity.Value = item;
-                int cmd = 344;
+                int cmd = (int)clsUpdateApp.ROM.Main.Border_Opacity;
                 cur_scaler.sendWriteMessage(cmd, 0, cur_border_win, cur_op_idx, trk_Opacity.Value);
             }
         }
@@ -542,7 +542,7 @@ namespace BasicControl
                 // is clamped to [AUDIO_VOLUME_MIN, 127].
                 if (Int16.TryParse(txtVol_win.Text, out val))
                 {
-                    trkVol_win.Value = Good_val(val, AUDIO_VOLUME_MIN, 127);
+                    trkVol_win.Value = Good_val(val, AUDIO_VOLUME_MIN, AUDIO_VOLUME_MAX);
                     int cmd = 518;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkVol_win.Value);
                 }
@@ -600,22 +600,22 @@ namespace BasicControl
 
         private void txtInH_Leave(object sender, EventArgs e)
         {
-            SendWriteMsg(txtInH.Text, 540, 32, PIXELMAX, false);
+            SendWriteMsg(txtInH.Text, Constants.CROP_HEND, PIXEL_HV_MIN, PIXELMAX, false);
         }
 
         private void txtInV_Leave(object sender, EventArgs e)
         {
-            SendWriteMsg(txtInV.Text, 542, 32, PIXELMAX, false);
+            SendWriteMsg(txtInV.Text, Constants.CROP_VEND, PIXEL_HV_MIN, PIXELMAX, false);
         }
 
         private void txtOutH_Leave(object sender, EventArgs e)
         {
-            SendWriteMsg(txtOutH.Text, 544, 32, PIXELMAX, false);
+            SendWriteMsg(txtOutH.Text, Constants.CROP_OUTHEND, PIXEL_HV_MIN, PIXELMAX, false);
         }
 
         private void txtOutV_Leave(object sender, EventArgs e)
         {
-            SendWriteMsg(txtOutV.Text, 546, 32, PIXELMAX, false);
+            SendWriteMsg(txtOutV.Text, Constants.CROP_OUTVEND, PIXEL_HV_MIN, PIXELMAX, false);
         }
 
         /// <summary>
@@ -671,7 +671,7 @@ namespace BasicControl
             if (double.TryParse(txt_Wipe_Size.Text, out time))
             {
                 int item = (int)time;
-                item = Good_val(item, 10, WIPE_SIZE_MAX);
+                item = Good_val(item, WIPE_SIZE_MIN, WIPE_SIZE_MAX);
                 trk_Wipe_Size.Value = item;
                 int cmd = 326;
                 cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Wipe_Size.Value);
@@ -1111,7 +1111,7 @@ namespace BasicControl
             int item;
             if (int.TryParse(txtPosH_Logo.Text, out item))
             {
-                txtPosH_Logo.Text = Good_val(item - 1, 0, 100).ToString();
+                txtPosH_Logo.Text = Good_val(item - 1, POSMIN, POSMAX).ToString();
 
             }
         }
@@ -1121,7 +1121,7 @@ namespace BasicControl
             int item;
             if (int.TryParse(txtPosH_Logo.Text, out item))
             {
-                item = Good_val(item, 0, 100);
+                item = Good_val(item, POSMIN, POSMAX);
                 int cmd = 218;
                 cur_scaler.sendWriteMessage(cmd, 0, cur_logo, cur_op_idx, item);
             }
@@ -1153,7 +1153,7 @@ namespace BasicControl
             int item;
             if (int.TryParse(txtPosV_Logo.Text, out item))
             {
-                txtPosV_Logo.Text = Good_val(item - 1, 0, 100).ToString();
+                txtPosV_Logo.Text = Good_val(item - 1, POSMIN, POSMAX).ToString();
             }
         }
 

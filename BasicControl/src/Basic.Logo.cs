@@ -14,7 +14,7 @@ namespace BasicControl
             {
                 // The position is clamped to 0..100 before sending; for example, 150 is sent as
                 // 100.
-                pos = Good_val(pos, 0, 100);
+                pos = Good_val(pos, POSMIN, POSMAX);
                 int msg_id = 219;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
@@ -25,7 +25,7 @@ namespace BasicControl
             int pos;
             if (int.TryParse(txtPosV_Logo.Text, out pos))
             {
-                txtPosV_Logo.Text = Good_val(pos + 1, 0, 100).ToString();
+                txtPosV_Logo.Text = Good_val(pos + 1, POSMIN, POSMAX).ToString();
             }
         }
 
@@ -34,7 +34,7 @@ namespace BasicControl
             int pos;
             if (int.TryParse(txtPosV_Logo.Text, out pos))
             {
-                pos = Good_val(pos, 0, 100);
+                pos = Good_val(pos, POSMIN, POSMAX);
                 int msg_id = 219;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
@@ -45,7 +45,7 @@ namespace BasicControl
             int pos;
             if (int.TryParse(txtPosH_Logo.Text, out pos))
             {
-                txtPosH_Logo.Text = Good_val(pos + 1, 0, 100).ToString();
+                txtPosH_Logo.Text = Good_val(pos + 1, POSMIN, POSMAX).ToString();
             }
         }
 
@@ -102,7 +102,7 @@ namespace BasicControl
             {
                 // This sends on every key release, so partial input is sent as typed: typing "15"
                 // first sends 1, then 15.
-                pos = Good_val(pos, 0, 100);
+                pos = Good_val(pos, POSMIN, POSMAX);
                 int msg_id = 218;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
@@ -113,7 +113,7 @@ namespace BasicControl
             int pos = 0;
             if (int.TryParse(txtPosV_Logo.Text, out pos))
             {
-                pos = Good_val(pos, 0, 100);
+                pos = Good_val(pos, POSMIN, POSMAX);
                 int msg_id = 219;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }

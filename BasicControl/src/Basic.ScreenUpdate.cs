@@ -286,7 +286,7 @@ namespace BasicControl
         /// </summary>
         public void GetResolution()
         {
-            cur_res_idx = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[3];
+            cur_res_idx = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[Constants.DT_OUT_RES];
             if (cur_res_idx > 0)
             {
                 // The selection is changed only when the combo holds more than cur_res_idx items.
@@ -315,7 +315,7 @@ namespace BasicControl
         {
             // The stored output type is clamped into str_output_type so that an out-of-range value
             // from the unit cannot index past the array.
-            cur_res_type = Good_val(cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[98], 0, str_output_type.Length - 1);
+            cur_res_type = Good_val(cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[Constants.DT_OUT_TYP], 0, str_output_type.Length - 1);
             combOutputType.Text = str_output_type[cur_res_type];
         }
 
@@ -327,7 +327,7 @@ namespace BasicControl
         public void SetOutputType()
         {
             int cmd = 0;
-            int new_res = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[3];
+            int new_res = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[Constants.DT_OUT_RES];
             int old_res = cur_scaler.s_output[cur_op_idx].s_win[0].dt_win[1];
             if (new_res != old_res)
             {
@@ -356,25 +356,25 @@ namespace BasicControl
             {
                 // Shrink is limited to 10–100 and zoom to 100–1000, matching the trackbar limits
                 // used here.
-                trkBHShrink.Value = Good_val(win_new.dt_win[132], 10, 100);
-                trkBVShrink.Value = Good_val(win_new.dt_win[134], 10, 100);
-                trkBHZoom.Value = Good_val(win_new.dt_win[131], 100, 1000);
-                trkBVZoom.Value = Good_val(win_new.dt_win[133], 100, 1000);
+                trkBHShrink.Value = Good_val(win_new.dt_win[132], SHRINKMIN, SHRINKMAX);
+                trkBVShrink.Value = Good_val(win_new.dt_win[134], SHRINKMIN, SHRINKMAX);
+                trkBHZoom.Value = Good_val(win_new.dt_win[131], ZOOMMIN, ZOOMMAX);
+                trkBVZoom.Value = Good_val(win_new.dt_win[133], ZOOMMIN, ZOOMMAX);
 
-                txtInH.Text = Good_val(win_new.dt_win[412], 0, PIXELMAX).ToString();
-                txtInV.Text = Good_val(win_new.dt_win[414], 0, PIXELMAX).ToString();
-                txtInX.Text = Good_val(win_new.dt_win[411], 0, PIXELMAX).ToString();
-                txtInY.Text = Good_val(win_new.dt_win[413], 0, PIXELMAX).ToString();
-                txtOutH.Text = Good_val(win_new.dt_win[416], 0, PIXELMAX).ToString();
-                txtOutV.Text = Good_val(win_new.dt_win[418], 0, PIXELMAX).ToString();
-                txtOutX.Text = Good_val(win_new.dt_win[415], 0, PIXELMAX).ToString();
-                txtOutY.Text = Good_val(win_new.dt_win[417], 0, PIXELMAX).ToString();
-                txtPanH.Text = Good_val(win_new.dt_win[31], 0, 100).ToString();
-                txtPanV.Text = Good_val(win_new.dt_win[32], 0, 100).ToString();
-                txtPosH.Text = Good_val(win_new.dt_win[90], 0, 100).ToString();
-                txtPosV.Text = Good_val(win_new.dt_win[91], 0, 100).ToString();
-                txtCropH.Text = Good_val(win_new.dt_win[419], 0, 100).ToString();
-                txtCropV.Text = Good_val(win_new.dt_win[420], 0, 100).ToString();
+                txtInH.Text = Good_val(win_new.dt_win[412], PIXELMIN, PIXELMAX).ToString();
+                txtInV.Text = Good_val(win_new.dt_win[414], PIXELMIN, PIXELMAX).ToString();
+                txtInX.Text = Good_val(win_new.dt_win[411], PIXELMIN, PIXELMAX).ToString();
+                txtInY.Text = Good_val(win_new.dt_win[413], PIXELMIN, PIXELMAX).ToString();
+                txtOutH.Text = Good_val(win_new.dt_win[416], PIXELMIN, PIXELMAX).ToString();
+                txtOutV.Text = Good_val(win_new.dt_win[418], PIXELMIN, PIXELMAX).ToString();
+                txtOutX.Text = Good_val(win_new.dt_win[415], PIXELMIN, PIXELMAX).ToString();
+                txtOutY.Text = Good_val(win_new.dt_win[417], PIXELMIN, PIXELMAX).ToString();
+                txtPanH.Text = Good_val(win_new.dt_win[31], PANMIN, PANMAX).ToString();
+                txtPanV.Text = Good_val(win_new.dt_win[32], PANMIN, PANMAX).ToString();
+                txtPosH.Text = Good_val(win_new.dt_win[90], POSMIN, POSMAX).ToString();
+                txtPosV.Text = Good_val(win_new.dt_win[91], POSMIN, POSMAX).ToString();
+                txtCropH.Text = Good_val(win_new.dt_win[419], CROPMIN, CROPMAX).ToString();
+                txtCropV.Text = Good_val(win_new.dt_win[420], CROPMIN, CROPMAX).ToString();
 
                 Get_aspect(win_new.dt_win[130]);
                 // The text boxes are rewritten only on a full update, which avoids overwriting
@@ -417,7 +417,7 @@ namespace BasicControl
                 // AUDIO_VOLUME_MIN–127.
                 if (cur_scaler.bHasAudio)
                 {
-                    trkVol_win.Value = Good_val(win_new.dt_win[390], AUDIO_VOLUME_MIN, 127);
+                    trkVol_win.Value = Good_val(win_new.dt_win[390], AUDIO_VOLUME_MIN, AUDIO_VOLUME_MAX);
                     if (UpdateAll == true)
                     {
                         txtVol_win.Text = System.Convert.ToString(trkVol_win.Value);
@@ -732,8 +732,8 @@ namespace BasicControl
                     win_new = cur_scaler.s_output[cur_op_idx].s_win[i];
                     if (cur_scaler.s_output[cur_op_idx].s_win != null)
                     {
-                        txtPosH_Logo.Text = Good_val(win_new.dt_win[90], 0, 100).ToString();
-                        txtPosV_Logo.Text = Good_val(win_new.dt_win[91], 0, 100).ToString();
+                        txtPosH_Logo.Text = Good_val(win_new.dt_win[90], POSMIN, POSMAX).ToString();
+                        txtPosV_Logo.Text = Good_val(win_new.dt_win[91], POSMIN, POSMAX).ToString();
                         if (win_new.dt_win[171] == 0)
                         {
                             radOff_Logo.Checked = true;
@@ -799,9 +799,9 @@ namespace BasicControl
             }
 
             CommonLib.clsS_Window win_new = cur_scaler.s_output[cur_op_idx].s_win[0];
-            trk_Y_bColor.Value = Good_val(win_new.dt_win[187], 16, 255);
-            trk_U_bColor.Value = Good_val(win_new.dt_win[188], 16, 255);
-            trk_V_bColor.Value = Good_val(win_new.dt_win[189], 16, 255);
+            trk_Y_bColor.Value = Good_val(win_new.dt_win[187], BKCOLOR_YUV_MIN, BKCOLOR_YUV_MAX);
+            trk_U_bColor.Value = Good_val(win_new.dt_win[188], BKCOLOR_YUV_MIN, BKCOLOR_YUV_MAX);
+            trk_V_bColor.Value = Good_val(win_new.dt_win[189], BKCOLOR_YUV_MIN, BKCOLOR_YUV_MAX);
 
             int locksrc = win_new.dt_win[201];
             string locksrcstr = Get_lock_source(locksrc);
@@ -852,24 +852,24 @@ namespace BasicControl
                                 case 585:
                                     // The label size is stored 0-based and the trackbars run 1–9.
                                     // A stored 0 shows as 1.
-                                    trk_HSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,1,9);
+                                    trk_HSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,LBL_SIZEMIN,LBL_SIZEMAX);
                                     break;
                                 case 586:
-                                    trk_VSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,1,9);
+                                    trk_VSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,LBL_SIZEMIN,LBL_SIZEMAX);
                                     break;
                                 case 582:
                                     if(combFont.Items.Count > 0)
                                         combFont.SelectedIndex = Good_val(srcLabel.lst_src_dt[j].dt_val,0, combFont.Items.Count - 1);
                                     break;
                                 case 584:
-                                    int for_color = Good_val(srcLabel.lst_src_dt[j].dt_val,0,LBL_COLOR_MAX);
+                                    int for_color = Good_val(srcLabel.lst_src_dt[j].dt_val,LBL_COLOR_MIN,LBL_COLOR_MAX);
                                     Clear_ForColor();
                                     // Only one colour swatch is highlighted: all are cleared and
                                     // then the chosen one is marked.
                                     pic_ForeColor[for_color].BackColor =  SystemColors.HotTrack;
                                     break;
                                 case 583:
-                                    int bgColor = Good_val(srcLabel.lst_src_dt[j].dt_val,0,LBL_COLOR_MAX);
+                                    int bgColor = Good_val(srcLabel.lst_src_dt[j].dt_val,LBL_COLOR_MIN,LBL_COLOR_MAX);
                                     if (bgColor != cur_B_Color)
                                     {
                                         Clear_BackColor();
@@ -1148,9 +1148,9 @@ namespace BasicControl
             int shrink_val;
             if (Int32.TryParse(this.txtHShrink.Text, out shrink_val))
             {
-                if (shrink_val >= 10)
+                if (shrink_val >= SHRINKMIN)
                 {
-                    shrink_val = Good_val(shrink_val, 10, 100);
+                    shrink_val = Good_val(shrink_val, SHRINKMIN, SHRINKMAX);
                     trkBHShrink.Value = shrink_val;
                     int cmd = 135;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkBHShrink.Value);

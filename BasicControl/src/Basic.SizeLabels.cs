@@ -35,13 +35,13 @@ namespace BasicControl
 		}
 		private void txtVShrink_KeyUp(object sender, KeyEventArgs e)
 		{
-			int pin1;
-			if (int.TryParse(this.txtVShrink.Text, out pin1))
+			int val;
+			if (int.TryParse(this.txtVShrink.Text, out val))
 			{
-				if (pin1 < 10) { return; }
+				if (val < SHRINKMIN) { return; }
 
-				pin1 = Good_val(pin1, 10, 100);
-				this.trkBVShrink.Value = pin1;
+				val = Good_val(val, SHRINKMIN, SHRINKMAX);
+				this.trkBVShrink.Value = val;
 
 				int msg_id = Constants.INPUTVSHRINK;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, this.trkBVShrink.Value);
@@ -50,13 +50,13 @@ namespace BasicControl
 		}
 		private void txtHZoom_KeyUp(object sender, KeyEventArgs e)
 		{
-			int pin1;
-			if (int.TryParse(this.txtHZoom.Text, out pin1))
+			int val;
+			if (int.TryParse(this.txtHZoom.Text, out val))
 			{
-				if (pin1 < 100) { return; }
-				pin1 = Good_val(pin1, 100, 1000);
+				if (val < ZOOMMIN) { return; }
+				val = Good_val(val, ZOOMMIN, ZOOMMAX);
 
-				this.trkBHZoom.Value = pin1;
+				this.trkBHZoom.Value = val;
 
 				int msg_id = Constants.INPUTHZOOM;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, this.trkBHZoom.Value);
@@ -65,14 +65,14 @@ namespace BasicControl
 		}
 		private void txtVZoom_KeyUp(object sender, KeyEventArgs e)
 		{
-			int pin1;
-			if (int.TryParse(this.txtVZoom.Text, out pin1))
+			int val;
+			if (int.TryParse(this.txtVZoom.Text, out val))
 			{
-				if (pin1 < 100) { return; }
+				if (val < ZOOMMIN) { return; }
 				
-				pin1 = Good_val(pin1, 100, 1000);
+				val = Good_val(val, ZOOMMIN, ZOOMMAX);
 
-				this.trkBVZoom.Value = pin1;
+				this.trkBVZoom.Value = val;
 
 				int msg_id = Constants.INPUTVZOOM;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, this.trkBVZoom.Value);
@@ -82,11 +82,11 @@ namespace BasicControl
 		private void txtCropH_KeyUp(object sender, KeyEventArgs e)
 		{
 			this.tmrCheckDt.Stop();
-			int pin1;
-			if (int.TryParse(this.txtCropH.Text, out pin1))
+			int val;
+			if (int.TryParse(this.txtCropH.Text, out val))
 			{
-				pin1 = Good_val(pin1, 0, 100);
-				this.trkbCropH.Value = pin1;
+				val = Good_val(val, CROPMIN, CROPMAX);
+				this.trkbCropH.Value = val;
 
 				int msg_id = Constants.CROP_AMT_H;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, this.trkbCropH.Value);
@@ -95,11 +95,11 @@ namespace BasicControl
 		private void txtCropV_KeyUp(object sender, KeyEventArgs e)
 		{
 			this.tmrCheckDt.Stop();
-			int pin1;
-			if (int.TryParse(this.txtCropV.Text, out pin1))
+			int val;
+			if (int.TryParse(this.txtCropV.Text, out val))
 			{
-				pin1 = Good_val(pin1, 0, 100);
-				this.trkbCropV.Value = pin1;
+				val = Good_val(val, CROPMIN, CROPMAX);
+				this.trkbCropV.Value = val;
 				int msg_id = Constants.CROP_AMT_V;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, this.trkbCropV.Value);
 			}
@@ -127,53 +127,53 @@ namespace BasicControl
 		}
 		private void btnPanHPlus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPanH.Text, out pin1))
-				this.txtPanH.Text = this.Good_val(pin1 + 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPanH.Text, out val))
+				this.txtPanH.Text = this.Good_val(val + 1, PANMIN, PANMAX).ToString();
 		}
 		private void btnPanHMinus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPanH.Text, out pin1))
-				this.txtPanH.Text = this.Good_val(pin1 - 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPanH.Text, out val))
+				this.txtPanH.Text = this.Good_val(val - 1, PANMIN, PANMAX).ToString();
 
 		}
 		private void btnPanVPlus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPanV.Text, out pin1))
-				this.txtPanV.Text = this.Good_val(pin1 + 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPanV.Text, out val))
+				this.txtPanV.Text = this.Good_val(val + 1, PANMIN, PANMAX).ToString();
 		}
 
 		private void btnPanVMinus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPanV.Text, out pin1))
-				this.txtPanV.Text = this.Good_val(pin1 - 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPanV.Text, out val))
+				this.txtPanV.Text = this.Good_val(val - 1, PANMIN, PANMAX).ToString();
 		}
 		private void btnPosHPlus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPosH.Text, out pin1))
-				this.txtPosH.Text = this.Good_val(pin1 + 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPosH.Text, out val))
+				this.txtPosH.Text = this.Good_val(val + 1, POSMIN, POSMAX).ToString();
 		}
 		private void btnPosHMinus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPosH.Text, out pin1))
-				this.txtPosH.Text = this.Good_val(pin1 - 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPosH.Text, out val))
+				this.txtPosH.Text = this.Good_val(val - 1, POSMIN, POSMAX).ToString();
 		}
 		private void btnPosVPlus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPosV.Text, out pin1))
-				this.txtPosV.Text = this.Good_val(pin1 - 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPosV.Text, out val))
+				this.txtPosV.Text = this.Good_val(val - 1, POSMIN, POSMAX).ToString();
 		}
 		private void btnPosVMinus_Click(object sender, EventArgs e)
 		{
-			int pin1;
-			if (Int32.TryParse(this.txtPosV.Text, out pin1))
-				this.txtPosV.Text = this.Good_val(pin1 + 1, 0, 100).ToString();
+			int val;
+			if (Int32.TryParse(this.txtPosV.Text, out val))
+				this.txtPosV.Text = this.Good_val(val + 1, POSMIN, POSMAX).ToString();
 		}
 		private void chkEnableShrink_CheckedChanged(object sender, EventArgs e)
 		{
@@ -186,7 +186,7 @@ namespace BasicControl
 			int val;
 			if (Int32.TryParse(this.txtInX.Text, out val))
 			{
-				val = Good_val(val, 0, PIXELMAX);
+				val = Good_val(val, PIXELMIN, PIXELMAX);
 				int msg_id = Constants.CROP_HSTART;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -198,7 +198,7 @@ namespace BasicControl
 			if (Int32.TryParse(this.txtInY.Text, out val))
 			{
 				if (val < 0) return;
-				val = Good_val(val, 0, PIXELMAX);
+				val = Good_val(val, PIXELMIN, PIXELMAX);
 
 				int msg_id = Constants.CROP_VSTART;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
@@ -207,12 +207,12 @@ namespace BasicControl
 		}
 		private void txtInH_KeyUp(object sender, KeyEventArgs e)
 		{
-			this.SendWriteMsg(this.txtInH.Text, Constants.CROP_HEND, 32, PIXELMAX, true);
+			this.SendWriteMsg(this.txtInH.Text, Constants.CROP_HEND, PIXEL_HV_MIN, PIXELMAX, true);
 
 		}
 		private void txtInV_KeyUp(object sender, KeyEventArgs e)
 		{
-			this.SendWriteMsg(this.txtInV.Text, Constants.CROP_VEND, 32, PIXELMAX, true);
+			this.SendWriteMsg(this.txtInV.Text, Constants.CROP_VEND, PIXEL_HV_MIN, PIXELMAX, true);
 
 		}
 		private void txtOutX_KeyUp(object sender, KeyEventArgs e)
@@ -221,7 +221,7 @@ namespace BasicControl
 			int val;
 			if (Int32.TryParse(this.txtOutX.Text, out val))
 			{
-				val = Good_val(val, 0, PIXELMAX);
+				val = Good_val(val, PIXELMIN, PIXELMAX);
 				int msg_id = Constants.CROP_OUTHSTART;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -232,7 +232,7 @@ namespace BasicControl
 			int val;
 			if (Int32.TryParse(this.txtOutY.Text, out val))
 			{
-				val = Good_val(val, 0, PIXELMAX);
+				val = Good_val(val, PIXELMIN, PIXELMAX);
 
 				int msg_id = Constants.CROP_OUTVSTART;
 
@@ -242,12 +242,12 @@ namespace BasicControl
 		}
 		private void txtOutH_KeyUp(object sender, KeyEventArgs e)
 		{
-			this.SendWriteMsg(this.txtOutH.Text, Constants.CROP_OUTHEND, 32, PIXELMAX, true);
+			this.SendWriteMsg(this.txtOutH.Text, Constants.CROP_OUTHEND, PIXEL_HV_MIN, PIXELMAX, true);
 
 		}
 		private void txtOutV_KeyUp(object sender, KeyEventArgs e)
 		{
-			this.SendWriteMsg(this.txtOutV.Text, Constants.CROP_OUTVEND, 32, PIXELMAX, true);
+			this.SendWriteMsg(this.txtOutV.Text, Constants.CROP_OUTVEND, PIXEL_HV_MIN, PIXELMAX, true);
 
 		}
 		private void chkEnableShrink_MouseUp(object sender, MouseEventArgs e)
@@ -273,7 +273,7 @@ namespace BasicControl
 				int val;
 				if (Int32.TryParse(this.txtPanH.Text, out val))
 				{
-					val = Good_val(val, 0, 100);
+					val = Good_val(val, PANMIN, PANMAX);
 					int msg_id = Constants.INPUT_WINSIZE_H;
 					this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 				}
@@ -292,7 +292,7 @@ namespace BasicControl
 				int val = 0;
 				if (Int32.TryParse(this.txtPanV.Text, out val))
 				{
-					val = Good_val(val, 0, 100);
+					val = Good_val(val, PANMIN, PANMAX);
 					int msg_id = Constants.INPUT_WINSIZE_V;
 					this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 				}
@@ -305,7 +305,7 @@ namespace BasicControl
 			int val = 0;
 			if (Int32.TryParse(this.txtPosH.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, POSMIN, POSMAX);
 				int msg_id = Constants.OUT_WIN_H;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -317,7 +317,7 @@ namespace BasicControl
 			int val = 0;
 			if (Int32.TryParse(this.txtPosV.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, POSMIN, POSMAX);
 				int msg_id = Constants.OUT_WIN_V;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -444,7 +444,7 @@ namespace BasicControl
 
 			if (Int32.TryParse(this.txtPanH.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, PANMIN, PANMAX);
 				int msg_id = Constants.INPUT_WINSIZE_H;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -459,7 +459,7 @@ namespace BasicControl
 
 			if (Int32.TryParse(this.txtPanV.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, PANMIN, PANMAX);
 				int msg_id = Constants.INPUT_WINSIZE_V;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
 			}
@@ -473,7 +473,7 @@ namespace BasicControl
 			int val;
 			if (Int32.TryParse(this.txtPosH.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, POSMIN, POSMAX);
 
 				int msg_id = Constants.OUT_WIN_H;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
@@ -490,7 +490,7 @@ namespace BasicControl
 			int val;
 			if (Int32.TryParse(this.txtPosV.Text, out val))
 			{
-				val = Good_val(val, 0, 100);
+				val = Good_val(val, POSMIN, POSMAX);
 
 				int msg_id = Constants.OUT_WIN_V;
 				this.cur_scaler.sendWriteMessage(msg_id, 0, this.cur_win, this.cur_op_idx, val);
@@ -641,30 +641,30 @@ namespace BasicControl
 		}
 		private void trk_HSize_Scroll(object sender, EventArgs e)
 		{
-			this.txtHSize.Text = Good_val(trk_HSize.Value, 1, 9).ToString();
+			this.txtHSize.Text = Good_val(trk_HSize.Value, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
 		}
 
 		private void trk_HSize_ValueChanged(object sender, EventArgs e)
 		{
-			this.txtHSize.Text = Good_val(trk_HSize.Value, 1, 9).ToString();
+			this.txtHSize.Text = Good_val(trk_HSize.Value, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
 		}
 		private void trk_VSize_ValueChanged(object sender, EventArgs e)
 		{
-			this.txtVSize.Text = Good_val(trk_VSize.Value, 1, 9).ToString();
+			this.txtVSize.Text = Good_val(trk_VSize.Value, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
 		}
 		private void trk_VSize_Scroll(object sender, EventArgs e)
 		{
-			this.txtVSize.Text = Good_val(trk_VSize.Value, 1, 9).ToString();
+			this.txtVSize.Text = Good_val(trk_VSize.Value, LBL_SIZEMIN, LBL_SIZEMAX).ToString();
 		}
 		private void txtHSize_KeyUp(object sender, KeyEventArgs e)
 		{
-			int pin1 = trk_HSize.Value;
-			if (int.TryParse(this.txtHSize.Text, out pin1))
+			int val = trk_HSize.Value;
+			if (int.TryParse(this.txtHSize.Text, out val))
 			{
 				// valid fine tune values are 1-9
-				pin1 = Good_val(pin1, 1, 9);
+				val = Good_val(val, LBL_SIZEMIN, LBL_SIZEMAX);
 
-				this.trk_HSize.Value = pin1;
+				this.trk_HSize.Value = val;
 
 				int msg_id = Constants.CHR_SIZE_H;
 
@@ -674,13 +674,13 @@ namespace BasicControl
 		}
 		private void txtVSize_KeyUp(object sender, KeyEventArgs e)
 		{
-			int pin1 = trk_VSize.Value;
-			if (int.TryParse(this.txtVSize.Text, out pin1))
+			int val = trk_VSize.Value;
+			if (int.TryParse(this.txtVSize.Text, out val))
 			{
 				// valid fine tune values are 1-9
-				pin1 = Good_val(pin1, 1, 9);
+				val = Good_val(val, LBL_SIZEMIN, LBL_SIZEMAX);
 
-				this.trk_VSize.Value = pin1;
+				this.trk_VSize.Value = val;
 
 				int msg_id = Constants.CHR_SIZE_V;
 
@@ -780,7 +780,7 @@ namespace BasicControl
 			// The length is clamped to at least 1, so an empty label still enters the first loop
 			// at index 0 and sends a space there. Text longer than LBL_CHR_ADJ_MAX is cut off at
 			// that length.
-			int len1 = Good_val(mystring.Length, 1, LBL_CHR_ADJ_MAX);
+			int len1 = Good_val(mystring.Length, LBL_CHR_ADJ_MIN, LBL_CHR_ADJ_MAX);
 
 			if (len1 > 0)
 			{
@@ -814,7 +814,7 @@ namespace BasicControl
 			string mystring = this.txtLabel.Text;
 
 			char[] charArray = mystring.ToCharArray(0, mystring.Length);
-			int len1 = Good_val(mystring.Length, 1, LBL_CHR_ADJ_MAX);
+			int len1 = Good_val(mystring.Length, LBL_CHR_ADJ_MIN, LBL_CHR_ADJ_MAX);
 
 			if (len1 > 0)
 			{

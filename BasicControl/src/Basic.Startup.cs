@@ -140,45 +140,45 @@ namespace BasicControl
         private void Initilize_sliders()
         {
 
-            trkBHShrink.Maximum = 100;
-            trkBHShrink.Minimum = 10;          
+            trkBHShrink.Maximum = SHRINKMAX;
+            trkBHShrink.Minimum = SHRINKMIN;          
             trkBHShrink.TickFrequency = 10;
 
-            trkBVShrink.Maximum = 100;
-            trkBVShrink.Minimum = 10;
+            trkBVShrink.Maximum = SHRINKMAX;
+            trkBVShrink.Minimum = SHRINKMIN;
             trkBVShrink.TickFrequency = 10;
 
-            trkBHZoom.Maximum = 1000;
-            trkBHZoom.Minimum = 100;           
+            trkBHZoom.Maximum = ZOOMMAX;
+            trkBHZoom.Minimum = ZOOMMIN;           
             trkBHZoom.TickFrequency = 10;
 
-            trkBVZoom.Maximum = 1000;
-            trkBVZoom.Minimum = 100;
+            trkBVZoom.Maximum = ZOOMMAX;
+            trkBVZoom.Minimum = ZOOMMIN;
             trkBVZoom.TickFrequency = 10;
 
-            trkbCropH.Maximum = 100;
-            trkbCropH.Minimum = 0;
+            trkbCropH.Maximum = CROPMAX;
+            trkbCropH.Minimum = CROPMIN;
             trkbCropH.TickFrequency = 10;
 
-            trkbCropV.Maximum = 100;
-            trkbCropV.Minimum = 0;
+            trkbCropV.Maximum = CROPMAX;
+            trkbCropV.Minimum = CROPMIN;
             trkbCropV.TickFrequency = 10;
 
-            trk_HSize.Maximum = 9;
-            trk_HSize.Minimum = 1;
+            trk_HSize.Maximum = LBL_SIZEMAX;
+            trk_HSize.Minimum = LBL_SIZEMIN;
 
-            trk_VSize.Maximum = 9;
-            trk_VSize.Minimum = 1;
+            trk_VSize.Maximum = LBL_SIZEMAX;
+            trk_VSize.Minimum = LBL_SIZEMIN;
 
             // Colour components start at 16.
-            trk_Y_bColor.Maximum = 255;
-            trk_Y_bColor.Minimum = 16;
+            trk_Y_bColor.Maximum = BKCOLOR_YUV_MAX;
+            trk_Y_bColor.Minimum = BKCOLOR_YUV_MIN;
 
-            trk_U_bColor.Maximum = 255;
-            trk_U_bColor.Minimum = 16;
+            trk_U_bColor.Maximum = BKCOLOR_YUV_MAX;
+            trk_U_bColor.Minimum = BKCOLOR_YUV_MIN;
 
-            trk_V_bColor.Maximum = 255;
-            trk_V_bColor.Minimum = 16;
+            trk_V_bColor.Maximum = BKCOLOR_YUV_MAX;
+            trk_V_bColor.Minimum = BKCOLOR_YUV_MIN;
         }
         #endregion
         
@@ -967,7 +967,7 @@ namespace BasicControl
                 if (newValue < 0) { return; }
                 // The slider takes the clamped value, and the clamped value, not the typed text,
                 // is what is sent.
-                newValue = Good_val(newValue, 0, BLEND_SIZE_MAX);
+                newValue = Good_val(newValue, BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                 trk_B_SizeV.Value = newValue;
                 int command;
                 // Four-way blending uses its own command. The same value goes to 396 when
@@ -993,7 +993,7 @@ namespace BasicControl
                     // Gamma is kept as hundredths. For example, "1.5" becomes 150, which is then
                     // clamped to 1..BLEND_GAMMA_MAX before it sets the slider and is sent.
                     newValue = newValue * 100;
-                    newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+                    newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     trk_B_GammaH.Value = (int)newValue;
                     // 635 is used in four-way mode and 392 otherwise. The right-hand gamma (636)
                     // only has a four-way command.
@@ -1015,7 +1015,7 @@ namespace BasicControl
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
                     newValue = newValue * 100;
-                    newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+                    newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     trk_B_GammaV.Value = (int)newValue;
                     if (b4Way_Blend) command = 637;
                     else command = 397;
@@ -1034,7 +1034,7 @@ namespace BasicControl
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
                     newValue = newValue * 100;
-                    newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+                    newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     trk_B_GammaH_Right.Value = (int)newValue;
 
                     int command = 636;
@@ -1053,7 +1053,7 @@ namespace BasicControl
                     if (newValue < (float)0.0) { return; }
                     if ((int)(newValue * 100) < 1) { return; }
                     newValue = newValue * 100;
-                    newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+                    newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     trk_B_GammaV_Bottom.Value = (int)newValue;
 
                     int command = 638;
@@ -1070,7 +1070,7 @@ namespace BasicControl
             Single.TryParse(txt_B_GammaH.Text, out newValue);
             if (newValue < (float)0.0) { return; }
             newValue = newValue * 100;
-            newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+            newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
             trk_B_GammaH.Value = (int)newValue;
             int command;
             if (b4Way_Blend) command = 635;
@@ -1084,7 +1084,7 @@ namespace BasicControl
             Single.TryParse(txt_B_GammaV.Text, out newValue);
             if (newValue < (float)0.0) { return; }
             newValue = newValue * 100;
-            newValue = Good_val((int)newValue, 1, BLEND_GAMMA_MAX);
+            newValue = Good_val((int)newValue, BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
             trk_B_GammaV.Value = (int)newValue;
             int command;
             if (b4Way_Blend) command = 637;
@@ -1101,7 +1101,7 @@ namespace BasicControl
                 if (newValue < 0) { return; }
                 // Compensation values are clamped to 0..99 before they reach the slider and the
                 // unit.
-                newValue = Good_val(newValue, 0, 99);
+                newValue = Good_val(newValue, BLEND_COMP_MIN, BLEND_COMP_MAX);
                 trk_Comp_Center.Value = newValue;
                 int command = 408;
 
@@ -1114,7 +1114,7 @@ namespace BasicControl
             if (Int32.TryParse(txt_Comp_Side.Text, out newValue))
             {
                 if (newValue < 0) { return; }
-                newValue = Good_val(newValue, 0, 99);
+                newValue = Good_val(newValue, BLEND_COMP_MIN, BLEND_COMP_MAX);
                 trk_Comp_Side.Value = newValue;
                 int command = 413;
                 cur_scaler.sendWriteMessage(command, 0, cur_blend_win, cur_op_idx, trk_Comp_Side.Value);

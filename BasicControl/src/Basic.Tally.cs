@@ -85,7 +85,7 @@ namespace BasicControl
         {
             if (cur_scaler.s_output.Count > 0)
             {
-                cur_TallyMode = Good_val(cur_scaler.s_output[0].s_win[0].dt_win[480], 0, 2);
+                cur_TallyMode = Good_val(cur_scaler.s_output[0].s_win[0].dt_win[480], TALLYMODE_MIN, TALLYMODE_MAX);
             }
         }
         private void Update_TallyMode()
