@@ -115,7 +115,7 @@ namespace BasicControl
             {
                 // A box that holds no number is skipped. The value must fall in 16..255 before the
                 // slider is moved and the write is sent.
-                if (System.Convert.ToInt16(this.txt_V_bColor.Text) >= 16 & System.Convert.ToInt16(this.txt_V_bColor.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_V_bColor.Text) >= BKCOLOR_YUV_MIN & System.Convert.ToInt16(this.txt_V_bColor.Text) <= BKCOLOR_YUV_MAX)
                 {
                     this.trk_V_bColor.Value = System.Convert.ToInt16(this.txt_V_bColor.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_B_V1;
@@ -502,7 +502,7 @@ namespace BasicControl
 
             if (short.TryParse(this.txt_Y_Min.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_Y_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Min.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_Y_Min.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_Y_Min.Text) <= KEYER_MAX)
                 {
                     this.trk_Y_Min.Value = System.Convert.ToInt16(this.txt_Y_Min.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_Y_Min;
@@ -515,7 +515,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_U_Min.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_U_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Min.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_U_Min.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_U_Min.Text) <= KEYER_MAX)
                 {
                     this.trk_U_Min.Value = System.Convert.ToInt16(this.txt_U_Min.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_U_Min;
@@ -528,7 +528,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_V_Min.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_V_Min.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Min.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_V_Min.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_V_Min.Text) <= KEYER_MAX)
                 {
                     this.trk_V_Min.Value = System.Convert.ToInt16(this.txt_V_Min.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_V_Min;
@@ -541,7 +541,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_Y_Max.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_Y_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_Y_Max.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_Y_Max.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_Y_Max.Text) <= KEYER_MAX)
                 {
                     this.trk_Y_Max.Value = System.Convert.ToInt16(this.txt_Y_Max.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_Y_Max;
@@ -554,7 +554,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_U_Max.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_U_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_U_Max.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_U_Max.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_U_Max.Text) <= KEYER_MAX)
                 {
                     this.trk_U_Max.Value = System.Convert.ToInt16(this.txt_U_Max.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_U_Max;
@@ -567,7 +567,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_V_Max.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_V_Max.Text) >= 0 & System.Convert.ToInt16(this.txt_V_Max.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_V_Max.Text) >= KEYER_MIN & System.Convert.ToInt16(this.txt_V_Max.Text) <= KEYER_MAX)
                 {
                     this.trk_V_Max.Value = System.Convert.ToInt16(this.txt_V_Max.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Screen_K1_V_Max;
@@ -728,7 +728,7 @@ namespace BasicControl
             if (short.TryParse(this.txt_Y_Border.Text, out _))
             {
                 // Border colour keeps the same 16..255 lower bound as the background colour.
-                if (System.Convert.ToInt16(this.txt_Y_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_Y_Border.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_Y_Border.Text) >= BOARD_YUV_MIN & System.Convert.ToInt16(this.txt_Y_Border.Text) <= BOARD_YUV_MAX)
                 {
                     this.trk_Y_Border.Value = System.Convert.ToInt16(this.txt_Y_Border.Text);
                     int iAdrss = 341;
@@ -741,7 +741,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_U_Border.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_U_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_U_Border.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_U_Border.Text) >= BOARD_YUV_MIN & System.Convert.ToInt16(this.txt_U_Border.Text) <= BOARD_YUV_MAX)
                 {
                     this.trk_U_Border.Value = System.Convert.ToInt16(this.txt_U_Border.Text);
                     int iAdrss = 342;
@@ -754,7 +754,7 @@ namespace BasicControl
         {
             if (short.TryParse(this.txt_V_Border.Text, out _))
             {
-                if (System.Convert.ToInt16(this.txt_V_Border.Text) >= 16 & System.Convert.ToInt16(this.txt_V_Border.Text) <= 255)
+                if (System.Convert.ToInt16(this.txt_V_Border.Text) >= BOARD_YUV_MIN & System.Convert.ToInt16(this.txt_V_Border.Text) <= BOARD_YUV_MAX)
                 {
                     this.trk_V_Border.Value = System.Convert.ToInt16(this.txt_V_Border.Text);
                     int iAdrss = 343;
@@ -848,7 +848,7 @@ namespace BasicControl
             if (short.TryParse(this.txt_H_Size.Text, out _))
             {
                 // Size and offset are limited to 0..99, matching the clamp in UpdateBorder.
-                if (System.Convert.ToInt16(this.txt_H_Size.Text) >= 0 & System.Convert.ToInt16(this.txt_H_Size.Text) <= 99)
+                if (System.Convert.ToInt16(this.txt_H_Size.Text) >= BOARD_SIZE_MIN & System.Convert.ToInt16(this.txt_H_Size.Text) <= BOARD_SIZE_MAX)
                 {
                     this.trk_H_Size.Value = System.Convert.ToInt16(this.txt_H_Size.Text);
                     int iAdrss = (int)clsUpdateApp.ROM.Main.Border_H_Size;

@@ -20,7 +20,7 @@ namespace BasicControl
             this.tmrGetDT.Enabled = false;
             int val = GetTransType();
             int cmd = 274;
-            cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, val);
+            cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, val);
             TransChanged(val);
 
             tmrCheckDt.Start();
@@ -37,7 +37,7 @@ namespace BasicControl
             tmrGetDT.Stop();
             tmrGetDT.Enabled = false;
             int cmd = 245;
-            cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Trans_Time.Value);
+            cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, trk_Trans_Time.Value);
 
             tmrCheckDt.Start();
         }
@@ -52,7 +52,7 @@ namespace BasicControl
                 item = Good_val(item, TRANS_TIME_MIN, TRANS_TIME_MAX);
                 trk_Trans_Time.Value = item;
                 int cmd = 245;
-                cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Trans_Time.Value);
+                cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, trk_Trans_Time.Value);
             }
         }
         private void opt_L2R_CheckedChanged(object sender, EventArgs e)
@@ -69,7 +69,7 @@ namespace BasicControl
             tmrGetDT.Stop();
             tmrGetDT.Enabled = false;
             int cmd = 326;
-            cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Wipe_Size.Value);
+            cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, trk_Wipe_Size.Value);
 
             tmrCheckDt.Start();
         }
@@ -89,7 +89,7 @@ namespace BasicControl
                 item = Good_val(item, WIPE_SIZE_MIN, WIPE_SIZE_MAX);
                 trk_Wipe_Size.Value = item;
                 int cmd = 326;
-                cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Wipe_Size.Value);
+                cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, trk_Wipe_Size.Value);
             }
         }
 
@@ -97,7 +97,7 @@ namespace BasicControl
         {
             int val = GetTransMoveType();
             int cmd = 325;
-            cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, val);
+            cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, val);
 
         }
 
@@ -674,7 +674,7 @@ namespace BasicControl
                 item = Good_val(item, WIPE_SIZE_MIN, WIPE_SIZE_MAX);
                 trk_Wipe_Size.Value = item;
                 int cmd = 326;
-                cur_scaler.sendWriteMessage(cmd, 0, (char)65, cur_op_idx, trk_Wipe_Size.Value);
+                cur_scaler.sendWriteMessage(cmd, 0, 'A', cur_op_idx, trk_Wipe_Size.Value);
             }
         }
 
@@ -1134,13 +1134,13 @@ namespace BasicControl
             switch (combLogoWin.Text.Trim())
             {
                 case ("a"):
-                    cur_logo = (char)97;
+                    cur_logo = 'a';
                     break;
                 case ("b"):
-                    cur_logo = (char)98;
+                    cur_logo = 'b';
                     break;
                 case ("c"):
-                    cur_logo = (char)99;
+                    cur_logo = 'c';
                     break;
             }
             UpdateLogo();

@@ -102,7 +102,7 @@ namespace BasicControl
                 tabLabels.Controls.Add(pic_ForeColor[i]);
                 pic_ForeColor[i].BackColor = SystemColors.ControlDark;
 
-                pic_ForeColor[i].Height = 10;
+                pic_ForeColor[i].Height = PIC_H;
                 pic_ForeColor[i].Width = PIC_W;
 
                 if (i == 0)
@@ -125,7 +125,7 @@ namespace BasicControl
                 tabLabels.Controls.Add(pic_BackColor[i]);
                 pic_BackColor[i].BackColor = SystemColors.ControlDark;
 
-                pic_BackColor[i].Height = 10;
+                pic_BackColor[i].Height = PIC_H;
                 pic_BackColor[i].Width = PIC_W;
 
                 if (i == 0)
@@ -879,7 +879,7 @@ namespace BasicControl
             for (int i = 0; i < win_num; i++)
             {
                 RadioButton rb = new RadioButton();
-                rb.Size = new Size(50, BTN_H);
+                rb.Size = new Size(BTN_W, BTN_H);
                 rb.Text = Get_win_char(i).ToString();
                 rb.Tag = i;
                 if (i == 0) { rb.Checked = true; }
@@ -893,7 +893,7 @@ namespace BasicControl
             for (int i = 0; i < win_num; i++)
             {
                 RadioButton rb = new RadioButton();
-                rb.Size = new Size(50, BTN_H);
+                rb.Size = new Size(BTN_W, BTN_H);
                 rb.Text = Get_win_char(i).ToString();
                 rb.Tag = i;
                 if (i == 0) { rb.Checked = true; }
@@ -920,7 +920,7 @@ namespace BasicControl
             for (int i = 0; i < win_num; i++)
             {
                 RadioButton rb = new RadioButton();
-                rb.Size = new Size(50, BTN_H);
+                rb.Size = new Size(BTN_W, BTN_H);
                 rb.Text = Get_win_char(i).ToString();
                 rb.Tag = i;
                 if (i == 0) { rb.Checked = true; }
@@ -935,7 +935,7 @@ namespace BasicControl
             for (int i = 0; i < win_num; i++)
             {
                 RadioButton rb = new RadioButton();
-                rb.Size = new Size(50, BTN_H);
+                rb.Size = new Size(BTN_W, BTN_H);
                 rb.Text = Get_win_char(i).ToString();
                 rb.Tag = i;
                 if (i == 0) { rb.Checked = true; }

@@ -211,7 +211,7 @@ namespace BasicControl
                 Label uMD_scr = new Label();
                 uMD_scr.AutoSize = false;
                 uMD_scr.TextAlign = ContentAlignment.MiddleLeft;
-                uMD_scr.Width = 50;
+                uMD_scr.Width = BTN_W;
                 uMD_scr.Height = BTN_H;
                 uMD_scr.BackColor = Color.FromArgb(34, 34, 34);
                 uMD_scr.ForeColor = Color.White;
@@ -223,7 +223,7 @@ namespace BasicControl
 
                     TextBox UMD_addr = new TextBox();
                     UMD_addr.Name = cur_scaler.lst_Src[src_idx].src;
-                    UMD_addr.Width = 50;
+                    UMD_addr.Width = BTN_W;
                     UMD_addr.Height = BTN_H;
                     UMD_addr.BackColor = System.Drawing.Color.FromArgb(64, 64, 64);
                     UMD_addr.ForeColor = System.Drawing.Color.White;
