@@ -776,7 +776,7 @@ namespace BasicControl
                             break;
 
                     }
-                    int H, H_Right, V_Top, V_Bottom, SheetH, SheetH_Right, SheetV_Top, SheetV_Bottom;
+                    int H, H_Right, V_Top, V_Bottom, GammaH, GammaH_Right, GammaV_Top, GammaV_Bottom;
 
                     // Four-way stores left/right and top/bottom sizes in 503..506 and gammas in
                     // 507..510. Otherwise one horizontal and one vertical pair is read from
@@ -788,21 +788,21 @@ namespace BasicControl
                         V_Top = Good_val(win.dt_win[505], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                         V_Bottom = Good_val(win.dt_win[506], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                         // Gamma is clamped to at least 1, never 0. It is kept in hundredths.
-                        SheetH = Good_val(win.dt_win[507], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
-                        SheetH_Right = Good_val(win.dt_win[508], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
-                        SheetV_Top = Good_val(win.dt_win[509], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
-                        SheetV_Bottom = Good_val(win.dt_win[510], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaH = Good_val(win.dt_win[507], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaH_Right = Good_val(win.dt_win[508], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaV_Top = Good_val(win.dt_win[509], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaV_Bottom = Good_val(win.dt_win[510], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                         trk_B_SizeH_Right.Value = H_Right;
                         trk_B_SizeV_Bottom.Value = V_Bottom;
-                        trk_B_GammaH_Right.Value = SheetH_Right;
-                        trk_B_GammaV_Bottom.Value = SheetV_Bottom;
+                        trk_B_GammaH_Right.Value = GammaH_Right;
+                        trk_B_GammaV_Bottom.Value = GammaV_Bottom;
                     }
                     else
                     {
                         H = Good_val(win.dt_win[267], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
                         V_Top = Good_val(win.dt_win[268], BLEND_SIZE_MIN, BLEND_SIZE_MAX);
-                        SheetH = Good_val(win.dt_win[264], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
-                        SheetV_Top = Good_val(win.dt_win[269], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaH = Good_val(win.dt_win[264], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
+                        GammaV_Top = Good_val(win.dt_win[269], BLEND_GAMMA_MIN, BLEND_GAMMA_MAX);
                     }
                     int Comp_C = Good_val(win.dt_win[280], BLEND_COMP_MIN, BLEND_COMP_MAX);
                     int Comp_S = Good_val(win.dt_win[285], BLEND_COMP_MIN, BLEND_COMP_MAX);
@@ -812,11 +812,11 @@ namespace BasicControl
                     txt_B_SizeV.Text = V_Top.ToString();
 
 
-                    trk_B_GammaH.Value = SheetH;
-                    trk_B_GammaV.Value = SheetV_Top;
+                    trk_B_GammaH.Value = GammaH;
+                    trk_B_GammaV.Value = GammaV_Top;
                     // Gamma is shown divided by 100. For example, a stored 220 shows as "2.2".
-                    txt_B_GammaH.Text = (SheetH / 100F).ToString();
-                    txt_B_GammaV.Text = (SheetV_Top / 100F).ToString();
+                    txt_B_GammaH.Text = (GammaH / 100F).ToString();
+                    txt_B_GammaV.Text = (GammaV_Top / 100F).ToString();
 
 
                     trk_Comp_Center.Value = Comp_C;

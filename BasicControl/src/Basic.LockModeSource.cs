@@ -75,10 +75,10 @@ namespace BasicControl
         }
         private void txt_Wipe_Size_KeyUp(object sender, KeyEventArgs e)
         {
-            double time = 0;
-            if (double.TryParse(txt_Wipe_Size.Text, out time))
+            double size = 0;
+            if (double.TryParse(txt_Wipe_Size.Text, out size))
             {
-                int item = (int)time;
+                int item = (int)size;
                 // Values below 10 are ignored while typing, so an entry like "15" is not cut short
                 // at "1". The Leave handler clamps and sends whatever is left when focus moves
                 // away.
@@ -667,10 +667,10 @@ namespace BasicControl
 
         private void txt_Wipe_Size_Leave(object sender, EventArgs e)
         {
-            double time = 0;
-            if (double.TryParse(txt_Wipe_Size.Text, out time))
+            double size = 0;
+            if (double.TryParse(txt_Wipe_Size.Text, out size))
             {
-                int item = (int)time;
+                int item = (int)size;
                 item = Good_val(item, WIPE_SIZE_MIN, WIPE_SIZE_MAX);
                 trk_Wipe_Size.Value = item;
                 int cmd = 326;

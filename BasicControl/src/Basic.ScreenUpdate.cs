@@ -414,7 +414,7 @@ namespace BasicControl
                 }
 
                 // Audio controls exist only on units with audio. The volume is clamped to
-                // AUDIO_VOLUME_MIN–127.
+                // AUDIO_VOLUME_MIN–AUDIO_VOLUME_MAX.
                 if (cur_scaler.bHasAudio)
                 {
                     trkVol_win.Value = Good_val(win_new.dt_win[390], AUDIO_VOLUME_MIN, AUDIO_VOLUME_MAX);
