@@ -765,13 +765,13 @@ namespace BasicControl
                     // when sending.
                     switch (Good_val(win.dt_win[271], 0, 2))
                     {
-                        case 0:
+                        case (int)BLEND_GUIDE_LINE.GUIDE_LINE_OFF:
                             rad_Guide_Off.Checked = true;
                             break;
-                        case 1:
+                        case (int)BLEND_GUIDE_LINE.GUIDE_LINE_AUTO:
                             rad_Guide_Auto.Checked = true;
                             break;
-                        case 2:
+                        case (int)BLEND_GUIDE_LINE.GUIDE_LINE_ON:
                             rad_Guide_On.Checked = true;
                             break;
 
@@ -923,17 +923,17 @@ namespace BasicControl
         {
             if (rad_Guide_Off.Checked)
             {
-                return 0;
+                return (int)BLEND_GUIDE_LINE.GUIDE_LINE_OFF;
             }
             else if (rad_Guide_Auto.Checked)
             {
-                return 1;
+                return (int)BLEND_GUIDE_LINE.GUIDE_LINE_AUTO;
             }
             else if (rad_Guide_On.Checked)
             {
-                return 2;
+                return (int)BLEND_GUIDE_LINE.GUIDE_LINE_ON;
             }
-            else return 0;
+            else return (int)BLEND_GUIDE_LINE.GUIDE_LINE_OFF;
         }
 
         /// <summary>

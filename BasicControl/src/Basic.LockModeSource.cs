@@ -108,11 +108,11 @@ namespace BasicControl
         {
             // The lock codes are 0, 1, 2 and 4; there is no 3. An unchecked set falls back to 0
             // (off). UpdateLockMode uses the same mapping.
-            if (rad_Off.Checked) { return 0; }
-            else if (rad_Genlock.Checked) { return 1; }
-            else if (rad_Mix.Checked) { return 2; }
-            else if (rad_FrameLock.Checked) { return 4; }
-            else return 0;
+            if (rad_Off.Checked) { return (int)LOCK_TYPE.LOCK_OFF; }
+            else if (rad_Genlock.Checked) { return (int)LOCK_TYPE.GENLOCK; }
+            else if (rad_Mix.Checked) { return (int)LOCK_TYPE.LOCK_MIX; }
+            else if (rad_FrameLock.Checked) { return (int)LOCK_TYPE.FRAME_LOCK; }
+            else return (int)LOCK_TYPE.LOCK_OFF;
         }
 
         private void LockChanged(int lockVal)
@@ -123,16 +123,16 @@ namespace BasicControl
         {
             switch (lockVal)
             {
-                case 0:
+                case (int)LOCK_TYPE.LOCK_OFF:
                     rad_Off.Checked = true;
                     break;
-                case 1:
+                case (int)LOCK_TYPE.GENLOCK:
                     rad_Genlock.Checked = true;
                     break;
-                case 2:
+                case (int)LOCK_TYPE.LOCK_MIX:
                     rad_Mix.Checked = true;
                     break;
-                case 4:
+                case (int)LOCK_TYPE.FRAME_LOCK:
                     rad_FrameLock.Checked = true;
                     break;
             }

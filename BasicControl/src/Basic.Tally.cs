@@ -92,13 +92,13 @@ namespace BasicControl
         {
             switch (cur_TallyMode)
             {
-                case 0:
+                case (int)TALLY_MODE.OFF:
                     radOff.Checked = true;
                     break;
-                case 1:
+                case (int)TALLY_MODE.BORDERS:
                     radBorders.Checked = true;
                     break;
-                case 2:
+                case (int)TALLY_MODE.PRESETS:
                     radPresets.Checked = true;
                     break;
             }
