@@ -1122,7 +1122,7 @@ namespace BasicControl
             if (int.TryParse(txtPosH_Logo.Text, out item))
             {
                 item = Good_val(item, POSMIN, POSMAX);
-                int cmd = 218;
+                int cmd = Constants.OUT_WIN_H;
                 cur_scaler.sendWriteMessage(cmd, 0, cur_logo, cur_op_idx, item);
             }
         }

@@ -15,7 +15,7 @@ namespace BasicControl
                 // The position is clamped to 0..100 before sending; for example, 150 is sent as
                 // 100.
                 pos = Good_val(pos, POSMIN, POSMAX);
-                int msg_id = 219;
+                int msg_id = Constants.OUT_WIN_V;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
         }
@@ -35,7 +35,7 @@ namespace BasicControl
             if (int.TryParse(txtPosV_Logo.Text, out pos))
             {
                 pos = Good_val(pos, POSMIN, POSMAX);
-                int msg_id = 219;
+                int msg_id = Constants.OUT_WIN_V;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
         }
@@ -103,7 +103,7 @@ namespace BasicControl
                 // This sends on every key release, so partial input is sent as typed: typing "15"
                 // first sends 1, then 15.
                 pos = Good_val(pos, POSMIN, POSMAX);
-                int msg_id = 218;
+                int msg_id = Constants.OUT_WIN_H;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
         }
@@ -114,7 +114,7 @@ namespace BasicControl
             if (int.TryParse(txtPosV_Logo.Text, out pos))
             {
                 pos = Good_val(pos, POSMIN, POSMAX);
-                int msg_id = 219;
+                int msg_id = Constants.OUT_WIN_V;
                 cur_scaler.sendWriteMessage(msg_id, 0, cur_logo, cur_op_idx, pos);
             }
         }

@@ -1095,39 +1095,39 @@ namespace BasicControl
             switch (cur_hold)
             {
                 case "trkBHShrink":
-                    cmd = 260;
+                    cmd = Constants.INPUTHSHRINK;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkBHShrink.Value);
                     break;
                 case "trkBVShrink":
-                    cmd = 262;
+                    cmd = Constants.INPUTVSHRINK;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkBVShrink.Value);
                     break;
                 case "trkBHZoom":
-                    cmd = 259;
+                    cmd = Constants.INPUTHZOOM;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkBHZoom.Value);
                     break;
                 case "trkBVZoom":
-                    cmd = 261;
+                    cmd = Constants.INPUTVZOOM;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkBVZoom.Value);
                     break;
                 case "trkbCropH":
-                    cmd = 547;
+                    cmd = Constants.CROP_AMT_H;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkbCropH.Value);
                     break;
                 case "trkbCropV":
-                    cmd = 548;
+                    cmd = Constants.CROP_AMT_V;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trkbCropV.Value);
                     break;
                 case "trk_Y_bColor":
-                    cmd = 315;
+                    cmd = Constants.FB_Y_COLOR;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trk_Y_bColor.Value);
                     break;
                 case "trk_U_bColor":
-                    cmd = 316;
+                    cmd = (int)clsUpdateApp.ROM.Main.Screen_B_U1;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trk_U_bColor.Value);
                     break;
                 case "trk_V_bColor":
-                    cmd = 317;
+                    cmd = (int)clsUpdateApp.ROM.Main.Screen_B_V1;
                     cur_scaler.sendWriteMessage(cmd, 0, cur_win, cur_op_idx, trk_V_bColor.Value);
                     break;
             }
