@@ -849,26 +849,26 @@ namespace BasicControl
                         {
                             switch(srcLabel.lst_src_dt[j].dt_cmd)
                             {
-                                case 585:
+                                case Constants.CHR_SIZE_H:
                                     // The label size is stored 0-based and the trackbars run 1–9.
                                     // A stored 0 shows as 1.
                                     trk_HSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,LBL_SIZEMIN,LBL_SIZEMAX);
                                     break;
-                                case 586:
+                                case Constants.CHR_SIZE_V:
                                     trk_VSize.Value = Good_val(srcLabel.lst_src_dt[j].dt_val + 1,LBL_SIZEMIN,LBL_SIZEMAX);
                                     break;
-                                case 582:
+                                case Constants.FONTSEL:
                                     if(combFont.Items.Count > 0)
                                         combFont.SelectedIndex = Good_val(srcLabel.lst_src_dt[j].dt_val,0, combFont.Items.Count - 1);
                                     break;
-                                case 584:
+                                case Constants.LBL_FGATTR:
                                     int for_color = Good_val(srcLabel.lst_src_dt[j].dt_val,LBL_COLOR_MIN,LBL_COLOR_MAX);
                                     Clear_ForColor();
                                     // Only one colour swatch is highlighted: all are cleared and
                                     // then the chosen one is marked.
                                     pic_ForeColor[for_color].BackColor =  SystemColors.HotTrack;
                                     break;
-                                case 583:
+                                case Constants.LBL_BGATTR:
                                     int bgColor = Good_val(srcLabel.lst_src_dt[j].dt_val,LBL_COLOR_MIN,LBL_COLOR_MAX);
                                     if (bgColor != cur_B_Color)
                                     {
@@ -876,14 +876,14 @@ namespace BasicControl
                                         pic_BackColor[bgColor].BackColor =  SystemColors.HotTrack;
                                     }
                                     break;
-                                case 589:
+                                case Constants.LBLHPOS:
                                     cur_H_pos = Good_val(srcLabel.lst_src_dt[j].dt_val, 0, 100);
                                     break;
                                 // The position is applied when the vertical value arrives, using
                                 // the horizontal value already seen. Command 589 must therefore
                                 // come before 590 in the list, or the previous horizontal value is
                                 // used.
-                                case 590:
+                                case Constants.LBLVPOS:
                                     cur_V_pos = Good_val(srcLabel.lst_src_dt[j].dt_val, 0, 100);
                                     Update_pos(cur_H_pos, cur_V_pos);
                                     break;
