@@ -520,9 +520,9 @@ namespace BasicControl
             if (cur_scaler.valid_Dt.Count != 0)
             {
 
-                frmProgress read_set_Input = new frmProgress(cur_scaler, false, false, false, true, false, false);
-                read_set_Input.scaler = cur_scaler;
-                read_set_Input.ShowDialog();
+                frmProgress read_dt = new frmProgress(cur_scaler, false, false, false, true, false, false);
+                read_dt.scaler = cur_scaler;
+                read_dt.ShowDialog();
                 cur_scaler.dt_sync = true;
             }
         }
