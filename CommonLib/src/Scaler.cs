@@ -944,7 +944,7 @@ namespace CommonLib
                 // In SIS reply mode (state 7), the bytes 'S', 0x02, 0x40 and 149 are each latched
                 // into back_rep. The acknowledgement completes only when 149 arrives and the other
                 // three have already been seen. These bytes never reach the frame parser below.
-                if (cur_statue == 7)
+                if (cur_statue == UART_STATE.TESTCARD)
                 {
 
                     if (c == 'S')
@@ -1102,7 +1102,7 @@ namespace CommonLib
                     {
                         if (!src.b_lock_src)
                         {
-                            if (src.strDisplay_Label.Length < RES_NAME_LENTH)
+                            if (src.strDisplay_Label.Length < LBL_LENTH)
                                 src.strDisplay_Label += Convert.ToChar(chr_val).ToString();
 
                         }
@@ -1225,7 +1225,7 @@ namespace CommonLib
 
         /// <summary>
         /// Converts a 20-character native reply ("F", 18 hex digits, "\r") into 9 bytes in rxBytes.
-        /// SRC_RGB_START is 16 here, so it serves as the number base. If any pair is not valid hex,
+        /// Each pair is read in base 16. If any pair is not valid hex,
         /// it moves the queue on and returns false, so the reply is dropped.
         /// </summary>
         bool Msg_to_Byte()
@@ -1233,7 +1233,7 @@ namespace CommonLib
             try
             {
                 for (int i = 0; i < 9; i++)
-                    rxBytes[i] = Convert.ToByte(rxMessage.Substring(1 + 2 * (int)i, 2), SRC_RGB_START);
+                    rxBytes[i] = Convert.ToByte(rxMessage.Substring(1 + 2 * i, 2), 16);
                 return true;
             }
             catch
@@ -1346,7 +1346,7 @@ namespace CommonLib
             {
 
 
-                Console.WriteLine(receivedMsg.ToString());
+                Console.WriteLine(receivedMsg);
                 if (!Msg_to_Byte()) return;
 
                 // The command number is 12 bits: the low nibble of byte 3 is the high part and
@@ -1365,9 +1365,8 @@ namespace CommonLib
                 if (((rxBytes[3] & 0xf0) >> 4) > 0) output_index = 1; else output_index = 0;
 
 
-                // Bytes 5..7 form a 24-bit big-endian value; the shift of 16 comes from
-                // SRC_RGB_START. For example, 0x00 0x01 0x63 gives 355.
-                int val_32bit = (rxBytes[5] << SRC_RGB_START) + (rxBytes[6] << 8) + rxBytes[7];
+                // Bytes 5..7 form a 24-bit big-endian value. For example, 0x00 0x01 0x63 gives 355.
+                int val_32bit = (rxBytes[5] << 16) + (rxBytes[6] << 8) + rxBytes[7];
                 int val_16bit = (rxBytes[6] << 8) + rxBytes[7];
 
                 if (IsLogoInfo(cmd, rxBytes[2], val_16bit))
@@ -1686,7 +1685,7 @@ namespace CommonLib
                 for (int i = 0; i < lst_Group_LockSrc.Count; i++)
                 {
                     int val = Convert.ToInt16(lst_Group_LockSrc[i]);
-                    if (chip >= val & chip < val + SRC_RGB_START) return true;
+                    if (chip >= val & chip < val + 16) return true;
                 }
             }
             return false;
@@ -1811,7 +1810,7 @@ namespace CommonLib
 
             // The single quotes in the name are doubled so that the SQL string literal stays
             // valid.
-            string sql = "SELECT * FROM ProductType WHERE ProductLabel= " + "'" + product_name.ToString().Replace("'", "''") + "'";
+            string sql = "SELECT * FROM ProductType WHERE ProductLabel= " + "'" + product_name.Replace("'", "''") + "'";
 
             dat_fromDB(sql);
             for (int i = 0; i < output_numbers; i++)
@@ -2268,7 +2267,7 @@ namespace CommonLib
             switch (cur_statue)
             {
 
-                case 16:
+                case SCALER_STATUE.SENT:
                     progress++;
                     if (onEDID != null) onEDID();
 
@@ -2309,10 +2308,10 @@ namespace CommonLib
                             if (resCount >= 0 && resCount < width.Length && resCount < height.Length)
                             {
                                 // Width and height are little-endian 16-bit values at reply bytes
-                                // 16..19; 256 comes from MAX_BUFF_LEN. For example, 0x80 0x07
+                                // 16..19. For example, 0x80 0x07
                                 // gives 1920.
-                                width[resCount] = rxBytes[SRC_RGB_START] + rxBytes[17] * MAX_BUFF_LEN;
-                                height[resCount] = rxBytes[18] + rxBytes[19] * MAX_BUFF_LEN;
+                                width[resCount] = rxBytes[16] + rxBytes[17] * 256;
+                                height[resCount] = rxBytes[18] + rxBytes[19] * 256;
                             }
 
                             update_res_struct_2(resCount, rxBytes);
@@ -2699,7 +2698,7 @@ namespace CommonLib
 
             sendReadMessage(0x24c, lst_Src[cur_src_index].iChip, 'A', 0);
 
-            if (cur_lbl_pos < RES_NAME_LENTH - 1)
+            if (cur_lbl_pos < LBL_LENTH - 1)
             {
                 cur_lbl_pos++;
             }
@@ -2716,7 +2715,7 @@ namespace CommonLib
             char cur_chr;
 
 
-            if (cur_lbl_pos == RES_NAME_LENTH - 1)
+            if (cur_lbl_pos == LBL_LENTH - 1)
             {
                 cur_chr = ' ';
             }
@@ -2728,7 +2727,7 @@ namespace CommonLib
             sendWriteMessage(0x24c, lst_Src[cur_src_index].iChip, 'A', 0, cur_chr);
 
 
-            if (cur_lbl_pos < RES_NAME_LENTH - 1)
+            if (cur_lbl_pos < LBL_LENTH - 1)
             {
                 cur_lbl_pos++;
 
@@ -2766,7 +2765,7 @@ namespace CommonLib
             txBytes[2] = (byte)ch;
             txBytes[3] = 0;
             if (output > 0)
-                txBytes[3] = SRC_RGB_START;
+                txBytes[3] = 0x10;
 
             txBytes[3] += (byte)(cmd >> 8);
             txBytes[4] = (byte)(cmd & 0xff);
@@ -2928,7 +2927,7 @@ namespace CommonLib
             {
                 txBytes[i + n] = 0;
             }
-            n = SRC_RGB_START;
+            n = 16;
 
             txBytes[n] = (byte)(width & 0xff);
 
@@ -3052,11 +3051,11 @@ namespace CommonLib
             txBytes[2] = (byte)ch;
             txBytes[3] = 0;
             if (output > 0)
-                txBytes[3] = SRC_RGB_START;
+                txBytes[3] = 0x10;
 
             txBytes[3] += (byte)(cmd >> 8);
             txBytes[4] = (byte)cmd;
-            txBytes[5] = (byte)(val >> SRC_RGB_START);
+            txBytes[5] = (byte)(val >> 16);
             txBytes[6] = (byte)(val >> 8);
             txBytes[7] = (byte)val;
             expected_cmd = cmd;
@@ -3351,9 +3350,9 @@ namespace CommonLib
             if (res_datas[n].Flags.Contains("Y")) i += 2;
             if (res_datas[n].Flags.Contains("C")) i += 4;
             if (res_datas[n].Flags.Contains("I")) i += 8;
-            if (res_datas[n].Flags.Contains("U")) i += SRC_RGB_START;
+            if (res_datas[n].Flags.Contains("U")) i += 16;
             if (res_datas[n].Flags.Contains("T")) i += 32;
-            if (res_datas[n].Flags.Contains("L")) i += SRC_YC_START;
+            if (res_datas[n].Flags.Contains("L")) i += 64;
 
             return (byte)i;
         }
@@ -3432,7 +3431,7 @@ namespace CommonLib
 
 
             int nm = 32;
-            this.txBytes[nm] = (byte)get_res_flag_byte(n);
+            this.txBytes[nm] = get_res_flag_byte(n);
             nm++;
 
             this.txBytes[nm] = (byte)((res_datas[n].HFreq) % 256);
@@ -3450,7 +3449,7 @@ namespace CommonLib
 
             this.txBytes[nm] = (byte)((res_datas[n].VTotal / 256) % 256);
             nm++;
-            this.txBytes[nm] = (byte)get_res_hvpol(n);
+            this.txBytes[nm] = get_res_hvpol(n);
 
             nm++;
             this.txBytes[nm] = (byte)0;
@@ -3603,11 +3602,11 @@ namespace CommonLib
         {
             b_preset_running = true;
             timer.Enabled = false;
-            addtoWrite((int)0x225, preset_idx);
+            addtoWrite(0x225, preset_idx);
 
             sendNextMessage();
 
-            addtoWrite((int)0x227, preset_idx);
+            addtoWrite(0x227, preset_idx);
 
             b_preset_running = false;
         }
@@ -3616,11 +3615,11 @@ namespace CommonLib
         {
             b_preset_running = true;
             timer.Enabled = false;
-            addtoWrite((int)0x225, preset_idx);
+            addtoWrite(0x225, preset_idx);
 
             sendNextMessage();
 
-            addtoWrite((int)0x226, preset_idx);
+            addtoWrite(0x226, preset_idx);
             b_preset_running = false;
         }
 
@@ -3638,8 +3637,8 @@ namespace CommonLib
                 byte flags = recv_buff[32];
                 res_datas[index].HFreq = recv_buff[33] + (recv_buff[34]) * 0x100 + (recv_buff[35]) * 0x10000;
                 res_datas[index].VTotal = (short)(recv_buff[36] + recv_buff[37] * 0x100);
-                int e = recv_buff[38];
-                res_datas[index].Sync = ((sync_resolution)e).ToString();
+                int sync = recv_buff[38];
+                res_datas[index].Sync = ((sync_resolution)sync).ToString();
 
                 res_datas[index].Flags = get_flag(flags);
 
