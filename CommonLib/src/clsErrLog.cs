@@ -16,15 +16,15 @@ namespace CommonLib
         private string errorlogfilepath;
         public clsErrLog()
         {
-            string folder1 = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.CompanyName);
-            string folder2 = System.IO.Path.Combine(folder1, Application.ProductName);
-            string fileName = System.IO.Path.Combine(folder2, "error_log.xml");
+            string companyFolder = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Application.CompanyName);
+            string productFolder = System.IO.Path.Combine(companyFolder, Application.ProductName);
+            string fileName = System.IO.Path.Combine(productFolder, "error_log.xml");
             errorlogfilepath = fileName;
             // The file and its folders are created only when missing; an existing file is read as
             // is, so its first table must keep the column order below.
             if (!File.Exists(errorlogfilepath))
             {
-                Directory.CreateDirectory(folder2);
+                Directory.CreateDirectory(productFolder);
                 CreateLogFile(errorlogfilepath);
             }
         }

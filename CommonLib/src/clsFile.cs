@@ -25,7 +25,7 @@ namespace CommonLib
         public bool savefile_cheking()
         {
             bool Check_Result = true;
-            if ((clsGlobal.Tested_S_List.Count == 0))
+            if (clsGlobal.Tested_S_List.Count == 0)
             {
                 // IF DATAS IS EXIST BUT NO SCALER WAS SETTED, ERROR OCCURED.
                 Check_Result = false;
@@ -305,13 +305,13 @@ namespace CommonLib
                 clsGlobal.DMC_file.sizeX = Convert.ToInt32(reader.ReadElementString("sizeX"));
                 clsGlobal.DMC_file.sizeY = Convert.ToInt32(reader.ReadElementString("sizeY"));
                 clsGlobal.DMC_file.outputType = Convert.ToInt32(reader.ReadElementString("outputType"));
-                clsGlobal.DMC_file.VideoSource = Convert.ToString(reader.ReadElementString("source"));
+                clsGlobal.DMC_file.VideoSource = reader.ReadElementString("source");
                 clsGlobal.DMC_file.cropTop = Convert.ToInt32(reader.ReadElementString("cropTop"));
                 clsGlobal.DMC_file.cropLeft = Convert.ToInt32(reader.ReadElementString("cropLeft"));
                 clsGlobal.DMC_file.cropWidth = Convert.ToInt32(reader.ReadElementString("cropWidth"));
                 clsGlobal.DMC_file.cropHeight = Convert.ToInt32(reader.ReadElementString("cropHeight"));
-                clsGlobal.DMC_file.Hozcount = Convert.ToString(reader.ReadElementString("Hozcount"));
-                clsGlobal.DMC_file.Vercount = Convert.ToString(reader.ReadElementString("Vercount"));
+                clsGlobal.DMC_file.Hozcount = reader.ReadElementString("Hozcount");
+                clsGlobal.DMC_file.Vercount = reader.ReadElementString("Vercount");
                 clsGlobal.DMC_file.Radbblend = Convert.ToBoolean(reader.ReadElementString("Radbblend"));
                 clsGlobal.DMC_file.Radbwall = Convert.ToBoolean(reader.ReadElementString("Radbwall"));
                 //Load display mappings if stage is greater than 0
@@ -807,10 +807,10 @@ namespace CommonLib
         /// </summary>
         public bool update_struct()
         {
-            int tmp1 = all_in_file.s_assigned.Length;
-            if (tmp1 > 0)
+            int scaler_cnts = all_in_file.s_assigned.Length;
+            if (scaler_cnts > 0)
             {
-                for (int i = 0; i < tmp1; i++)
+                for (int i = 0; i < scaler_cnts; i++)
                 {
                     Scaler S_scaler = new Scaler();
                     S_scaler.scalerName = all_in_file.s_assigned[i].scaler_Name;

@@ -80,7 +80,7 @@ namespace CommonLib
             if (clsGlobal.cur_preset_index > 0)
             {
                 // Presets are numbered from 1 but stored from 0: preset 3 lands in preset[2].
-                int index = (int)clsGlobal.cur_preset_index - 1;
+                int index = clsGlobal.cur_preset_index - 1;
                 try
                 {
                     // Byte 2 of the message carries the window id character.

@@ -130,9 +130,7 @@ namespace CommonLib
             get { return dt_win[(int)dtCommand.win1_connsrc - DT_ADJ]; }
             set
             {
-                int val = value;
-
-                writeValue((int)dtCommand.win1_connsrc, val); 
+                writeValue((int)dtCommand.win1_connsrc, value); 
             }
         }
         /// <summary>
@@ -592,7 +590,7 @@ namespace CommonLib
             if (cmd >= DT_ADJ)
             {
                 int idx = (cmd - DT_ADJ);
-                dt_win[idx] = (int)val;
+                dt_win[idx] = val;
             }
 
         }
@@ -610,9 +608,8 @@ namespace CommonLib
             // both outputs stay 0.
             if (scaler.res_datas.Count > res_idx - 1)
             {
-                string str_name = scaler.res_datas[res_idx - 1].Name;
-                res_h = (int)scaler.res_datas[res_idx - 1].HWidth;
-                res_v = (int)scaler.res_datas[res_idx - 1].VHeight;
+                res_h = scaler.res_datas[res_idx - 1].HWidth;
+                res_v = scaler.res_datas[res_idx - 1].VHeight;
 
             }
         }
@@ -679,9 +676,7 @@ namespace CommonLib
         public int GetIndex_winID(char win)
         {
             // The char argument is ignored; this window's own index is returned.
-            int index =0;
-              index = this.index;           
-            return index;
+            return this.index;
         }
     }
 }
