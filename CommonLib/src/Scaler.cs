@@ -2798,9 +2798,9 @@ namespace CommonLib
 
             txBytes[2] = 0x22;
             txBytes[3] = 3;
-            txBytes[4] = (byte)(1);
+            txBytes[4] = 1;
 
-            txBytes[5] = (byte)0;
+            txBytes[5] = 0;
 
 
 
@@ -2813,7 +2813,7 @@ namespace CommonLib
                 txBytes[i + 8] = data[i];
 
             }
-            txBytes[data_len + 8] = (byte)0x3F;
+            txBytes[data_len + 8] = 0x3F;
 
             comms.send(txBytes, (data_len + 9));
 
@@ -2843,7 +2843,7 @@ namespace CommonLib
                 txBytes[i + 8] = data[i];
 
             }
-            txBytes[data_len + 8] = (byte)0x3F;
+            txBytes[data_len + 8] = 0x3F;
             comms.send(txBytes, (data_len + 9));
 
 
@@ -2965,7 +2965,7 @@ namespace CommonLib
 
             n = n + 4;
 
-            txBytes[n] = (byte)0x3F;
+            txBytes[n] = 0x3F;
 
             comms.send(txBytes, (n + 1));
 
@@ -2982,8 +2982,8 @@ namespace CommonLib
 
             txBytes[2] = 0x22;
             txBytes[3] = 0;
-            txBytes[4] = (byte)(testcard_num);
-            txBytes[5] = (byte)0;
+            txBytes[4] = testcard_num;
+            txBytes[5] = 0;
             txBytes[6] = (byte)(clsGlobal.iBlockNum_testcard & 0xff);
 
             txBytes[7] = (byte)(clsGlobal.iBlockNum_testcard >> 8);
@@ -2993,7 +2993,7 @@ namespace CommonLib
                 txBytes[i + 8] = data[i];
 
             }
-            txBytes[data_len + 8] = (byte)0x3F;
+            txBytes[data_len + 8] = 0x3F;
 
             comms.send(txBytes, (data_len + 9));
 
@@ -3009,7 +3009,7 @@ namespace CommonLib
             txBytes[5] = (byte)(dump_num >> 8);
             txBytes[6] = (byte)(pak_num & 0xff);
             txBytes[7] = (byte)(pak_num >> 8);
-            txBytes[8] = (byte)0x3F;
+            txBytes[8] = 0x3F;
             comms.send(txBytes, 9);
 
 
@@ -3032,7 +3032,7 @@ namespace CommonLib
 
             Array.Copy(data, 0, txBytes, 8, 32);
 
-            txBytes[40] = (byte)0x3F;
+            txBytes[40] = 0x3F;
             comms.send(txBytes, 41);
 
         }
@@ -3144,11 +3144,11 @@ namespace CommonLib
             this.txBytes[2] = 0xa2;
             this.txBytes[3] = 0x01;
             this.txBytes[4] = (byte)n;
-            this.txBytes[5] = (byte)0;
-            this.txBytes[6] = (byte)0;
+            this.txBytes[5] = 0;
+            this.txBytes[6] = 0;
 
-            this.txBytes[7] = (byte)0;
-            this.txBytes[8] = (byte)0x3F;
+            this.txBytes[7] = 0;
+            this.txBytes[8] = 0x3F;
 
 
             this.send_F_Bytes(9);
@@ -3202,10 +3202,10 @@ namespace CommonLib
             this.txBytes[2] = 0xa2;
             this.txBytes[3] = 0x01;
             this.txBytes[4] = (byte)n;
-            this.txBytes[5] = (byte)0;
-            this.txBytes[6] = (byte)0x01;
+            this.txBytes[5] = 0;
+            this.txBytes[6] = 0x01;
 
-            this.txBytes[7] = (byte)0;
+            this.txBytes[7] = 0;
             this.txBytes[8] = 0x3F;
 
             this.send_F_Bytes(9);
@@ -3251,10 +3251,10 @@ namespace CommonLib
             txBytes[2] = 0xa2;
             txBytes[3] = 0x07;
             txBytes[4] = num;
-            txBytes[5] = (byte)0;
+            txBytes[5] = 0;
             txBytes[6] = (byte)(doff & 0xff);
-            txBytes[7] = (byte)0;
-            txBytes[8] = (byte)0x3F;
+            txBytes[7] = 0;
+            txBytes[8] = 0x3F;
 
 
             this.send_F_Bytes(9);
@@ -3279,13 +3279,13 @@ namespace CommonLib
             txBytes[2] = 0x22;
             txBytes[3] = 0x07;
             txBytes[4] = num;
-            txBytes[5] = (byte)0;
+            txBytes[5] = 0;
             txBytes[6] = (byte)packet_num;
-            txBytes[7] = (byte)0;
+            txBytes[7] = 0;
 
             Array.Copy(writeData, 0, txBytes, 8, 32);
 
-            txBytes[40] = (byte)0x3F;
+            txBytes[40] = 0x3F;
 
 
             this.send_F_Bytes(41);
@@ -3299,10 +3299,10 @@ namespace CommonLib
             txBytes[2] = 0xa2;
             txBytes[3] = 0x04;
             txBytes[4] = 0x01;
-            txBytes[5] = (byte)0;
+            txBytes[5] = 0;
             txBytes[6] = (byte)(offset & 0xff);
-            txBytes[7] = (byte)0;
-            txBytes[8] = (byte)0x3F;
+            txBytes[7] = 0;
+            txBytes[8] = 0x3F;
 
 
             this.send_F_Bytes(9);
@@ -3400,9 +3400,9 @@ namespace CommonLib
             this.txBytes[2] = 0x22;
             this.txBytes[3] = 0x01;
             this.txBytes[4] = (byte)n;
-            this.txBytes[5] = (byte)0;
-            this.txBytes[6] = (byte)0;
-            this.txBytes[7] = (byte)0;
+            this.txBytes[5] = 0;
+            this.txBytes[6] = 0;
+            this.txBytes[7] = 0;
 
             int l = res_datas[n].Name.Length;
             if (l > RES_NAME_LENTH)
@@ -3452,11 +3452,11 @@ namespace CommonLib
             this.txBytes[nm] = get_res_hvpol(n);
 
             nm++;
-            this.txBytes[nm] = (byte)0;
+            this.txBytes[nm] = 0;
 
 
             nm++;
-            this.txBytes[nm] = (byte)0x3F;
+            this.txBytes[nm] = 0x3F;
 
 
 
@@ -3498,10 +3498,10 @@ namespace CommonLib
             txBytes[2] = 0x22;
             txBytes[3] = 0x01;
             txBytes[4] = (byte)n;
-            txBytes[5] = (byte)0;
-            txBytes[6] = (byte)1;
-            txBytes[7] = (byte)0;
-            txBytes[8] = (byte)0;
+            txBytes[5] = 0;
+            txBytes[6] = 1;
+            txBytes[7] = 0;
+            txBytes[8] = 0;
             int nm = 9;
 
             txBytes[nm] = (byte)flg;
@@ -3544,12 +3544,12 @@ namespace CommonLib
             for (int i = 0; i < 16; i++)
             {
                 nm++;
-                txBytes[nm] = (byte)0;
+                txBytes[nm] = 0;
             }
 
 
             nm++;
-            txBytes[nm] = (byte)0x3F;
+            txBytes[nm] = 0x3F;
 
 
 
