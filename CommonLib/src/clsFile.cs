@@ -438,9 +438,7 @@ namespace CommonLib
                 
                 for (int i = 0; i < clsGlobal.DMC_file.displayCount; i++)
                 {
-                    Display temp_display = new Display();
-                    temp_display = clsGlobal.DMC_file.displays[i];
-                    clsGlobal.prog_EdgeBlender.display.Add(temp_display);
+                    clsGlobal.prog_EdgeBlender.display.Add(clsGlobal.DMC_file.displays[i]);
                 }
 
                 for (int i = 0; i < clsGlobal.DMC_file.scalers.Count; i++)
@@ -643,10 +641,7 @@ namespace CommonLib
                         clsGlobal.Tested_S_List[i].resCount = all_in_file.s_detail[i].lstResolution.Count;
                         for (int j = 0; j < all_in_file.s_detail[i].lstResolution.Count; j++)
                         {
-                            ResolutionData tmp_res = new ResolutionData();
-                            tmp_res = all_in_file.s_detail[i].lstResolution[j];
-                            
-                            clsGlobal.Tested_S_List[i].res_datas.Add(tmp_res);
+                            clsGlobal.Tested_S_List[i].res_datas.Add(all_in_file.s_detail[i].lstResolution[j]);
                         }
                     }
                     #endregion
