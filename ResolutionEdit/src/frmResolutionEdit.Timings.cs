@@ -68,100 +68,100 @@ namespace ResolutionEdit
 
 				double hpixels = d_hpixels, vlines = d_vlines, refresh = d_refresh;
 
-				double TopMargin, BotMargin, full_v_margin, r_cell;
-				double Noninterlaced_v_rate; 
-				double Interlaced_v_rate; 
+				double Left_Margin, Right_Margin, full_v_margin, H_Blank;
+				double V_Lines_Rnd; 
+				double V_Field_Rate; 
                 double VTotal;
                 double HSync, HFPorch, HBPorch;
-                double VSync, VBPorch;
-                double H_Back_Porch, Vert_Front_Porch;
+                double V_Back_Porch, V_Sync_Bp;
+                double Interlace, H_Period_Est;
 
 				double ratio = System.Math.Round(hpixels / vlines, 2);
 
 				string ratiostr =  ratio.ToString();
 
-				double K_VAL = 10;
+				double V_Sync_Rnd = 10;
 
 				// The aspect ratio is matched by its rounded text form, so the match depends on
 				// how the current culture formats doubles.
 				switch (ratiostr)
 						{
 						case "1.33":
-							K_VAL = 4;
+							V_Sync_Rnd = 4;
 							break;
 						case "1.78":
-							K_VAL = 5;
+							V_Sync_Rnd = 5;
 							break;
 						case "1.6":
-							K_VAL = 6;
+							V_Sync_Rnd = 6;
 							break;
 						case "1.25":
 						case "1.67":
-							K_VAL = 7;
+							V_Sync_Rnd = 7;
 							break;
 						default:							
-							K_VAL = 10;
+							V_Sync_Rnd = 10;
 							
 						break;
 						}
 
 				if (b_interlaced)
 				{
-					Interlaced_v_rate = refresh * 2;
+					V_Field_Rate = refresh * 2;
 				}
 				else
 				{
-					Interlaced_v_rate = refresh;
+					V_Field_Rate = refresh;
 				}
 
 
 				// Snaps the horizontal width to the nearest multiple of 8. For example, 1366
 				// becomes round(170.75) * 8 = 1368.
-				double horz_aspect_ratio_calc
+				double H_Pixels_Rnd
 					= System.Math.Round(hpixels / 8, 0) * 8;
 
 
 				if (b_margins)
 				{
-					TopMargin
-						= System.Math.Round(horz_aspect_ratio_calc 
+					Left_Margin
+						= System.Math.Round(H_Pixels_Rnd 
 						* MARGIN_PERCENT / 100 / 8, 0) * 8;
 				}
 				else
 				{
-					TopMargin = 0;
+					Left_Margin = 0;
 				}
 
 				if (b_margins)
 				{
-					BotMargin
-						= System.Math.Round(horz_aspect_ratio_calc 
+					Right_Margin
+						= System.Math.Round(H_Pixels_Rnd 
 						* MARGIN_PERCENT / 100 / 8, 0) * 8;
 				}
 				else
 				{
-					BotMargin = 0;
+					Right_Margin = 0;
 				}
 
 				double TotalActivePixels
-					= horz_aspect_ratio_calc 
-					+ TopMargin + BotMargin;
+					= H_Pixels_Rnd 
+					+ Left_Margin + Right_Margin;
 
 				// In interlaced mode the field holds half the lines, rounded. For example, 1080
 				// gives 540.
 				if (b_interlaced)
 				{
-					Noninterlaced_v_rate = System.Math.Round(vlines / 2.0, 0);
+					V_Lines_Rnd = System.Math.Round(vlines / 2.0, 0);
 				}
 				else
 				{
-					Noninterlaced_v_rate = System.Math.Round(vlines , 0);
+					V_Lines_Rnd = System.Math.Round(vlines , 0);
 				}
 
 				if (b_margins)
 				{
 					full_v_margin = System.Math.Round(MARGIN_PERCENT * 0.01 
-						* Noninterlaced_v_rate, 0);
+						* V_Lines_Rnd, 0);
 				}
 				else
 				{
@@ -170,57 +170,57 @@ namespace ResolutionEdit
 
 				if (b_interlaced)
 				{
-					H_Back_Porch = 0.5;
+					Interlace = 0.5;
 				}
 				else
 				{
-					H_Back_Porch = 0;
+					Interlace = 0;
 				}
 
-				// Divides by Interlaced_v_rate, so a zero refresh rate yields infinity rather than
+				// Divides by V_Field_Rate, so a zero refresh rate yields infinity rather than
 				// an exception. The resulting NaN or infinity then flows into every timing value.
-				Vert_Front_Porch = (1000000 / Interlaced_v_rate - MIN_VSYNC_PLUS_BP) 
-					/ (Noninterlaced_v_rate 
-					+ 2 * full_v_margin + 3 + H_Back_Porch); 
+				H_Period_Est = (1000000 / V_Field_Rate - MIN_VSYNC_PLUS_BP) 
+					/ (V_Lines_Rnd 
+					+ 2 * full_v_margin + MIN_V_PORCH_RND + Interlace); 
 
-				VBPorch = (double)
+				V_Sync_Bp = (double)
 					System.Math.Floor(MIN_VSYNC_PLUS_BP 
-					/ Vert_Front_Porch) + 1;
+					/ H_Period_Est) + 1;
 
-				// Keeps VBPorch at least K_VAL + 5, so VSync = VBPorch - K_VAL below is always at
-				// least 5.
-				if (VBPorch < K_VAL + 5)
+				// Keeps V_Sync_Bp at least V_Sync_Rnd + MIN_V_BPORCH, so V_Back_Porch = V_Sync_Bp - V_Sync_Rnd
+				// below is always at least 5.
+				if (V_Sync_Bp < V_Sync_Rnd + MIN_V_BPORCH)
 				{
-					VBPorch = K_VAL + 5;
+					V_Sync_Bp = V_Sync_Rnd + MIN_V_BPORCH;
 				}
 
-				VSync = VBPorch - K_VAL;
+				V_Back_Porch = V_Sync_Bp - V_Sync_Rnd;
 
-				VTotal = Noninterlaced_v_rate 
+				VTotal = V_Lines_Rnd 
 					+ full_v_margin 
 					+ full_v_margin 
-					+ VBPorch + H_Back_Porch + 3;
+					+ V_Sync_Bp + Interlace + MIN_V_PORCH_RND;
 
 				
-				double X_C_PRIME = C_PRIME - M_VAL * Vert_Front_Porch / 1000;
+				double Ideal_Duty_Cycle = C_PRIME - M_VAL * H_Period_Est / 1000;
 
 				// Clamps the derived percentage to a floor of 20. Blanking is then at least 20/80
 				// of the active width, rounded down to a multiple of 16.
-				if (X_C_PRIME < 20)
+				if (Ideal_Duty_Cycle < 20)
 				{
-					r_cell = System.Math.Floor(TotalActivePixels * 20 
+					H_Blank = System.Math.Floor(TotalActivePixels * 20 
 						/ (100 - 20) / 16) * 16;
 				}
 				else
 				{
 
-					r_cell = System.Math.Floor(TotalActivePixels * X_C_PRIME 
-						/ (100 - X_C_PRIME) / 16) * 16;
+					H_Blank = System.Math.Floor(TotalActivePixels * Ideal_Duty_Cycle 
+						/ (100 - Ideal_Duty_Cycle) / 16) * 16;
 				}
 
-				double Total_Pixels = TotalActivePixels + r_cell; 
+				double Total_Pixels = TotalActivePixels + H_Blank; 
 
-				double ori_clkFreq = (CLOCK_STEP * Floor(Total_Pixels / Vert_Front_Porch / CLOCK_STEP));
+				double ori_clkFreq = (CLOCK_STEP * Floor(Total_Pixels / H_Period_Est / CLOCK_STEP));
 
 				// Rounds (8 * Total_Pixels / 800) down to a whole number and multiplies by 8, giving
 				// 8 % of the total, snapped down to a multiple of 8. For example, 1056 total
@@ -230,10 +230,10 @@ namespace ResolutionEdit
 
 				//line pixel settings...
 				
-				HBPorch = r_cell / 2;
+				HBPorch = H_Blank / 2;
 				// The front porch is what remains of the blanking after the back half and HSync.
-				// HFPorch can therefore be negative when HSync exceeds half of r_cell.
-				HFPorch = r_cell - HBPorch - HSync;
+				// HFPorch can therefore be negative when HSync exceeds half of H_Blank.
+				HFPorch = H_Blank - HBPorch - HSync;
 
 				string str_int;
 
@@ -282,13 +282,13 @@ namespace ResolutionEdit
 				// them. The modeline string built afterwards is only a local value.
 				update_res_data(str_title_b.Replace("_"," ")
 					, System.Math.Round(ori_clkFreq, 2)
-					, System.Math.Round(horz_aspect_ratio_calc)
-					, System.Math.Round(horz_aspect_ratio_calc + HFPorch)
-					, System.Math.Round(horz_aspect_ratio_calc + HFPorch + HSync)
+					, System.Math.Round(H_Pixels_Rnd)
+					, System.Math.Round(H_Pixels_Rnd + HFPorch)
+					, System.Math.Round(H_Pixels_Rnd + HFPorch + HSync)
 					, System.Math.Round(Total_Pixels)
-					, System.Math.Round(Noninterlaced_v_rate)
-					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND)
-					, System.Math.Round(Noninterlaced_v_rate + MIN_V_PORCH_RND + K_VAL)
+					, System.Math.Round(V_Lines_Rnd)
+					, System.Math.Round(V_Lines_Rnd + MIN_V_PORCH_RND)
+					, System.Math.Round(V_Lines_Rnd + MIN_V_PORCH_RND + V_Sync_Rnd)
 					, Round(VTotal)
 					, b_interlaced
 					, string_vhsync);
@@ -297,13 +297,13 @@ namespace ResolutionEdit
 					+ Convert.ToChar(34).ToString()
 					+ str_title_b + Convert.ToChar(34).ToString()
 					+ " " + System.Math.Round(ori_clkFreq, 2)
-					+ " " + System.Math.Round(horz_aspect_ratio_calc)
-					+ " " + System.Math.Round(horz_aspect_ratio_calc + HFPorch)
-					+ " " + System.Math.Round(horz_aspect_ratio_calc + HFPorch + HSync)
+					+ " " + System.Math.Round(H_Pixels_Rnd)
+					+ " " + System.Math.Round(H_Pixels_Rnd + HFPorch)
+					+ " " + System.Math.Round(H_Pixels_Rnd + HFPorch + HSync)
 					+ " " + System.Math.Round(Total_Pixels)
-					+ " " + System.Math.Round(Noninterlaced_v_rate)
-					+ " " + System.Math.Round(Noninterlaced_v_rate + VSync)
-					+ " " + System.Math.Round(Noninterlaced_v_rate + VSync + K_VAL)
+					+ " " + System.Math.Round(V_Lines_Rnd)
+					+ " " + System.Math.Round(V_Lines_Rnd + V_Back_Porch)
+					+ " " + System.Math.Round(V_Lines_Rnd + V_Back_Porch + V_Sync_Rnd)
 					+ " " + System.Math.Round(VTotal)
 					+ " " + str_int
 					+ " " + string_vhsync;
@@ -369,14 +369,14 @@ namespace ResolutionEdit
 					VLines = System.Math.Round((double)V_LINES);
 				}
 
-				double IPCT;
+				double VFieldRate;
 				if (interlaced)
 				{
-					IPCT = freq * 2;
+					VFieldRate = freq * 2;
 				}
 				else
 				{
-					IPCT = freq;
+					VFieldRate = freq;
 				}
 
 				double VFPorch = 0;; 
@@ -389,33 +389,33 @@ namespace ResolutionEdit
 				{
 					FullVMargin = 0;
 				}
-				double HBPorch;
+				double Interlace;
 				if (interlaced)
 				{
-					HBPorch = 0.5;
+					Interlace = 0.5;
 				}
 				else
 				{
-					HBPorch = 0;
+					Interlace = 0;
 				}
 
-				double IPL;
+				double HPeriodEst;
 
-				// VFPorch is always 0 here, so the denominator is VLines + 1 + HBPorch. IPCT of 0
-				// yields infinity, not an exception.
-				IPL = (1000000 / IPCT - MIN_VSYNC_PLUS_BP) / (VLines + 2 * VFPorch + 1 + HBPorch);
+				// VFPorch is always 0 here, so the denominator is VLines + MIN_PORCH + Interlace. A VFieldRate
+				// of 0 yields infinity, not an exception.
+				HPeriodEst = (1000000 / VFieldRate - MIN_VSYNC_PLUS_BP) / (VLines + 2 * VFPorch + MIN_PORCH + Interlace);
 
 
 
-				double VSyncPlusBPorch = System.Math.Round(MIN_VSYNC_PLUS_BP / IPL);
+				double VSyncPlusBPorch = System.Math.Round(MIN_VSYNC_PLUS_BP / HPeriodEst);
 				double VBPorch = VSyncPlusBPorch - MIN_V_BPORCH;
-				double TotalVLines = VLines + VFPorch + FullVMargin + VSyncPlusBPorch + HBPorch + 1;
+				double TotalVLines = VLines + VFPorch + FullVMargin + VSyncPlusBPorch + Interlace + MIN_PORCH;
 				
-				// Each of the following values depends on the line period IPL from above. If any
-				// step is reordered, the derived values change.
-				double TotalClocks = 1 / IPL / TotalVLines * 1000000;
+				// Each of the following values depends on the line period HPeriodEst from above. If
+				// any step is reordered, the derived values change.
+				double VFieldRateEst = 1 / HPeriodEst / TotalVLines * 1000000;
 
-				double ActualFR = IPL / (IPCT / TotalClocks);
+				double HPeriod = HPeriodEst / (VFieldRate / VFieldRateEst);
 
 				double HMargin;
 				if (margins)
@@ -436,17 +436,17 @@ namespace ResolutionEdit
 					RMargin = 0;
 				}
 				double ATotalPixels = HPixels + HMargin + RMargin;
-				double MOne = C_PRIME - M_PRIME * ActualFR / 1000;
-				// Blanking is rounded to a multiple of 16 from the percentage MOne. No floor is
-				// applied here, unlike the clamp to 20 in CVT.
-				double XCell_Gran_RND = System.Math.Round(ATotalPixels * MOne / (100 - MOne) / 16) * 16;
+				double IdealDutyCycle = C_PRIME - M_PRIME * HPeriod / 1000;
+				// Blanking is rounded to a multiple of 16 from the percentage IdealDutyCycle. No
+				// floor is applied here, unlike the clamp to 20 in CVT.
+				double HBlank = System.Math.Round(ATotalPixels * IdealDutyCycle / (100 - IdealDutyCycle) / 16) * 16;
 				
-				double TotalPixels = ATotalPixels + XCell_Gran_RND;
-				double PixelFreq = TotalPixels / ActualFR;
+				double TotalPixels = ATotalPixels + HBlank;
+				double PixelFreq = TotalPixels / HPeriod;
 				// HSync is 8 % of the total pixels, rounded to a multiple of 8.
 				double HSync = System.Math.Round(0.08 * TotalPixels / 8) * 8;
-				double HBPorch1 = XCell_Gran_RND / 2 - HSync;
-				double VerticalLines = 1 + HBPorch;
+				double HFPorch = HBlank / 2 - HSync;
+				double VerticalLines = MIN_PORCH + Interlace;
 
 
 				string str_int;
@@ -506,12 +506,12 @@ namespace ResolutionEdit
 				update_res_data(st_name.Replace("_", " "), 
 					System.Math.Round(PixelFreq, 2),
 					System.Math.Round(HPixels),
-					System.Math.Round(HPixels + HBPorch1),
-					System.Math.Round(HPixels + HBPorch1 + HSync),
+					System.Math.Round(HPixels + HFPorch),
+					System.Math.Round(HPixels + HFPorch + HSync),
 					System.Math.Round(TotalPixels),
 					System.Math.Round(VLines),
 					System.Math.Round(VLines + MIN_PORCH),
-					System.Math.Round(VLines + MIN_PORCH + 3),
+					System.Math.Round(VLines + MIN_PORCH + V_SYNC_RQD),
 					Round(TotalVLines),
 					interlaced,
 					string_vhsync);
@@ -521,9 +521,9 @@ namespace ResolutionEdit
 					+ Convert.ToChar(34).ToString()
 					+ st_name + Convert.ToChar(34).ToString()
 					+ " " + System.Math.Round(PixelFreq, 2) + " " + HPixels
-					+ " " + (HPixels + HBPorch1) + " " + (HPixels + HBPorch1 + HSync)
+					+ " " + (HPixels + HFPorch) + " " + (HPixels + HFPorch + HSync)
 					+ " " + TotalPixels + " " + VLines + " " + (VLines + VerticalLines) + " "
-					+ (VLines + VerticalLines + 3) + " " + TotalVLines
+					+ (VLines + VerticalLines + V_SYNC_RQD) + " " + TotalVLines
 					+ " " + str_int + " " + string_vhsync;
 			}
 
