@@ -183,7 +183,7 @@ namespace ResolutionEdit
 					/ (V_Lines_Rnd 
 					+ 2 * full_v_margin + MIN_V_PORCH_RND + Interlace); 
 
-				V_Sync_Bp = (double)
+				V_Sync_Bp =
 					System.Math.Floor(MIN_VSYNC_PLUS_BP 
 					/ H_Period_Est) + 1;
 
@@ -551,8 +551,8 @@ namespace ResolutionEdit
 				if (int.TryParse(txtH.Text, out _) & (rad_4_3.Checked == true))
 				{
 
-					int aspa = int.Parse(txtH.Text);
-					if (aspa > 0)
+					int width = int.Parse(txtH.Text);
+					if (width > 0)
 					{
 						txtV.Text = Convert.ToString(int.Parse(txtH.Text) * 3 / 4);
 					}
@@ -564,8 +564,8 @@ namespace ResolutionEdit
 				if (int.TryParse(txtH.Text, out _) & (rad_16_9.Checked == true))
 				{
 
-					int aspa = int.Parse(txtH.Text);
-					if (aspa > 0)
+					int width = int.Parse(txtH.Text);
+					if (width > 0)
 					{
 						txtV.Text = Convert.ToString(int.Parse(txtH.Text) * 9 / 16);
 					}
@@ -757,27 +757,27 @@ namespace ResolutionEdit
 				Format_detailed_paramaeters();
 				if (txt_title_2.Text == "")
 				{
-					string interlace;
+					string title;
 					
 					if (chk_Interlaced.Checked)
 					{
-						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + "i"
+						title = txt_hactivep.Text + " x " + txt_vactivel.Text + "i"
 								+ " " + txt_vrefresh.Text + "Hz";
 					}
 					else
 					{
-						interlace = txt_hactivep.Text + " x " + txt_vactivel.Text + " " 
+						title = txt_hactivep.Text + " x " + txt_vactivel.Text + " " 
 							+ txt_vrefresh.Text + "Hz";
 					}
 
 					// Builds the same fixed 24-character title shape as the generator methods, but
 					// only when the title box is empty. A title the user has typed is kept as it
 					// is.
-					interlace = (interlace + new string('_', 24)).Substring(0, 23) + "U";
+					title = (title + new string('_', 24)).Substring(0, 23) + "U";
 
 
 					
-					d_res.s_title = interlace;
+					d_res.s_title = title;
 					txt_title_2.Text = d_res.s_title;
 				}
 				else

@@ -594,8 +594,8 @@ namespace ResolutionEdit
             if (interlaced)
             {
                 this.s_res.l_hfreq /= 2.0;
-                this.s_res.l_linefield = Math.Round((double) (this.l_res.l_vtotal * 2.0));
-                this.s_res.l_vactive = Math.Round((double) (this.s_res.l_vactive * 2.0));
+                this.s_res.l_linefield = Math.Round(this.l_res.l_vtotal * 2.0);
+                this.s_res.l_vactive = Math.Round(this.s_res.l_vactive * 2.0);
             }
             else
             {
