@@ -51,7 +51,7 @@ namespace Presets
         /// second is the button index. The array is sized when the form is created, from the
         /// tested-scaler count by 50 buttons, and again by init_load when there are more buttons.
         /// </summary>
-        private bool[,] run_which = new bool[clsGlobal.Tested_S_List.Count, 50];
+        private bool[,] run_which = new bool[clsGlobal.Tested_S_List.Count, MAX_PRESET_NUM];
         private int store_which = 0;
         private bool bAssigned = false;
         private bool bFile = false;
