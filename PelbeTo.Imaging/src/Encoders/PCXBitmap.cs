@@ -109,7 +109,7 @@ namespace PelbeTo.Imaging.Encoders
 
             // Every bitmap saved through this class is reduced to an 8-bit indexed image first.
             var quantiser = new OctreeQuantiser(256);
-            this._image = quantiser.Quantise(bitmap) as Bitmap;
+            this._image = quantiser.Quantise(bitmap);
         }
 
         private PCXBitmap() { }
@@ -174,7 +174,7 @@ namespace PelbeTo.Imaging.Encoders
                 throw new FormatException("This is not a PCX file.");
             }
 
-            if (this._header.Version != PCXVersion.Version3_0 && this._header.Version != PCXVersion.Version2_8_DefaultPalette && this._header.Version != PCXVersion.Version2_8_Palette && (byte)this._header.Version != 0)
+            if (this._header.Version != PCXVersion.Version3_0 && this._header.Version != PCXVersion.Version2_8_DefaultPalette && this._header.Version != PCXVersion.Version2_8_Palette && this._header.Version != PCXVersion.Version2_5)
             {
                 throw new FormatException(string.Format("Unsupported PCX version: {0}", this._header.Version));
             }
@@ -316,8 +316,8 @@ namespace PelbeTo.Imaging.Encoders
         {
             // The palette is taken as the last 768 bytes; the 0x0C marker byte before it is not
             // checked.
-            var paletteLength = data.Length - 768 - 1;
-            var paletteOffset = paletteLength + 1;
+            var markerOffset = data.Length - 768 - 1;
+            var paletteOffset = markerOffset + 1;
 
             var palette = this._image.Palette;
 

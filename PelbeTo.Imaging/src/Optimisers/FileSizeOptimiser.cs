@@ -38,10 +38,10 @@ namespace PelbeTo.Imaging.Optimisers
             }
 
             int minWidth = 0;
-            int maxWidth2 = image.Width;
-            int tmpWidth = maxWidth2;
+            int maxWidthToTry = image.Width;
+            int tmpWidth = maxWidthToTry;
 
-            while (minWidth < maxWidth2)
+            while (minWidth < maxWidthToTry)
             {
                 int delta = fileSize - this._targetFileSize;
                 // The search may stop early only when the size is below the target by less than
@@ -54,8 +54,8 @@ namespace PelbeTo.Imaging.Optimisers
                 }
 
                 // Rounds the midpoint up, so the loop always ends: when the image fits minWidth
-                // grows, otherwise maxWidth2 drops below tmpWidth.
-                tmpWidth = (minWidth + maxWidth2 + 1) / 2;
+                // grows, otherwise maxWidthToTry drops below tmpWidth.
+                tmpWidth = (minWidth + maxWidthToTry + 1) / 2;
 
                 // Each try resizes from the original bitmap, not the last result, so resampling
                 // losses do not build up.
@@ -67,7 +67,7 @@ namespace PelbeTo.Imaging.Optimisers
 
                 if (fileSize > this._targetFileSize)
                 {
-                    maxWidth2 = tmpWidth - 1;
+                    maxWidthToTry = tmpWidth - 1;
                 }
                 else
                 {
@@ -89,7 +89,6 @@ namespace PelbeTo.Imaging.Optimisers
 
         private Bitmap LimitImageDimensions(Bitmap b, int maxWidth, int maxHeight)
         {
-            Bitmap image;
             var ratio = (double)b.Height / b.Width;
             var width = b.Width;
             var height = b.Height;
@@ -108,9 +107,7 @@ namespace PelbeTo.Imaging.Optimisers
                 width = (int)(height / ratio);
             }
 
-            image = this.ResizeImage(b, width);
-
-            return image;
+            return this.ResizeImage(b, width);
         }
 
         private Bitmap ResizeImage(Bitmap imageToResize, int destinationWidth)

@@ -52,8 +52,7 @@ namespace PelbeTo.Imaging.Quantisers
             {
                 // Counts this node's own pixels plus its direct children's; the value is only used
                 // to decide the merge order.
-                long pixelCount = (this._pixelCount + this.Children.Where(node => node != null).Sum(node => node._pixelCount));
-                return pixelCount;
+                return this._pixelCount + this.Children.Where(node => node != null).Sum(node => node._pixelCount);
             }
         }
 
@@ -183,8 +182,7 @@ namespace PelbeTo.Imaging.Quantisers
         {
             // Bits are packed as R=4, G=2, B=1; for example R=0x80, G=0, B=0xFF at level 0 gives
             // 4|0|1 = 5.
-            Int32 index = ((pixel.R & Mask[level]) == Mask[level] ? 4 : 0) | ((pixel.G & Mask[level]) == Mask[level] ? 2 : 0) | ((pixel.B & Mask[level]) == Mask[level] ? 1 : 0);
-            return index;
+            return ((pixel.R & Mask[level]) == Mask[level] ? 4 : 0) | ((pixel.G & Mask[level]) == Mask[level] ? 2 : 0) | ((pixel.B & Mask[level]) == Mask[level] ? 1 : 0);
         }
     }
 }
