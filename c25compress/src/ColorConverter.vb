@@ -80,7 +80,7 @@ Public Class ColorConverter
     ''' </summary>
     Public ReadOnly Property PixelSize() As System.Drawing.Point
         Get
-            With CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF)
+            With Me.Image.GetBounds(GraphicsUnit.Pixel)
                 Return New System.Drawing.Point(.Width, .Height)
             End With
         End Get
@@ -98,10 +98,10 @@ Public Class ColorConverter
     ''' </summary>
     Public Sub LockBitmap()
         Dim rect As New Rectangle( _
-            CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).X), _
-            CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Y), _
-            CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Width), _
-            CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Height))
+            CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).X), _
+            CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Y), _
+            CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Width), _
+            CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Height))
 
         Me.m_width = rect.Width * System.Runtime.InteropServices.Marshal.SizeOf(GetType(PixelData))
 
@@ -162,13 +162,11 @@ Public Class ColorConverter
 
                 Dim dDistance As Double
 
-                ' The bytes are in blue, green, red, alpha order. The distance below is symmetric
-                ' in the three differences, so the names on these differences do not change the
-                ' result.
+                ' The bytes are in blue, green, red, alpha order.
                 If Me.ColorToChange.B > cpnBitMapPixels(i) Then
-                    cpbDecodedRed = Me.ColorToChange.B - cpnBitMapPixels(i)
+                    cbpDecodedBlue = Me.ColorToChange.B - cpnBitMapPixels(i)
                 Else
-                    cpbDecodedRed = cpnBitMapPixels(i) - Me.ColorToChange.B
+                    cbpDecodedBlue = cpnBitMapPixels(i) - Me.ColorToChange.B
                 End If
 
                 If Me.ColorToChange.G > cpnBitMapPixels(i + 1) Then
@@ -178,9 +176,9 @@ Public Class ColorConverter
                 End If
 
                 If Me.ColorToChange.R > cpnBitMapPixels(i + 2) Then
-                    cbpDecodedBlue = Me.ColorToChange.R - cpnBitMapPixels(i + 2)
+                    cpbDecodedRed = Me.ColorToChange.R - cpnBitMapPixels(i + 2)
                 Else
-                    cbpDecodedBlue = cpnBitMapPixels(i + 2) - Me.ColorToChange.R
+                    cpbDecodedRed = cpnBitMapPixels(i + 2) - Me.ColorToChange.R
                 End If
 
 
@@ -291,12 +289,12 @@ Public Class ColorConverter
 
                 ' Byte i is blue and byte i + 2 is red. This gives red the 0.299 weight and blue
                 ' the 0.114 weight. Example: pure red 255 gives 76.
-                cpbRed = cpnBitMapPixels(i)
+                cbpBlue = cpnBitMapPixels(i)
                 cbpGreen = cpnBitMapPixels(i + 1)
-                cbpBlue = cpnBitMapPixels(i + 2)
+                cpbRed = cpnBitMapPixels(i + 2)
 
                 'grey value
-                bIntensity = 0.299 * cbpBlue + 0.587 * cbpGreen + 0.114 * cpbRed
+                bIntensity = 0.299 * cpbRed + 0.587 * cbpGreen + 0.114 * cbpBlue
 
                 'Copy new value to array
                 cpnBitMapPixels(i) = bIntensity
@@ -321,7 +319,7 @@ Public Class ColorConverter
     ''' </summary>
     Public Sub EdgeSmooth()
 
-        Dim cpbRed, cbpGreen, cpbAlpha, iDecodedAlpha As Integer
+        Dim cpbRed, cbpGreen, cpbAlpha, cbpBlue As Integer
         Dim pixelColor As Color
         Dim cpnBitMapPixels3 As Byte()
         Dim iFilterWidth As Integer
@@ -362,20 +360,20 @@ Public Class ColorConverter
 
                     ' Average the values
                     cpbAlpha = 0
-                    iDecodedAlpha = 0
                     cpbRed = 0
                     cbpGreen = 0
+                    cbpBlue = 0
                     ' Count is 2 at either end of a pass and 3 elsewhere, so it is never zero.
                     For Each inClr As Color In aryAntiAlias
                         pixelColor = inClr
                         cpbAlpha += pixelColor.A
-                        iDecodedAlpha += pixelColor.R
-                        cpbRed += pixelColor.G
-                        cbpGreen += pixelColor.B
+                        cpbRed += pixelColor.R
+                        cbpGreen += pixelColor.G
+                        cbpBlue += pixelColor.B
                     Next
-                    cpnBitMapPixels3(i) = (cbpGreen / aryAntiAlias.Count)
-                    cpnBitMapPixels3(i + 1) = (cpbRed / aryAntiAlias.Count)
-                    cpnBitMapPixels3(i + 2) = (iDecodedAlpha / aryAntiAlias.Count)
+                    cpnBitMapPixels3(i) = (cbpBlue / aryAntiAlias.Count)
+                    cpnBitMapPixels3(i + 1) = (cbpGreen / aryAntiAlias.Count)
+                    cpnBitMapPixels3(i + 2) = (cpbRed / aryAntiAlias.Count)
                     If m_Alias Then
                         ' With AntiAlias on, every partly transparent pixel becomes fully
                         ' transparent.
@@ -417,10 +415,10 @@ Public Class ColorConverter
         ReDim cpnBitMapPixels2(0 To iOffset - 1)
 
         Dim rect As New Rectangle( _
-           CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).X), _
-           CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Y), _
-           CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Width), _
-           CInt(CType(Me.Image.GetBounds(GraphicsUnit.Pixel), System.Drawing.RectangleF).Height))
+           CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).X), _
+           CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Y), _
+           CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Width), _
+           CInt(Me.Image.GetBounds(GraphicsUnit.Pixel).Height))
 
         Me.m_width = rect.Width * System.Runtime.InteropServices.Marshal.SizeOf(GetType(PixelData))
 

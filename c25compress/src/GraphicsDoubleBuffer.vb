@@ -11,9 +11,7 @@ Public Class GraphicsDoubleBuffer
 	''' The caller must dispose the returned Graphics.
 	''' </summary>
 	Public Function Store() As Graphics
-		Dim g As Graphics
-		g = Graphics.FromImage(Canvas)
-		Return g
+		Return Graphics.FromImage(Canvas)
 	End Function
 
 	''' <summary>

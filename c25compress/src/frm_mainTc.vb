@@ -173,7 +173,7 @@ Public Class frm_mainTc
             ' Raises the slot limit above the designer's 10. The slot number is sent as a single
             ' byte in each packet.
             numtcnumber.Maximum = 13
-            numlogonumber.Maximum = 13
+            numlogonumber.Maximum = cMAXLOGOS
         End If
     End Sub
 
@@ -218,7 +218,7 @@ Public Class frm_mainTc
                     pointX = e.X
                     pointY = e.Y
                     KeyColor2 = BackGround.GetPixel(pointX, pointY)
-                    PicKeyColor2.BackColor = Color.FromArgb(CInt(KeyColor2.R), CInt(KeyColor2.G), CInt(KeyColor2.B))
+                    PicKeyColor2.BackColor = Color.FromArgb(KeyColor2.R, KeyColor2.G, KeyColor2.B)
                     Label2.Text = "Selected : Pixel =" & e.X & "," & e.Y & "   Key 2 color selected = " & KeyColor2.R & "," & KeyColor2.G & "," & KeyColor2.B
                     ProcessLogo(sender, e)
 
@@ -233,7 +233,7 @@ Public Class frm_mainTc
                     Else
                         PictureBox.BackColor = Color.Transparent
                     End If
-                    PicKeyColor.BackColor = Color.FromArgb(CInt(KeyColor.R), CInt(KeyColor.G), CInt(KeyColor.B))
+                    PicKeyColor.BackColor = Color.FromArgb(KeyColor.R, KeyColor.G, KeyColor.B)
                     Label2.Text = "Selected : Pixel =" & e.X & "," & e.Y & "   Key color selected = " & KeyColor.R & "," & KeyColor.G & "," & KeyColor.B
                     ProcessLogo(sender, e)
                 End If
@@ -734,7 +734,7 @@ endfound:
         Dim r_color, b_color, y_color As Integer
         Dim picWidth, picHeight As Integer
         Dim tempcount As Integer = 0
-        Dim colour_vale(4, 32768) As Integer
+        Dim colour_vale(4, cMAXIMAGESAMPLES) As Integer
 
 #Region "convert to rows"
 
@@ -980,7 +980,6 @@ endfound:
         Dim shrinkby As Double
         Dim newHeight, scaledWidth As Long
         Dim hptr As System.IntPtr
-        Dim myImage As System.Drawing.Image
         Dim pixels() As Color
 
         ax = 0
@@ -1130,8 +1129,7 @@ endfound:
             scaledWidth = Int(BackGround.Width * 0.9 / 4) * 4
             shrinkby = BackGround.Height / BackGround.Width
             newHeight = scaledWidth * shrinkby
-            myImage = BackGround.GetThumbnailImage(scaledWidth, newHeight, Nothing, hptr)
-            BackGround = myImage
+            BackGround = BackGround.GetThumbnailImage(scaledWidth, newHeight, Nothing, hptr)
 
             txtscaleheight_value.Text = BackGround.Height
             txtscalewidth_value.Text = BackGround.Width
@@ -1163,7 +1161,7 @@ abort_scale:
 
         Dim AZ As Integer
         ' The name is padded with spaces, then cut to exactly 24 characters.
-        s_testcard = s_testcard & CStr(New String(" ", 24))
+        s_testcard = s_testcard & New String(" ", 24)
 
         s_testcard = s_testcard.Substring(0, 24)
 
@@ -1257,7 +1255,7 @@ abort_scale:
         ' Header: bytes 1 and 0, the name as 24 bytes, then width and height, low byte first.
         datab.Add(CByte(1))
         datab.Add(CByte(0))
-        s_testcard = s_testcard & CStr(New String(" ", 24))
+        s_testcard = s_testcard & New String(" ", 24)
         s_testcard = s_testcard.Substring(0, 24)
         For image_loc = 0 To Len(s_testcard) - 1
             'Get the character portion of the string
@@ -1743,11 +1741,10 @@ abort_scale:
     ''' not acknowledge a packet.
     ''' </summary>
     Private Function Image_ProtocolTransmit(ByVal d() As Byte, ByVal bmode As Boolean, Optional ByVal b_Complete As Boolean = False) As Boolean
-        Dim StringBuilder() As Byte = {0}
+        Dim packet() As Byte = {0}
         Dim databuffer2 As New ArrayList
         Dim limiter() As Byte = {0}
-        Dim tbuilder() As Byte = {83, 2, &H40, &H95}
-        Dim ex1 As Boolean = True
+        Dim ackReply() As Byte = {83, 2, &H40, &H95}
         Dim idx_sendbyte, i_length As Integer
 
         For idx_sendbyte = 0 To d.Length - 1
@@ -1790,8 +1787,8 @@ abort_scale:
             Next
             databuffer2.Add(CByte(&H3F))
 
-            StringBuilder = databuffer2.ToArray(GetType(Byte))
-            cur_scaler.sendBytes(StringBuilder, tbuilder, 1000)
+            packet = databuffer2.ToArray(GetType(Byte))
+            cur_scaler.sendBytes(packet, ackReply, 1000)
 
             'Wait Loop for SIS to return before packet re-check
             If cur_scaler.sis_back = False Then
@@ -1840,8 +1837,8 @@ abort_scale:
                 Next
                 databuffer2.Add(CByte(&H3F))
 
-                StringBuilder = databuffer2.ToArray(GetType(Byte))
-                cur_scaler.sendBytes(StringBuilder, tbuilder, 1000)
+                packet = databuffer2.ToArray(GetType(Byte))
+                cur_scaler.sendBytes(packet, ackReply, 1000)
                 'check for image fix check
                 If cur_scaler.sis_back = False Then
                     System.Threading.Thread.Sleep(300)
@@ -1853,10 +1850,7 @@ abort_scale:
                 segment = segment + 1
             End If
         End If
-        ex1 = True
-
-
-        Return (ex1)
+        Return True
     End Function
 
     Private Sub logo_enable(ByVal bshowhide As Boolean)
@@ -1872,13 +1866,11 @@ abort_scale:
             Dim scaledHeight As Long
             Dim shrinkby As Double
             Dim hptr As System.IntPtr
-            Dim myImage As System.Drawing.Image
             hptr = Nothing
             scaledWidth = master.Width * (numlogoscale.Value / 100)
             shrinkby = master.Height / master.Width
             scaledHeight = scaledWidth * shrinkby
-            myImage = master.GetThumbnailImage(scaledWidth, scaledHeight, Nothing, hptr)
-            BackGround = myImage
+            BackGround = master.GetThumbnailImage(scaledWidth, scaledHeight, Nothing, hptr)
 
             PictureBox.Image = BackGround
             txtlogoSwidth.Text = BackGround.Height
