@@ -222,7 +222,7 @@ namespace PelbeTo.Imaging.Encoders
             var encodedLength = (long)data.Length - 128;
             // A two-byte pair gives at most 63 pixels, so n encoded bytes give at most about
             // n*63/2; larger dimensions are rejected before any Bitmap is allocated.
-            var maxDecodablePixels = encodedLength <= 0 ? 0 : (encodedLength * RunLengthMask + 1) / 2;
+            var maxDecodablePixels = encodedLength <= 0 ? 0 : (encodedLength * MaxRunLength + 1) / 2;
 
             if (totalNumberOfPixels > maxDecodablePixels || bitmapPixels > maxDecodablePixels)
             {
