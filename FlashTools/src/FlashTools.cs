@@ -252,7 +252,7 @@ namespace FlashTools
                     Array.Copy(cur_scaler.rxBytes, PACKET_LEN, receive_buff, (progress - 1) * BLOCKLENGTH, BLOCKLENGTH);
                     // Each finished block asks for the next one by its zero-based index, which
                     // equals the current progress. The chain stops once block 7 has arrived.
-                    if (progress < 8)
+                    if (progress < PACKET_LEN)
                     {
                         if (bGamma)
                             cur_scaler.ReadGamma(progress);
@@ -375,14 +375,14 @@ namespace FlashTools
 
         private void btnWrite_Click(object sender, EventArgs e)
         {
-            bool flag = false;
+            bool bFileRead = false;
             bWriting = true;
             bGamma = false;
             EDID_Progress.Visible = true;
             RW_Init();
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                byte[] oneByte;
+                byte[] lineBytes;
                 string fn = openFileDialog1.FileName;
 
                 if (!clsGlobal.bDemo)
@@ -406,11 +406,11 @@ namespace FlashTools
                             Array.Resize(ref DataBytes, MAX_EDID_LEN);
                             OpenedFile.Close();
                             binReader.Close();
-                            flag = true;
+                            bFileRead = true;
                         }
                         catch
                         {
-                            flag = false;
+                            bFileRead = false;
                         }
                     }
                     else
@@ -418,32 +418,32 @@ namespace FlashTools
                         bBinary = false;
                         int len = EDID_LINE_LEN;
                         StreamReader strReader = new StreamReader(OpenedFile);
-                        string strFirstLine = strReader.ReadLine();
-                        if (strFirstLine != null && strFirstLine.Contains("256 BYTES OF EDID CODE:"))
+                        string strLine = strReader.ReadLine();
+                        if (strLine != null && strLine.Contains("256 BYTES OF EDID CODE:"))
                         {
-                            flag = true;
+                            bFileRead = true;
                             
                             // These two reads skip the column header and the underline that follow
                             // the title line.
-                            strFirstLine = strReader.ReadLine();
-                            strFirstLine = strReader.ReadLine();
+                            strLine = strReader.ReadLine();
+                            strLine = strReader.ReadLine();
                             // The text body has 26 rows. The last row (index 25) has 6 bytes,
                             // which matches the 250-to-255 row of Convert_b_Hex.
                             for (int i = 0; i < 26; i++)
                             {
                                 if (i == 25)
                                     len = 6;
-                                strFirstLine = strReader.ReadLine();
+                                strLine = strReader.ReadLine();
 
-                                oneByte = Convert_Hex_Bytes(strFirstLine, len);
-                                Array.Copy(oneByte, 0, DataBytes, i * EDID_LINE_LEN, len);
+                                lineBytes = Convert_Hex_Bytes(strLine, len);
+                                Array.Copy(lineBytes, 0, DataBytes, i * EDID_LINE_LEN, len);
 
                             }
                             strReader.Close();
                         }
                         else
                         {
-                            flag = false;
+                            bFileRead = false;
                             MessageBox.Show("Not Right EDID File");
                             strReader.Close();
                         }
@@ -453,7 +453,7 @@ namespace FlashTools
 
                 }
 
-                if (flag)
+                if (bFileRead)
                 {
                     // Only block 0 is sent here. The remaining blocks are sent one at a time from
                     // onEDID as each write is acknowledged.
