@@ -144,10 +144,10 @@ namespace WindowToolsApp
             
             labelHelp1.Text = "Select Configure Scalers to Read,Program and change an existing scaler property.\n\nOnce configured select the required Tool from the icons below.";
             
-            string AppPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData).ToString();
-            string pathString1 = System.IO.Path.Combine(AppPath, Application.CompanyName);
-            string pathString2 = System.IO.Path.Combine(pathString1, Application.ProductName);
-            string pathString3 = System.IO.Path.Combine(pathString2, "log");
+            string appDataPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData);
+            string companyPath = System.IO.Path.Combine(appDataPath, Application.CompanyName);
+            string productPath = System.IO.Path.Combine(companyPath, Application.ProductName);
+            string logPath = System.IO.Path.Combine(productPath, "log");
         }
 
         #endregion
@@ -758,7 +758,7 @@ namespace WindowToolsApp
         public void loading_file()
         {
             CommonLib.clsFile loadfile = new CommonLib.clsFile();
-            String savefilepath;
+            String loadfilepath;
 
             // check the file diologe is ok
             if (openFileDialog1.ShowDialog() == DialogResult.OK)
@@ -772,10 +772,10 @@ namespace WindowToolsApp
                     }
                     clsGlobal.Tested_S_List.Clear();
                 }
-                savefilepath = openFileDialog1.FileName;
+                loadfilepath = openFileDialog1.FileName;
                 // On success bFile is set before the assign dialog opens, and later tool forms get
                 // bFile so they start from the loaded settings.
-                if (loadfile.load_from_file(savefilepath))
+                if (loadfile.load_from_file(loadfilepath))
                 {
                     bFile = true;
                     bLoaded = true;
