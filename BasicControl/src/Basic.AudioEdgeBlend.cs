@@ -606,8 +606,7 @@ namespace BasicControl
         /// </summary>
         private void Update_output_Audio()
         {
-            clsS_Window win = new clsS_Window();
-            win = cur_scaler.s_output[0].s_win[0];
+            clsS_Window win = cur_scaler.s_output[0].s_win[0];
             if (cur_scaler.s_output[0].s_win != null)
             {
                 combSDIAESCh1.SelectedIndex = Good_val(win.dt_win[395], AUDIO_CH_MIN, AUDIO_CH_MAX);
@@ -752,8 +751,7 @@ namespace BasicControl
             {
                 GetOutputIndex();
                 cur_blend_win = Get_win_char(win_idx_blend);
-                clsS_Window win = new clsS_Window();
-                win = cur_scaler.s_output[cur_op_idx].s_win[win_idx_blend];
+                clsS_Window win = cur_scaler.s_output[cur_op_idx].s_win[win_idx_blend];
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {
                     // The clamp keeps the index inside str_Blend. Setting Text to that entry

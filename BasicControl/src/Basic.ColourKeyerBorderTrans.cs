@@ -149,8 +149,7 @@ namespace BasicControl
                 // cur_op_idx.
                 this.comb_ONOFF.SelectedIndex = Math.Min(iDT_ONOFF, 1);
 
-                CommonLib.clsS_Window Keyer = new CommonLib.clsS_Window();
-                Keyer = cur_scaler.s_output[cur_op_idx].s_win[win_idx_Keyer];
+                CommonLib.clsS_Window Keyer = cur_scaler.s_output[cur_op_idx].s_win[win_idx_Keyer];
 
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {
@@ -633,8 +632,7 @@ namespace BasicControl
                 cur_border_win = Get_win_char(win_idx_Borders);
 
 
-                CommonLib.clsS_Window Borders = new CommonLib.clsS_Window();
-                Borders = cur_scaler.s_output[cur_op_idx].s_win[win_idx_Borders];
+                CommonLib.clsS_Window Borders = cur_scaler.s_output[cur_op_idx].s_win[win_idx_Borders];
 
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {
@@ -947,8 +945,7 @@ namespace BasicControl
             {
                 GetOutputIndex();
 
-                CommonLib.clsS_Window Trans = new CommonLib.clsS_Window();
-                Trans = cur_scaler.s_output[cur_op_idx].s_win[0];
+                CommonLib.clsS_Window Trans = cur_scaler.s_output[cur_op_idx].s_win[0];
 
                 if (cur_scaler.s_output[cur_op_idx].s_win != null)
                 {

@@ -350,8 +350,7 @@ namespace BasicControl
         /// </summary>
         private void UpdateSizePos(Boolean UpdateAll)
         {
-            CommonLib.clsS_Window win_new = new CommonLib.clsS_Window();
-            win_new = cur_scaler.s_output[cur_op_idx].s_win[win_idx];
+            CommonLib.clsS_Window win_new = cur_scaler.s_output[cur_op_idx].s_win[win_idx];
             if (cur_scaler.s_output[cur_op_idx].s_win != null)
             {
                 // Shrink is limited to 10–100 and zoom to 100–1000, matching the trackbar limits

@@ -463,8 +463,7 @@ namespace BasicControl
         /// </summary>
         private void Update_HDCP()
         {
-            CommonLib.clsS_Window win = new CommonLib.clsS_Window();
-            win = cur_scaler.s_output[cur_op_idx].s_win[0];
+            CommonLib.clsS_Window win = cur_scaler.s_output[cur_op_idx].s_win[0];
             if (cur_scaler.s_output[cur_op_idx].s_win != null)
             {
                 int val = win.dt_win[435] ;
